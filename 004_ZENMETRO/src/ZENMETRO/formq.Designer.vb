@@ -1,0 +1,84 @@
+Namespace ZENMETRO
+Partial Friend Class formq
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents Combo1 As System.Windows.Forms.ComboBox
+    Public WithEvents Text1 As System.Windows.Forms.TextBox
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Frame4 As System.Windows.Forms.GroupBox
+    Public WithEvents Frame3 As System.Windows.Forms.GroupBox
+    Public WithEvents Text16 As System.Windows.Forms.TextBox
+    Public WithEvents Check5 As System.Windows.Forms.CheckBox
+    Public WithEvents Check3 As System.Windows.Forms.CheckBox
+    Public WithEvents Text15 As System.Windows.Forms.TextBox
+    Public WithEvents Text9 As System.Windows.Forms.TextBox
+    Public WithEvents Text6 As System.Windows.Forms.TextBox
+    Public WithEvents Command2 As System.Windows.Forms.Button
+    Public WithEvents Text4 As System.Windows.Forms.TextBox
+    Public WithEvents Text7 As System.Windows.Forms.TextBox
+    Public WithEvents Text14 As System.Windows.Forms.TextBox
+    Public WithEvents p2 As System.Windows.Forms.Panel
+    Public WithEvents Label17 As System.Windows.Forms.Label
+    Public WithEvents Label16 As System.Windows.Forms.Label
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Public WithEvents Frame10 As System.Windows.Forms.GroupBox
+    Public WithEvents _Label3_29 As System.Windows.Forms.Label
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents _MS4_6 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS4_7 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS4_8 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS4_9 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS4_10 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS4_11 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS4_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_6 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_7 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_8 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_9 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_10 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_11 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS1_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_6 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_7 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_8 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_9 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_10 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_11 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS5_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_6 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_7 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_8 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_9 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_10 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_11 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS2_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_6 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_7 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_8 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_9 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_10 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_11 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS3_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_6 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_7 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_8 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_9 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_10 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_11 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents _MS6_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Public WithEvents Label3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents MS1 As AxMSFlexGridArray.AxMSFlexGridArray
+    Public WithEvents MS2 As AxMSFlexGridArray.AxMSFlexGridArray
+    Public WithEvents MS3 As AxMSFlexGridArray.AxMSFlexGridArray
+    Public WithEvents MS4 As AxMSFlexGridArray.AxMSFlexGridArray
+    Public WithEvents MS5 As AxMSFlexGridArray.AxMSFlexGridArray
+    Public WithEvents MS6 As AxMSFlexGridArray.AxMSFlexGridArray
+    Public WithEvents Option7 As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents Text8 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+#End Region
+End Class
+End Namespace

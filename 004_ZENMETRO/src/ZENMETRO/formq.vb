@@ -1,0 +1,272 @@
+Option Compare Text
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
+Namespace ZENMETRO
+Partial Friend Class formq
+	Inherits System.Windows.Forms.Form
+	Public WithEvents Check2 As System.Windows.Forms.CheckBox
+	Public WithEvents Check1 As System.Windows.Forms.CheckBox
+	Public WithEvents Text2 As System.Windows.Forms.TextBox
+	Public WithEvents Text13 As System.Windows.Forms.TextBox
+	Public WithEvents Text12 As System.Windows.Forms.TextBox
+	Public WithEvents Text11 As System.Windows.Forms.TextBox
+	Public WithEvents Text10 As System.Windows.Forms.TextBox
+	Public WithEvents Frame2 As System.Windows.Forms.GroupBox
+	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		MsgBox("Значение нагрузки необходимо задавать с учетом собственного веса конструкции.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, "Справка")
+	End Sub
+	Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		MsgBox("В расчете учитываются силы с привязкой Х<C=2*h0.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, "Справка")
+	End Sub
+	Private Sub formq_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		If balka.Combo6.SelectedIndex <> 0 Then
+			Check1.Enabled = True
+			Check2.Enabled = True
+		End If
+		' Replays the checked option so the checkbox and frame state are rebuilt from it. If none
+		' of 7–11 is checked and enabled, both boxes end up disabled.
+		For i = 7 To 11
+			If Option7(i).Enabled = True And Option7(i).Checked = True Then
+				Option7_CheckedChanged(Option7.Item(i), New System.EventArgs())
+				Exit Sub
+			End If
+		Next 
+		If balka.Combo6.SelectedIndex <> 0 Then Check1.Enabled = False
+		If balka.Combo6.SelectedIndex <> 0 Then Check2.Enabled = False
+		If balka.Combo6.SelectedIndex <> 0 Then Frame2.Visible = True
+	End Sub
+	Private Sub formq_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs)
+	End Sub
+	Private Sub Option7_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option7.CheckedChanged
+		' The array raises this event for the button being cleared as well as the one being set.
+		' Only the newly checked one goes on.
+		If Not eventSender.Checked Then Exit Sub
+		Dim Index As Short = Option7.GetIndex(eventSender)
+		
+		If Visible = False Then Exit Sub
+		
+		If Index = 7 Then
+			Check1.Enabled = True
+			Check2.Enabled = False
+			If Check1.CheckState = 1 Then
+				Frame2.Visible = False
+			Else
+				Frame2.Visible = True
+			End If
+		Else
+			Check2.Enabled = True
+			Check1.Enabled = False
+			If Check2.CheckState = 1 Then
+				Frame2.Visible = False
+			Else
+				Frame2.Visible = True
+			End If
+		End If
+		
+		' Mirrors the choice onto the main form so both stay in step.
+		balka.Option7(Index).Checked = True
+		
+		If balka.MS6.Rows > 2 Then
+			Check1.CheckState = System.Windows.Forms.CheckState.Unchecked
+			Check1.Enabled = False
+			Check1.CheckState = System.Windows.Forms.CheckState.Unchecked
+			Check2.Enabled = False
+		End If
+		
+		' A checked, still-enabled box re-runs Command2 for the new option.
+		If Check1.CheckState = 1 And Check1.Enabled = True Then Command2_Click(Command2, New System.EventArgs())
+		If Check2.CheckState = 1 And Check2.Enabled = True Then Command2_Click(Command2, New System.EventArgs())
+	End Sub
+	Private Sub Text11_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		' Only the first comma is replaced here. Writing Text raises this event again, which
+		' handles the next comma, so "1,5,2" becomes "1.5.2".
+		ss = Text11.Text
+		i = InStr(1, ss, ",")
+		If i > 0 Then
+			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
+			Text11.Text = ss
+		End If
+	End Sub
+	Private Sub Text12_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		ss = Text12.Text
+		i = InStr(1, ss, ",")
+		If i > 0 Then
+			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
+			Text12.Text = ss
+		End If
+	End Sub
+	
+	Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		ss = Text10.Text
+		i = InStr(1, ss, ",")
+		If i > 0 Then
+			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
+			Text10.Text = ss
+		End If
+	End Sub
+	Private Sub Text13_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		ss = Text13.Text
+		i = InStr(1, ss, ",")
+		If i > 0 Then
+			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
+			Text13.Text = ss
+		End If
+	End Sub
+	Private Sub Text2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		ss = Text2.Text
+		i = InStr(1, ss, ",")
+		If i > 0 Then
+			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
+			Text2.Text = ss
+		End If
+	End Sub
+	Private Sub redss()
+		
+		Dim i As Short
+		Dim ii As Integer
+		Dim iii As Integer
+		Dim d As Integer
+		Dim ss As String
+		
+		' These 28 report phrases mark failed checks and are shown red and bold.
+		For i = 1 To 28
+			ii = 1
+			
+			
+			If i = 1 Then ss = "Предельная работа сечения - Aм >= Ar"
+			If i = 2 Then ss = "Значение 1-2*Аm < 0"
+			If i = 3 Then ss = "Превышено предельно допустимое значение acrc,ult (прод)"
+			If i = 4 Then ss = "(не удалось подобрать арматуру)"
+			If i = 5 Then ss = "Не обеспечена прочность сечения M > M0 !"
+			If i = 6 Then ss = "Прочность сечения не обеспечена"
+			If i = 7 Then ss = "Прочность сечения при X<0 не обеспечена"
+			If i = 8 Then ss = "Прочность сечения при X1<2*a' не обеспечена"
+			If i = 9 Then ss = "Проверка не выполняется : Qh0>0.3*Rb*b*h0"
+			If i = 10 Then ss = "Значение шага хомутов меньше заданного минимально допустимого"
+			If i = 11 Then ss = "Заданное значение шага хомутов Sw > Swmax"
+			If i = 12 Then ss = "Не удалось подобрать поперечную арматуру"
+			If i = 13 Then ss = "Проверка не выполняется. Прочность сечения не обеспечена"
+			If i = 14 Then ss = "Заданный шаг хомутов превышает максимально допустимый"
+			If i = 15 Then ss = "Заданный шаг хомутов превышает значение 0.5*h0"
+			If i = 16 Then ss = "Заданный шаг хомутов превышает значение 30см"
+			If i = 17 Then ss = "Превышено предельно допустимое значение acrc,ult (непрод)"
+			If i = 18 Then ss = "Условие не выполняется !"
+			If i = 19 Then ss = "Заданный диаметр не проходит по расчету !"
+			If i = 20 Then ss = "Заданный диаметр не проходит по проценту армирования !"
+			If i = 21 Then ss = "N > Ncr - необходимо увеличить размеры сечения !"
+			If i = 22 Then ss = "Условие не выполняется - прочность нормального сечения не обеспечена!"
+			If i = 23 Then ss = "Проверка не выполняется : Qh0>0.3*Rb*b*h0*фn1"
+			If i = 24 Then ss = "Заданный диаметр не проходит по расчету на трещинообразование !"
+			If i = 25 Then ss = "Не удалось подобрать арматуру !"
+			If i = 26 Then ss = "Превышено значение допустимого прогиба !"
+			If i = 27 Then ss = "Расстояние в свету между стержнями меньше 30мм"
+			If i = 28 Then ss = "Проверка не выполняется : Qh0>0.3*Rb*b*h0*фn"
+À:
+			' Under Option Compare Text this match ignores case. The search restarts at d + 1, so
+			' every occurrence of the phrase is marked, not just the first.
+			d = InStr(ii, Form3.R1.Text, ss)
+			If d Then
+				' InStr positions are 1-based and SelectionStart is 0-based, hence d - 1.
+				Form3.R1.SelectionStart = d - 1
+				Form3.R1.SelectionLength = Len(ss)
+				Form3.R1.SelectionColor = System.Drawing.Color.Red
+				Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+				ii = d + 1
+				GoTo À
+			End If
+			
+Á:		Next 
+		
+		' The success phrase is bolded in black so it stands apart from the red failures.
+		For i = 1 To 1
+			ii = 1
+			If i = 1 Then ss = "Прочность сечения обеспечена"
+			
+Â:			d = InStr(ii, Form3.R1.Text, ss)
+			If d Then
+				Form3.R1.SelectionStart = d - 1
+				Form3.R1.SelectionLength = Len(ss)
+				Form3.R1.SelectionColor = System.Drawing.Color.Black
+				Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+				ii = d + 1
+				GoTo Â
+			End If
+Ã:		Next 
+		
+		' Assigning ii = iii makes Next resume just past the "]". Each length of iii - d + 1
+		' covers both brackets, e.g. "[ab]" at 5 gives 4.
+		For ii = 1 To Len(Form3.R1.Text)
+			d = InStr(ii, Form3.R1.Text, "[")
+			iii = InStr(ii, Form3.R1.Text, "]")
+			If d = 0 Then Exit For
+			Form3.R1.SelectionStart = d - 1
+			Form3.R1.SelectionLength = iii - d + 1
+			Form3.R1.SelectionColor = System.Drawing.Color.Blue
+			Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+			ii = iii
+		Next 
+		
+		For ii = 1 To Len(Form3.R1.Text)
+			d = InStr(ii, Form3.R1.Text, "***")
+			iii = InStr(d + 1, Form3.R1.Text, "***")
+			If d = 0 Then Exit For
+			Form3.R1.SelectionStart = d - 1
+			' Adding 3 takes in the closing "***".
+			Form3.R1.SelectionLength = iii - d + 3
+			Form3.R1.SelectionColor = System.Drawing.Color.Lime
+			Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+			ii = iii
+		Next 
+		For ii = 1 To Len(Form3.R1.Text)
+			d = InStr(ii, Form3.R1.Text, "<<")
+			iii = InStr(d + 1, Form3.R1.Text, ">>")
+			If d = 0 Then Exit For
+			Form3.R1.SelectionStart = d - 1
+			Form3.R1.SelectionLength = iii - d + 3
+			Form3.R1.SelectionColor = System.Drawing.ColorTranslator.FromOle(&HC000C0)
+			Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+			ii = iii
+		Next 
+	End Sub
+	Private Sub ere1()
+		redss()
+234:
+		My.Computer.Clipboard.Clear()
+		My.Computer.Clipboard.SetImage(p2.BackgroundImage())
+		' Binary compare makes this search case-sensitive, unlike the other InStr calls, which
+		' follow Option Compare Text.
+		Dim iii As Integer = InStr(1, Form3.R1.Text, "Схема:", CompareMethod.Binary)
+		' InStr is 1-based and SelectionStart is 0-based, so the caret lands 8 characters past the
+		' start of "Схема:". For a match at 1 it is at 8, two characters after the 6-letter label.
+		Form3.R1.SelectionStart = iii + 8 - 1
+		Form3.R1.SelectionLength = 0
+		' Message 770 to the report box pastes the scheme image put on the clipboard just above,
+		' at that caret.
+		SendMessage(Form3.R1.Handle.ToInt32(), 770, 0, 0)
+		' Clearing again leaves no scheme image on the clipboard after the paste.
+		My.Computer.Clipboard.Clear()
+		
+		Dim q As Short
+		
+656:
+		q = 0
+		Form3.Show()
+		On Error GoTo 0
+	End Sub
+	Private Sub formq_FormClosing(sender As Object, e As FormClosingEventArgs)
+		balka.Enabled = True
+		Visible = False
+		' The form is already hidden and balka re-enabled before this, even when closing is
+		' cancelled for an empty Text14.
+		If Text14.Text = "" Then e.Cancel = True
+	End Sub
+End Class
+End Namespace
