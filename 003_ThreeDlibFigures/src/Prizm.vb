@@ -97,7 +97,7 @@ Public Class Prizm
         ' Source-alpha blending lets a face colour with alpha below 255 show what lies behind it.
         ' It is turned off again at the end of Draw.
         GL.Enable(EnableCap.Blend)
-        GL.BlendFunc(BlendingFactor.SrcAlpha, BlendingFactor.OneMinusSrcAlpha)
+        GL.BlendFunc(BlendingFactorSrc.SrcAlpha, BlendingFactorDest.OneMinusSrcAlpha)
         If Me.IsBorders And Ibor = 0 Then
             GL.LineWidth(CSng(Me.LineWidth))
             GL.Enable(EnableCap.LineSmooth)
@@ -220,7 +220,7 @@ Public Class Prizm
         pts(5) = Me.P6
         Dim i As Integer
         Dim j As Integer
-        For i = 1 To 7
+        For i = 0 To 5
             For j = i + 1 To 6
                 If pts(i) = pts(j) Then Return False
             Next
