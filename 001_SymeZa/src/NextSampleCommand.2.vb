@@ -33,10 +33,10 @@ Partial Public Class NextSampleCommand
         End If
         ' Families are loaded from this folder, so Zenmetro-geo_3.rfa, Zenmetro-geo_4.rfa and
         ' torevit_77.rfa must sit next to the chosen .rtr file.
-        stempdir = String.Concat(System.IO.Path.GetDirectoryName(sf), "\")
+        stempdir = String.Concat(System.IO.Path.GetDirectoryName(sf), System.IO.Path.DirectorySeparatorChar)
         ' The byte transform below rewrites the file in place, so it works on this copy and the
         ' user's .rtr keeps its content.
-        FileCopy(sf, String.Concat(System.IO.Path.GetDirectoryName(sf), "\torevit$$$.rfa"))
+        FileCopy(sf, System.IO.Path.Combine(System.IO.Path.GetDirectoryName(sf), "torevit$$$.rfa"))
         ' This snapshot of the folder's .rfa files is taken after the copy, so it already holds
         ' torevit$$$.rfa. The final sweep deletes only .rfa files that appear after this point.
         ' The temp copy is therefore removed separately by Kill(sf).
@@ -45,7 +45,7 @@ Partial Public Class NextSampleCommand
         ' f keeps the original path because sf is switched to the temp copy next, and the sweep at
         ' the end needs the original folder.
         f = sf
-        sf = String.Concat(System.IO.Path.GetDirectoryName(sf), "\torevit$$$.rfa")
+        sf = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(sf), "torevit$$$.rfa")
 
         Dim byt As Byte()
         byt = My.Computer.FileSystem.ReadAllBytes(sf)
@@ -144,6 +144,8 @@ ee:
             ' and cleanup.
             If (level_count > 1) Then
                 imaterials = icollector.OfClass(GetType(Autodesk.Revit.DB.Material)).ToElements()
+                list.Clear()
+                list1.Clear()
                 For i_count = 0 To level_count - 1
                     list.Add(imaterials(i_count).Name)
                     Dim iMat As Autodesk.Revit.DB.Material = TryCast(imaterials(i_count), Autodesk.Revit.DB.Material)

@@ -454,7 +454,7 @@ Partial Public Class NextSampleCommand
                 il = ib - s_arm * 2 + il_arm + id
                 ix = ix1 - il / 2
                 iy = iy2 - il / 2
-                If dllForm.CheckBox1.Checked = True Then
+                If dllForm.CheckBox2.Checked = True And dllForm.CheckBox1.Checked = True Then
                     ' A zero spacing means no stirrups are written.
                     If l <> 0 Then
                         ' The stirrup height leaves 50 mm at the bottom and 50 mm at the top. The
@@ -806,10 +806,11 @@ Partial Public Class NextSampleCommand
                 For j = 0 To level_count - 1 Step 1
                     If elem_list20.Item(j).Name = srsm & "-" & Format(imarka, "0") Then
                         ' "X" mirrors in the plane with normal along Y, and "Y" mirrors in the
-                        ' plane with normal along X. Both planes pass through c_zerkalo.
+                        ' plane with normal along X. Both planes pass through c_zerkalo, moved by
+                        ' the instance's offset as c_zerkalo is in family coordinates.
                         If s_zerkalo = "X" Then
                             t21.Start()
-                            p_zerkalo = Plane.CreateByNormalAndOrigin(New XYZ(0, 1, 0), c_zerkalo)
+                            p_zerkalo = Plane.CreateByNormalAndOrigin(New XYZ(0, 1, 0), c_zerkalo + New XYZ(dxgipro, dygipro, 0))
                             ' MirrorElement makes a mirrored copy. The original is deleted next,
                             ' so only the mirrored instance remains. The loop walks the list taken
                             ' before mirroring, so the copy is never mirrored again.
@@ -823,7 +824,7 @@ Partial Public Class NextSampleCommand
                         End If
                         If s_zerkalo = "Y" Then
                             t21.Start()
-                            p_zerkalo = Plane.CreateByNormalAndOrigin(New XYZ(1, 0, 0), c_zerkalo)
+                            p_zerkalo = Plane.CreateByNormalAndOrigin(New XYZ(1, 0, 0), c_zerkalo + New XYZ(dxgipro, dygipro, 0))
                             ElementTransformUtils.MirrorElement(doc, elem_list20.Item(j).Id, p_zerkalo)
                             t21.Commit()
                             Dim t22 As Transaction = New Transaction(doc, "RvtCmd_CrExtrusion")

@@ -10,6 +10,7 @@ Partial Public Class NextSampleCommand
 
     Private Sub write_arm_dop()
         Dim SorF, rmas As String
+        Dim namerebbb As String
         Dim i As Short
         Dim rdm As Single
         Dim rcoll As Autodesk.Revit.DB.FilteredElementCollector = New FilteredElementCollector(doc)
@@ -38,6 +39,8 @@ Partial Public Class NextSampleCommand
                         If j = 2 Then rmas = six_
                         If j = 3 Then rmas = sixs
                         If j = 4 Then rmas = sixs_
+                        ' The name of the bar type that Execute made for this diameter and series.
+                        namerebbb = Format(i, "0") & "-" & rmas
                         ' Only the type of the first matching bar is edited; when nothing matches,
                         ' this pass does nothing.
                         Dim rebars As List(Of Rebar) = New FilteredElementCollector(doc).OfClass(GetType(Rebar)).Cast(Of Rebar)().Where(Function(r) r.Name.Contains(namerebbb)).ToList()
@@ -351,6 +354,35 @@ Partial Public Class NextSampleCommand
         Return [Structure].Rebar.CreateFreeForm(document, barType, host, curveLoops, validationResult)
     End Function
     '****************************************************************************************************
+    Private Function CreateRebar3(ByVal document As Document, ByVal host As FamilyInstance, ByVal barType As [Structure].RebarBarType, ByVal hookType As [Structure].RebarHookType) As [Structure].Rebar
+
+        ' A straight bar from the class fields, whose axis skod1 picks: codes 2 and 3 run along X
+        ' from ix to iy1 at (iy, iz); codes 1 and 4 run along Y from iy to iy1 at (ix, iz); the
+        ' others (5, 6, 7, 600) stand upright at (ix, iy) from iz to iy1. So a mesh lays its 1 bars
+        ' (along Y) under its 2 bars (along X), as the round plate does. norm is the direction that
+        ' SetLayoutAsFixedNumber spreads the set along: across a horizontal bar, and along X for
+        ' code 5 or along Y for code 6 for an upright one.
+        Dim pnt11 As XYZ = New XYZ(ix / _foot_to_mm + dxgipro, iy / _foot_to_mm + dygipro, iz / _foot_to_mm)
+        Dim pnt12 As XYZ
+        Dim norm As XYZ
+        If skod1 = "2" Or skod1 = "3" Then
+            pnt12 = New XYZ(iy1 / _foot_to_mm + dxgipro, iy / _foot_to_mm + dygipro, iz / _foot_to_mm)
+            norm = New XYZ(0, 1, 0)
+        ElseIf skod1 = "1" Or skod1 = "4" Then
+            pnt12 = New XYZ(ix / _foot_to_mm + dxgipro, iy1 / _foot_to_mm + dygipro, iz / _foot_to_mm)
+            norm = New XYZ(1, 0, 0)
+        Else
+            pnt12 = New XYZ(ix / _foot_to_mm + dxgipro, iy / _foot_to_mm + dygipro, iy1 / _foot_to_mm)
+            norm = If(skod1 = "6", New XYZ(0, 1, 0), New XYZ(1, 0, 0))
+        End If
+
+        Dim curves As IList(Of Curve) = New List(Of Curve)()
+        curves.Add(Line.CreateBound(pnt11, pnt12))
+
+        Return [Structure].Rebar.CreateFromCurves(document, [Structure].RebarStyle.Standard, barType, hookType, hookType, host, norm, curves, [Structure].RebarHookOrientation.Left, [Structure].RebarHookOrientation.Right, True, True)
+
+    End Function
+
     Private Function CreateRebar13(ByVal document As Document, ByVal host As FamilyInstance, ByVal barType As [Structure].RebarBarType, ByVal hookType As [Structure].RebarHookType) As [Structure].Rebar
 
         ' Reads the class fields ix, iy, iz, ix1 and iy1, which must be set before the call. Both

@@ -64,6 +64,41 @@ Partial Public Class NextSampleCommand
     End Sub
 
     ''' <summary>
+    ''' Builds the soil objects from the records left in the temp file sf, one for each object:
+    ''' "#&lt;material&gt;;&lt;layer&gt;;x;y;top;bottom;..." with one x;y;top;bottom group (mm, file
+    ''' coordinates) per corner, four for Zenmetro-geo_4 (G) and three for Zenmetro-geo_3 (T). Each
+    ''' object is an instance of the type &lt;layer&gt;_ZENMETRO at its first corner moved by dxgr,
+    ''' dygr. Its parameters X1, Y1, Верх1, Низ1 ... take the corners in feet, X and Y from that
+    ''' point, and its material parameter the record's material.
+    ''' </summary>
+    Sub Make(ByVal document As Document)
+        Dim n As Integer = If(s_six = "G", 4, 3)
+        Dim names As String() = {"X", "Y", "Верх", "Низ"}
+        Dim t As New Transaction(document, "RvtCmd_InsertFamily")
+        t.Start()
+        For Each rec As String In Split(My.Computer.FileSystem.ReadAllText(sf), "#")
+            Dim f As String() = Split(rec.Trim(), ";")
+            If f.Length < 2 + 4 * n Then Continue For
+            Dim symbol As FamilySymbol = TryCast(New FilteredElementCollector(document).OfClass(GetType(FamilySymbol)).FirstOrDefault(Function(el) el.Name = f(1) & "_ZENMETRO"), FamilySymbol)
+            If symbol Is Nothing Then Continue For
+            symbol.Activate()
+            Dim x0 As Double = Val(f(2)) + dxgr
+            Dim y0 As Double = Val(f(3)) + dygr
+            Dim inst As FamilyInstance = document.Create.NewFamilyInstance(New XYZ(x0 / _foot_to_mm, y0 / _foot_to_mm, 0), symbol, [Structure].StructuralType.NonStructural)
+            For k As Integer = 1 To n
+                Dim vals As Double() = {Val(f(4 * k - 2)) + dxgr - x0, Val(f(4 * k - 1)) + dygr - y0, Val(f(4 * k)), Val(f(4 * k + 1))}
+                For m As Integer = 0 To 3
+                    Dim p As Parameter = inst.LookupParameter(names(m) & Format(k, "0"))
+                    If p IsNot Nothing Then p.Set(vals(m) / _foot_to_mm)
+                Next
+            Next
+            If GetMaterial(document, f(0)) IsNot Nothing Then SetMaterial(document, inst, f(0))
+            If dllForm1.ProgressBar1.Value < dllForm1.ProgressBar1.Maximum Then dllForm1.ProgressBar1.Value += 1
+        Next
+        t.Commit()
+    End Sub
+
+    ''' <summary>
     ''' Reads the sections in order: first elements up to podg or pl1, then an optional bedding,
     ''' pl1, pl2, pl3 and up to four podk. vb_f, vb_sv and vb_podl are only added to here, never
     ''' reset.
@@ -285,14 +320,14 @@ podk:
             vb_f = vb_f + (Math.PI * ((il / _foot_to_mm) ^ 2) / 4 * ih / _foot_to_mm)
         End If
 
-        If (stip = "kol" Or stip = "fund") And dllForm.CheckBox4.Checked And Val(dllForm.TextBox3.Text) > 0 Then
+        If (stip = "kol" Or stip = "fund") And skod1 = "1" And dllForm.CheckBox4.Checked And Val(dllForm.TextBox3.Text) > 0 Then
             ' The underlay sits on the element's top face (iz + ih) with the same footprint and is
             ' TextBox3 mm thick. An empty TextBox3 gives 0 through Val and turns it off.
             CrExtrusion(family, New XYZ(ix / _foot_to_mm, iy / _foot_to_mm, (iz + ih) / _foot_to_mm), il / _foot_to_mm, ib / _foot_to_mm, Val(dllForm.TextBox3.Text) / _foot_to_mm)
             vb_podl = vb_podl + (il / _foot_to_mm * ib / _foot_to_mm * Val(dllForm.TextBox3.Text) / _foot_to_mm)
         End If
 
-        If (stip = "kol" Or stip = "fund") And skod1 = "10" And dllForm.CheckBox4.Checked And Val(dllForm.TextBox3.Text) > 0 Then
+        If (stip = "kol" Or stip = "fund") And skod1 = "100" And dllForm.CheckBox4.Checked And Val(dllForm.TextBox3.Text) > 0 Then
             CrExtrusion_arc(family, New XYZ(ix / _foot_to_mm, iy / _foot_to_mm, (iz + ih) / _foot_to_mm), il / _foot_to_mm, Val(dllForm.TextBox3.Text) / _foot_to_mm)
             vb_podl = vb_podl + (Math.PI * ((il / _foot_to_mm) ^ 2) / 4 * Val(dllForm.TextBox3.Text) / _foot_to_mm)
         End If
