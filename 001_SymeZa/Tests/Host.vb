@@ -13,6 +13,8 @@ Friend Class Host
 
     Public Sub New(levels As Integer)
         IO.Directory.CreateDirectory(Folder)
+        ' Mono's file dialog opens on the desktop folder and stops on a message where there is none.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Using t As New Transaction(Doc, "test")
             t.Start()
             For i = 0 To levels - 1
