@@ -246,8 +246,8 @@ namespace Osadka
 
 		private void Command17_Click(object eventSender, EventArgs eventArgs)
 		{
-			// The count check runs before adding. Against 10 piles in the group, at most 8
-			// influencing piles can be entered, because 8 already present is rejected.
+			// The count check runs before adding. Against 10 piles in the group, at most 9
+			// influencing piles can be entered, because 9 already present is rejected.
 			if (Combo4.Items.Count >= Conversion.Val(Text1[17].Text) - 1)
 			{
 				Interaction.MsgBox("Заданное количество влияющих свай должно быть меньше заданного количеству свай в кусте!", MsgBoxStyle.Critical, "Ошибка");
