@@ -21,7 +21,7 @@ namespace Osadka.Tests
         {
             foreach (Form form in Application.OpenForms.Cast<Form>().ToList())
             {
-                form.Close();
+                form.Dispose();
             }
         }
 
