@@ -14,15 +14,15 @@ Partial Class balka
     Public WithEvents Option3 As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
     Public WithEvents Text7 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
 
-    Dim skskw1$, sqsw$, sqsws$, skskw$
-    Dim jkskw!, jkskw1!
-    Dim qswh0#, qsw2_trans#, s80$, s80_$, s81_$, s81$, qpril#, qpril45#, qsvon#
-    Dim qkdsvn!, qdsvn#, qdsvl#
-    Dim qpri2#, qpri3#, qtrans#, qtrans1#, qcmb1#, qsw1#
-    Dim ssj2$, ssj1$, ssj3$
-    Dim qrkv#, qrshn1#, qrshv1#, qrdv#, qrdn#, qrkn#
-    Dim q#, qh0#
-    Dim ssvaya$, ssvayaf$
+    Dim skskw1$
+    Dim jkskw!
+    Dim qswh0#
+    Dim qkdsvn!
+    Dim qpri2#
+    Dim ssj2$
+    Dim qrkv#
+    Dim q#
+    Dim ssvaya$
 
     ''' <summary>
     ''' Keeps the largest value seen in Text8(2) and Text8(3) in jkskw1 and jkskw, with the matching
