@@ -47,7 +47,8 @@ Partial Class MainForm
         Dim dpl3, dpl2, xr As Double
         Dim nc2, nc1, ang0 As Double
         Dim k11 As Long
-        Dim yy, xx, kss, ky, kx, xh, xb, e0, dxr, dyr, ebel, s14, s13, s6, rbt, s11, sm, s12, rb As Double
+        Dim ky, kx, xh, xb, e0, dxr, dyr, ebel, s14, s13, s6, rbt, s11, sm, s12, rb As Double
+        Dim yy, xx, kss As Single
         Dim dpl As Long
         Dim i3, i11 As Integer
         Dim x_, y_, z_, w_, smy, smx, s17 As Double
@@ -1059,9 +1060,9 @@ Partial Class MainForm
                             If s15 > 0 Then
                                 Dim brush2 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(255, CShort(255 - 255 * s15 / 0.0035), 0))
                                 _borderPen.Color = System.Drawing.ColorTranslator.FromOle(RGB(255, CShort(255 - 255 * s15 / 0.0035), 0))
-                                G1.FillEllipse(brush2, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
+                                G1.FillEllipse(brush2, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
                                 _borderPen.Color = System.Drawing.Color.Black
-                                G1.DrawEllipse(_borderPen, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
+                                G1.DrawEllipse(_borderPen, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
 
                                 ' The bar number is placed according to the signs of the bar's
                                 ' offsets, pushing it away from the bar outline.
@@ -1558,13 +1559,13 @@ Partial Class MainForm
                             If s15 > 0 Then
                                 Dim brush5 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(255, CShort(255 - 255 * s15 / 0.0035), 0))
                                 vrid = System.Drawing.ColorTranslator.FromOle(RGB(255, CShort(255 - 255 * s15 / 0.0035), 0))
-                                G1.FillEllipse(brush5, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
-                                G1.DrawEllipse(_borderPen, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
+                                G1.FillEllipse(brush5, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
+                                G1.DrawEllipse(_borderPen, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
                             Else
                                 Dim brush6 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(CShort(255 - 255 * Math.Abs(s15) / 0.025), 255, 0))
                                 vrid = System.Drawing.ColorTranslator.FromOle(RGB(CShort(255 - 255 * Math.Abs(s15) / 0.025), 255, 0))
-                                G1.FillEllipse(brush6, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
-                                G1.DrawEllipse(_borderPen, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
+                                G1.FillEllipse(brush6, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
+                                G1.DrawEllipse(_borderPen, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
                             End If
                             If mss(1, dd) <= 0 And mss(2, dd) <= 0 Then
                                 y2 = yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) * kss - 10
@@ -1668,19 +1669,19 @@ Partial Class MainForm
                 _borderPen.Width = 3
                 _borderPen.Color = Color.Black
                 PictureOne.ForeColor = Color.Black
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss, yy, xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss, yy)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - k1 / 2) * kss, yy + i3 * kss, xx + (i11 / 2 + k1 / 2) * kss, yy + i3 * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss, yy + (i3 - d3 - d2) * kss, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss, yy + (i3 - d3 - d2) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss, yy + (i3 - d3 - d2) * kss, xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss, yy + (i3 - d3 - d2) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - k1 / 2) * kss, yy + (i3 - d3) * kss, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss, yy + (i3 - d3) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss, yy + (i3 - d3) * kss, xx + (i11 / 2 + k1 / 2) * kss, yy + (i3 - d3) * kss)
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss), yy, CSng(xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss), yy)
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - k1 / 2) * kss), CSng(yy + i3 * kss), CSng(xx + (i11 / 2 + k1 / 2) * kss), CSng(yy + i3 * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss), CSng(yy + (i3 - d3 - d2) * kss), CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss), CSng(yy + (i3 - d3 - d2) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss), CSng(yy + (i3 - d3 - d2) * kss), CSng(xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss), CSng(yy + (i3 - d3 - d2) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - k1 / 2) * kss), CSng(yy + (i3 - d3) * kss), CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss), CSng(yy + (i3 - d3) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss), CSng(yy + (i3 - d3) * kss), CSng(xx + (i11 / 2 + k1 / 2) * kss), CSng(yy + (i3 - d3) * kss))
 
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss, yy, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss, yy + (i3 - d3 - d2) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss, yy, xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss, yy + (i3 - d3 - d2) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - k1 / 2) * kss, yy + i3 * kss, xx + (i11 / 2 - k1 / 2) * kss, yy + (i3 - d3) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 + k1 / 2) * kss, yy + i3 * kss, xx + (i11 / 2 + k1 / 2) * kss, yy + (i3 - d3) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss, yy + (i3 - d3 - d2) * kss, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss, yy + (i3 - d3) * kss)
-                G1.DrawLine(_borderPen, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss, yy + (i3 - d3 - d2) * kss, xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss, yy + (i3 - d3) * kss)
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss), yy, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2) * kss), CSng(yy + (i3 - d3 - d2) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss), yy, CSng(xx + (i11 / 2 + (ds1 + ds2 + ds3) / 2) * kss), CSng(yy + (i3 - d3 - d2) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - k1 / 2) * kss), CSng(yy + i3 * kss), CSng(xx + (i11 / 2 - k1 / 2) * kss), CSng(yy + (i3 - d3) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 + k1 / 2) * kss), CSng(yy + i3 * kss), CSng(xx + (i11 / 2 + k1 / 2) * kss), CSng(yy + (i3 - d3) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss), CSng(yy + (i3 - d3 - d2) * kss), CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1) * kss), CSng(yy + (i3 - d3) * kss))
+                G1.DrawLine(_borderPen, CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss), CSng(yy + (i3 - d3 - d2) * kss), CSng(xx + (i11 / 2 - (ds1 + ds2 + ds3) / 2 + ds1 + ds2) * kss), CSng(yy + (i3 - d3) * kss))
             End If
             If formb = 4 Then
                 _borderPen.Width = 3
@@ -1712,9 +1713,9 @@ Partial Class MainForm
                 _borderPen.Width = 3
                 _borderPen.Color = Color.Black
                 PictureOne.ForeColor = Color.Black
-                G1.DrawEllipse(_borderPen, xx + i4 / 2 * kss - i4 / 2 * kss, yy + i4 / 2 * kss - i4 / 2 * kss, i4 * kss, i4 * kss)
+                G1.DrawEllipse(_borderPen, CSng(xx + i4 / 2 * kss - i4 / 2 * kss), CSng(yy + i4 / 2 * kss - i4 / 2 * kss), CSng(i4 * kss), CSng(i4 * kss))
                 If formb = 7 Then
-                    G1.DrawEllipse(_borderPen, xx + i4 / 2 * kss - d1 / 2 * kss, yy + i4 / 2 * kss - d1 / 2 * kss, d1 * kss, d1 * kss)
+                    G1.DrawEllipse(_borderPen, CSng(xx + i4 / 2 * kss - d1 / 2 * kss), CSng(yy + i4 / 2 * kss - d1 / 2 * kss), CSng(d1 * kss), CSng(d1 * kss))
                 End If
             End If
             _borderPen.Width = 2
@@ -1733,7 +1734,7 @@ Partial Class MainForm
             _borderPen.Width = 1
             For dd = 1 To FlexGridOne.Rows - 2
                 FlexGridOne.Row = dd
-                G1.DrawEllipse(_borderPen, xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss, Val(FlexGridOne.Text) * kss, Val(FlexGridOne.Text) * kss)
+                G1.DrawEllipse(_borderPen, CSng(xx + (i11 / 2 + mss(1, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) / 2 * kss), CSng(Val(FlexGridOne.Text) * kss), CSng(Val(FlexGridOne.Text) * kss))
 
                 If mss(1, dd) <= 0 And mss(2, dd) <= 0 Then
                     y2 = yy + (i3 / 2 - mss(2, dd)) * kss - Val(FlexGridOne.Text) * kss - 10
@@ -2241,6 +2242,14 @@ l96:
         Exit Sub
 338:
         MsgBox("Не могу сохранить файл отчета с расчетом ndmax_sys$$$.rtf.", MsgBoxStyle.Critical, "Расчет по НДМ")
+    End Sub
+
+    ' Called when the clipboard still holds no picture after SetImage was tried again k_bufer = 3
+    ' times: the report goes on without that picture, so the clipboard is emptied (the paste that
+    ' follows then puts nothing foreign into the report) and the user is told, as at 3993.
+    Private Sub bufer()
+        My.Computer.Clipboard.Clear()
+        MsgBox("Ошибка доступа к буферу обмена.", MsgBoxStyle.Critical, "Ошибка")
     End Sub
 End Class
 End Namespace

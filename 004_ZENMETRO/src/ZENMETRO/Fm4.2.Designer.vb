@@ -2,6 +2,11 @@ Namespace ZENMETRO
 Partial Friend Class Fm4
     Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
+    Public Sub New()
+        MyBase.New()
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Fm4))

@@ -92,7 +92,7 @@ NoRaspred:
 NoTreug:
 
 		'ТРЕУГОЛЬНАЯ
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			' These tables run from Lx/Ly = 1.0 to 1.5, so larger ratios are refused here. A ratio
 			' below 1.0 gets no message: no bracket matches, krt stays at 0, and the final check
 			' reports the scheme as not covered.
@@ -149,7 +149,7 @@ NoTreug:
 		
 		' Same tables as the previous block, but the mxdn and mxdv results go to Text3(0) and
 		' Text3(1) the other way round.
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -189,7 +189,7 @@ NoTreug:
 		
 		' With this Tbr button the tables differ. Text3(0) and Text3(1) share one value, while
 		' Text3(2) and Text3(3) get separate ones.
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -229,7 +229,7 @@ NoTreug:
 		
 		' Same tables as the previous block, with mxkn and mxkv written to Text3(2) and Text3(3)
 		' the other way round.
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -268,7 +268,7 @@ NoTreug:
 		End If
 		
 		' Text3(0) is not written here and keeps the "0" set by the clearing loop.
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -306,7 +306,7 @@ NoTreug:
 		End If
 		
 		' Same tables as the previous block, with the mx result in Text3(0) instead of Text3(1).
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button2.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -343,7 +343,7 @@ NoTreug:
 		
 		sys9 = sys8
 		' Text3(2) is left at "0" in this scheme, and Text3(3) takes the mxk value.
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -378,7 +378,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button1.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button1.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -413,7 +413,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button3.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button3.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -451,7 +451,7 @@ NoTreug:
 		End If
 		
 		If (qlx > 3000 Or qly > 3000) And dsyss <> Val(sys99) And dsyss + 1 <> Val(sys99) And dsyss - 1 <> Val(sys99) Then GoTo NoTreug
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button3.Checked And _Tb1_3_Button2.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button3.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -487,7 +487,7 @@ NoTreug:
 		End If
 		
 		If (qlx > 3000 Or qly > 3000) And dsysss <> Val(sys999) And dsysss + 1 <> Val(sys999) And dsysss - 1 <> Val(sys999) Then GoTo NoRaspred
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button3.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button3.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -523,7 +523,7 @@ NoTreug:
 		End If
 		
 		If dsys5 <> 5 Then GoTo NoTreug
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button3.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button3.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			If qlx / qly > 1.5 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 1.5 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -562,7 +562,7 @@ NoTreug:
 		
 		' This scheme reads the ratio as Ly/Lx from eight-entry tables for Ly/Lx = 0.3 + 0.1 * i,
 		' so i = j - 3.
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button3.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button1.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button3.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button1.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			' Ratios under 0.3 are refused here. Ly/Lx above 1.0 matches no bracket and ends as
 			' not covered.
 			If qly / qlx < 0.3 Then
@@ -601,7 +601,7 @@ NoTreug:
 		End If
 		
 		If dsys4 <> 4 Or dsys7 <> 4 And Math.Abs(Minute(ttime) - Minute(TimeOfDay)) > 2 Then GoTo NoTreug
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button3.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button3.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -635,7 +635,7 @@ NoTreug:
 		If dsys44 <> 4 Or dsys77 <> 4 And Math.Abs(Minute(ttime) - Minute(TimeOfDay)) > 5 Then GoTo NoRaspred
 		' This scheme reads Lx/Ly over uneven brackets: 1.0 to 1.2, 1.2 to 1.5 and 1.5 to 2.0. Its
 		' four table entries sit at those ratios.
-		If _Tb1_0_Button3.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button1.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button3.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button1.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			' Ratios above 2.0 are refused; below 1.0 no bracket matches.
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
@@ -682,7 +682,7 @@ NoTreug:
 		End If
 		
 		If dsys4 <> 4 Or dsys7 <> 4 And Math.Abs(Minute(ttime) - Minute(TimeOfDay)) > 2 Then GoTo NoTreug
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button3.Checked And _Tb1_3_Button1.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button3.Checked And __Tb1_3_Button1.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -719,7 +719,7 @@ NoTreug:
 		End If
 		
 		If dsys44 <> 4 Or dsys77 <> 4 And Math.Abs(Minute(ttime) - Minute(TimeOfDay)) > 5 Then GoTo NoRaspred
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button3.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button2.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button3.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button2.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -757,7 +757,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button3.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button3.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -792,7 +792,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button3.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button1.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button3.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button1.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -833,7 +833,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button3.Checked And _Tb1_3_Button1.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button3.Checked And __Tb1_3_Button1.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -873,7 +873,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button3.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button1.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button3.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button1.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -908,7 +908,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button1.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button3.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button1.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button3.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -943,7 +943,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button3.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button1.Checked And _Tb1_3_Button2.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button3.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button1.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -984,7 +984,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button1.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button3.Checked And _Tb1_3_Button2.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button1.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button3.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -1025,7 +1025,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button3.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr2_Button1.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button3.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr2_Button1.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -1063,7 +1063,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button3.Checked And Tbr2_Button2.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button3.Checked And _Tbr2_Button2.Checked And qt > 0 Then
 			If qly / qlx < 0.3 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Ly/Lx >= 0.3 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -1101,7 +1101,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button3.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button2.Checked And _Tb1_3_Button2.Checked And Tbr1_Button4.Checked And qt > 0 Then
+		If __Tb1_0_Button3.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button2.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button4.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -1145,7 +1145,7 @@ NoTreug:
 			Next 
 		End If
 		
-		If _Tb1_0_Button2.Checked And _Tb1_1_Button2.Checked And _Tb1_2_Button3.Checked And _Tb1_3_Button2.Checked And Tbr1_Button5.Checked And qt > 0 Then
+		If __Tb1_0_Button2.Checked And __Tb1_1_Button2.Checked And __Tb1_2_Button3.Checked And __Tb1_3_Button2.Checked And _Tbr1_Button5.Checked And qt > 0 Then
 			If qlx / qly > 2 Then
 				Label9.Text = "При заданной схеме при треугольной нагрузке должно быть Lx/Ly <= 2.0 !"
 				Label9.ForeColor = System.Drawing.ColorTranslator.FromOle(&HC0)
@@ -1249,6 +1249,45 @@ NoMomRaspr:
 			Image1.Visible = True
 		End If
 		
+	End Sub
+	
+	' Moments of the triangular load alone, kept by momtre for momtre1.
+	Dim momtr(5) As Double
+	
+	''' <summary>
+	''' Runs when the triangular-load blocks of ras are done and before raspr adds the uniform load:
+	''' Text3(0) to Text3(5) then hold the moments of the triangular load alone, which are kept.
+	''' </summary>
+	Private Sub momtre()
+		Dim j As Short
+		For j = 0 To 5
+			momtr(j) = Val(Text3(j).Text)
+		Next j
+	End Sub
+	
+	''' <summary>
+	''' Writes the long-term parts of the moments that balka reads with them (mxras, myras, the
+	''' deflection): text3_15, text3_16 for MXоп1, MXоп2 (Text3(0), Text3(1)), text3_17, text3_18 for
+	''' MYоп1, MYоп2 (Text3(2), Text3(3)), text3_13, text3_14 for MXпр, MYпр (Text3(4), Text3(5)). The
+	''' triangular load counts with its long-term share Text3(11), the uniform load with Text3(12);
+	''' the self-weight that Ch2 adds to qr is permanent and counts whole. Example: only a uniform
+	''' load with share 0.7 and MXпр = 89100 give 62370.
+	''' </summary>
+	Private Sub momtre1()
+		Dim j As Short
+		Dim kr As Double
+		Dim dl(5) As Double
+		kr = Val(Text3(12).Text)
+		If qr <> 0 Then kr = (Val(Text3(9).Text) * kr + qr - Val(Text3(9).Text)) / qr
+		For j = 0 To 5
+			dl(j) = momtr(j) * Val(Text3(11).Text) + (Val(Text3(j).Text) - momtr(j)) * kr
+		Next j
+		text3_15.Text = VB6.Format(dl(0), "0")
+		text3_16.Text = VB6.Format(dl(1), "0")
+		text3_17.Text = VB6.Format(dl(2), "0")
+		text3_18.Text = VB6.Format(dl(3), "0")
+		text3_13.Text = VB6.Format(dl(4), "0")
+		text3_14.Text = VB6.Format(dl(5), "0")
 	End Sub
 End Class
 End Namespace

@@ -37,6 +37,38 @@ Partial Class Fm4
     Public WithEvents Label2 As System.Windows.Forms.Label
     Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Private components As System.ComponentModel.IContainer
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Public WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Public WithEvents _Text3_12 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_11 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_10 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_9 As System.Windows.Forms.TextBox
+    Public WithEvents Command8 As System.Windows.Forms.Button
+    Public WithEvents Command3 As System.Windows.Forms.Button
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Frame7 As System.Windows.Forms.GroupBox
+    Public WithEvents Command2 As System.Windows.Forms.Button
+    Public WithEvents Command1 As System.Windows.Forms.Button
+    Public WithEvents _Text3_7 As System.Windows.Forms.TextBox
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents Frame5 As System.Windows.Forms.GroupBox
+    Public WithEvents _Text3_5 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_4 As System.Windows.Forms.TextBox
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Frame4 As System.Windows.Forms.GroupBox
+    Public WithEvents _Text3_3 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_2 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_1 As System.Windows.Forms.TextBox
+    Public WithEvents _Text3_0 As System.Windows.Forms.TextBox
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents _Label3_0 As System.Windows.Forms.Label
+    Public WithEvents Frame3 As System.Windows.Forms.GroupBox
+    Public WithEvents Frame2 As System.Windows.Forms.GroupBox
     Public WithEvents Label3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
     Public WithEvents Tb1 As Microsoft.VisualBasic.Compatibility.VB6.ToolStripArray
     Public WithEvents Text3 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray

@@ -70,6 +70,36 @@ Partial Friend Class formq
     Public WithEvents _MS6_10 As AxMSFlexGridLib.AxMSFlexGrid
     Public WithEvents _MS6_11 As AxMSFlexGridLib.AxMSFlexGrid
     Public WithEvents _MS6_12 As AxMSFlexGridLib.AxMSFlexGrid
+    Private components As System.ComponentModel.IContainer
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents Command5 As System.Windows.Forms.Button
+    Public WithEvents _Option7_6 As System.Windows.Forms.RadioButton
+    Public WithEvents _Option7_7 As System.Windows.Forms.RadioButton
+    Public WithEvents _Option7_8 As System.Windows.Forms.RadioButton
+    Public WithEvents _Option7_9 As System.Windows.Forms.RadioButton
+    Public WithEvents _Option7_10 As System.Windows.Forms.RadioButton
+    Public WithEvents _Option7_11 As System.Windows.Forms.RadioButton
+    Public WithEvents _Option7_12 As System.Windows.Forms.RadioButton
+    Public WithEvents Command8 As System.Windows.Forms.Button
+    Public WithEvents Command6 As System.Windows.Forms.Button
+    Public WithEvents _Label3_0 As System.Windows.Forms.Label
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Check4 As System.Windows.Forms.CheckBox
+    Public WithEvents _Text8_1 As System.Windows.Forms.TextBox
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents Frame8 As System.Windows.Forms.GroupBox
+    Public WithEvents Text5 As System.Windows.Forms.TextBox
+    Public WithEvents Command3 As System.Windows.Forms.Button
+    Public WithEvents Combo3 As System.Windows.Forms.ComboBox
+    Public WithEvents Text3 As System.Windows.Forms.TextBox
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Frame6 As System.Windows.Forms.GroupBox
+    Public WithEvents Command1 As System.Windows.Forms.Button
     Public WithEvents Label3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
     Public WithEvents MS1 As AxMSFlexGridArray.AxMSFlexGridArray
     Public WithEvents MS2 As AxMSFlexGridArray.AxMSFlexGridArray

@@ -80,6 +80,20 @@ Partial Friend Class formq
 		If Check1.CheckState = 1 And Check1.Enabled = True Then Command2_Click(Command2, New System.EventArgs())
 		If Check2.CheckState = 1 And Check2.Enabled = True Then Command2_Click(Command2, New System.EventArgs())
 	End Sub
+	' "Принять h0 с основной схемы": h0 = h - a from balka's section of the span chosen here (h and b
+	' per span in st12, in metres; the section now on balka when none is kept), a = Text1(20) in cm.
+	' Example: h 0.5 m and a 3 cm give h0 = 470 mm. b goes to the hidden Text6.
+	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim i As Short
+		Dim h, b As Double
+		h = Val(balka.Text1(0).Text)
+		b = Val(balka.Text1(1).Text)
+		For i = 6 To 12
+			If Option7(i).Checked And Val(st12(0, i)) > 0 Then h = Val(st12(0, i)) : b = Val(st12(1, i))
+		Next i
+		Text4.Text = VB6.Format(h * 1000 - Val(balka.Text1(20).Text) * 10, "0")
+		Text6.Text = VB6.Format(b * 1000, "0")
+	End Sub
 	Private Sub Text11_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim i As Short
 		' Only the first comma is replaced here. Writing Text raises this event again, which
