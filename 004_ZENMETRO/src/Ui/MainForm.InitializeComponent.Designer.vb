@@ -138,39 +138,38 @@ Partial Class MainForm
         Me.Frame1.Controls.Add(Me.Toolbar1)
         Me.Frame1.Location = New System.Drawing.Point(6, 4)
         Me.Frame1.Name = "Frame1"
-        Me.Frame1.Size = New System.Drawing.Size(300, 76)
+        Me.Frame1.Size = New System.Drawing.Size(866, 50)
         Me.Frame1.Text = "Форма сечения"
         Me.Toolbar1.Dock = System.Windows.Forms.DockStyle.None
         Me.Toolbar1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.Toolbar1.ImageList = Me.ImageList1
-        Me.Toolbar1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.Toolbar1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator1, Me._Toolbar1_Button1, Me._Toolbar1_Button2, Me._Toolbar1_Button3, Me._Toolbar1_Button4, Me._Toolbar1_Button5, Me._Toolbar1_Button6, Me._Toolbar1_Button7})
         Me.Toolbar1.Location = New System.Drawing.Point(6, 18)
         Me.Toolbar1.Name = "Toolbar1"
-        Me.Toolbar1.Size = New System.Drawing.Size(288, 52)
+        Me.Toolbar1.Size = New System.Drawing.Size(852, 26)
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         Me.ToolStripSeparator1.Visible = False
         Me._Toolbar1_Button1.Checked = True
         Me._Toolbar1_Button1.Name = "_Toolbar1_Button1"
-        Me._Toolbar1_Button1.Text = "Прямоуг."
+        Me._Toolbar1_Button1.Text = "Прямоугольное"
         Me._Toolbar1_Button1.ToolTipText = "Прямоугольное сечение"
         Me._Toolbar1_Button2.Name = "_Toolbar1_Button2"
-        Me._Toolbar1_Button2.Text = "Короб."
+        Me._Toolbar1_Button2.Text = "Коробчатое"
         Me._Toolbar1_Button2.ToolTipText = "Коробчатое сечение"
         Me._Toolbar1_Button3.Name = "_Toolbar1_Button3"
-        Me._Toolbar1_Button3.Text = "Двутавр"
+        Me._Toolbar1_Button3.Text = "Двутавровое"
         Me._Toolbar1_Button3.ToolTipText = "Двутавровое сечение"
         Me._Toolbar1_Button4.Name = "_Toolbar1_Button4"
-        Me._Toolbar1_Button4.Text = "Тавр"
+        Me._Toolbar1_Button4.Text = "Тавровое"
         Me._Toolbar1_Button4.ToolTipText = "Тавровое сечение (полка сверху)"
         Me._Toolbar1_Button5.Name = "_Toolbar1_Button5"
-        Me._Toolbar1_Button5.Text = "Тавр (снизу)"
+        Me._Toolbar1_Button5.Text = "Тавровое (полка снизу)"
         Me._Toolbar1_Button5.ToolTipText = "Тавровое сечение (полка снизу)"
         Me._Toolbar1_Button6.Name = "_Toolbar1_Button6"
-        Me._Toolbar1_Button6.Text = "Круг"
+        Me._Toolbar1_Button6.Text = "Круглое"
         Me._Toolbar1_Button6.ToolTipText = "Круглое сечение"
         Me._Toolbar1_Button7.Name = "_Toolbar1_Button7"
-        Me._Toolbar1_Button7.Text = "Кольцо"
+        Me._Toolbar1_Button7.Text = "Кольцевое"
         Me._Toolbar1_Button7.ToolTipText = "Кольцевое сечение"
         '
         'Frame2, with Frame3 (h, b): the dimensions; only those of the rectangle are enabled at first
@@ -192,7 +191,7 @@ Partial Class MainForm
         Me.Frame2.Controls.Add(Me._Text5_4)
         Me.Frame2.Controls.Add(Me._Label1_7)
         Me.Frame2.Controls.Add(Me._Text5_5)
-        Me.Frame2.Location = New System.Drawing.Point(6, 84)
+        Me.Frame2.Location = New System.Drawing.Point(6, 58)
         Me.Frame2.Name = "Frame2"
         Me.Frame2.Size = New System.Drawing.Size(300, 258)
         Me.Frame2.Text = "Размеры сечения, мм"
@@ -299,7 +298,7 @@ Partial Class MainForm
         Me.Frame4.Controls.Add(Me.Label7)
         Me.Frame4.Controls.Add(Me.Text2)
         Me.Frame4.Controls.Add(Me.Image3)
-        Me.Frame4.Location = New System.Drawing.Point(6, 346)
+        Me.Frame4.Location = New System.Drawing.Point(6, 320)
         Me.Frame4.Name = "Frame4"
         Me.Frame4.Size = New System.Drawing.Size(300, 96)
         Me.Frame4.Text = "Усилия"
@@ -347,14 +346,14 @@ Partial Class MainForm
         Me.Frame8.Controls.Add(Me.CheckBox1)
         Me.Frame8.Controls.Add(Me.Label20)
         Me.Frame8.Controls.Add(Me.Command1)
-        Me.Frame8.Location = New System.Drawing.Point(6, 446)
+        Me.Frame8.Location = New System.Drawing.Point(6, 420)
         Me.Frame8.Name = "Frame8"
-        Me.Frame8.Size = New System.Drawing.Size(300, 222)
+        Me.Frame8.Size = New System.Drawing.Size(300, 234)
         Me.Frame8.Text = "Параметры расчета"
         Me.Label5.Location = New System.Drawing.Point(8, 21)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(196, 16)
-        Me.Label5.Text = "Размер КЭ, мм (0 - автоматически)"
+        Me.Label5.Text = "Размер КЭ, мм (0 - авто)"
         Me.ResultBoxFour.Location = New System.Drawing.Point(210, 18)
         Me.ResultBoxFour.Name = "ResultBoxFour"
         Me.ResultBoxFour.Size = New System.Drawing.Size(80, 20)
@@ -369,41 +368,41 @@ Partial Class MainForm
         Me.Text4.Text = "0"
         Me.Check2.Location = New System.Drawing.Point(8, 66)
         Me.Check2.Name = "Check2"
-        Me.Check2.Size = New System.Drawing.Size(284, 20)
+        Me.Check2.Size = New System.Drawing.Size(284, 32)
         Me.Check2.Text = "Бетонное сечение (проверка по главным напряжениям)"
-        Me.Label26.Location = New System.Drawing.Point(8, 93)
+        Me.Label26.Location = New System.Drawing.Point(8, 105)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(50, 16)
         Me.Label26.Text = "Qx, т ="
         Me.ToolTip1.SetToolTip(Me.Label26, "Qx в плоскости действия Mx")
-        Me.TextBox1.Location = New System.Drawing.Point(60, 90)
+        Me.TextBox1.Location = New System.Drawing.Point(60, 102)
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(80, 20)
         Me.TextBox1.Text = "0"
-        Me.Label27.Location = New System.Drawing.Point(152, 93)
+        Me.Label27.Location = New System.Drawing.Point(152, 105)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(50, 16)
         Me.Label27.Text = "Qy, т ="
         Me.ToolTip1.SetToolTip(Me.Label27, "Qy в плоскости действия My")
-        Me.TextBox2.Location = New System.Drawing.Point(210, 90)
+        Me.TextBox2.Location = New System.Drawing.Point(210, 102)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(80, 20)
         Me.TextBox2.Text = "0"
-        Me.TextBox3.Location = New System.Drawing.Point(8, 116)
+        Me.TextBox3.Location = New System.Drawing.Point(8, 128)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.Size = New System.Drawing.Size(282, 20)
         Me.TextBox3.Visible = False
         Me.CheckBox1.Checked = True
-        Me.CheckBox1.Location = New System.Drawing.Point(8, 140)
+        Me.CheckBox1.Location = New System.Drawing.Point(8, 152)
         Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.Size = New System.Drawing.Size(284, 20)
         Me.CheckBox1.Text = "Рисовать эпюру деформаций"
-        Me.Label20.Location = New System.Drawing.Point(8, 168)
+        Me.Label20.Location = New System.Drawing.Point(8, 184)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(120, 16)
         Me.Label20.Text = "КЭ:"
-        Me.Command1.Location = New System.Drawing.Point(190, 186)
+        Me.Command1.Location = New System.Drawing.Point(190, 198)
         Me.Command1.Name = "Command1"
         Me.Command1.Size = New System.Drawing.Size(100, 26)
         Me.Command1.Text = "Расчет"
@@ -421,7 +420,7 @@ Partial Class MainForm
         Me.Frame6.Controls.Add(Me.Label23)
         Me.Frame6.Controls.Add(Me.Label24)
         Me.Frame6.Controls.Add(Me.Text10)
-        Me.Frame6.Location = New System.Drawing.Point(312, 4)
+        Me.Frame6.Location = New System.Drawing.Point(312, 58)
         Me.Frame6.Name = "Frame6"
         Me.Frame6.Size = New System.Drawing.Size(560, 252)
         Me.Frame6.Text = "Арматура"
@@ -438,13 +437,13 @@ Partial Class MainForm
         Me.FlexGridOne.Col = 2
         Me.FlexGridOne.Text = "Y, мм"
         Me.FlexGridOne.Col = 3
-        Me.FlexGridOne.Text = "Диаметр, мм"
+        Me.FlexGridOne.Text = "Ø, мм"
         Me.FlexGridOne.Col = 4
-        Me.FlexGridOne.Text = "Деформация"
+        Me.FlexGridOne.Text = "Деформ."
         Me.FlexGridOne.Col = 5
-        Me.FlexGridOne.Text = "Rs, кг/см2"
+        Me.FlexGridOne.Text = "Rs"
         Me.FlexGridOne.Col = 6
-        Me.FlexGridOne.Text = "Rsc, кг/см2"
+        Me.FlexGridOne.Text = "Rsc"
         Me.FlexGridOne.Col = 7
         Me.FlexGridOne.Text = "Es,ult"
         Me.FlexGridOne.Row = 1
@@ -489,7 +488,7 @@ Partial Class MainForm
         'Frame5: the strain picture
         '
         Me.Frame5.Controls.Add(Me.PictureOne)
-        Me.Frame5.Location = New System.Drawing.Point(312, 260)
+        Me.Frame5.Location = New System.Drawing.Point(312, 314)
         Me.Frame5.Name = "Frame5"
         Me.Frame5.Size = New System.Drawing.Size(350, 360)
         Me.Frame5.Text = "Эпюра деформаций"
@@ -501,7 +500,7 @@ Partial Class MainForm
         'Frame10: Grid2, the concrete strain table that the report pastes ("деформации в бетоне")
         '
         Me.Frame10.Controls.Add(Me.Grid2)
-        Me.Frame10.Location = New System.Drawing.Point(668, 260)
+        Me.Frame10.Location = New System.Drawing.Point(668, 314)
         Me.Frame10.Name = "Frame10"
         Me.Frame10.Size = New System.Drawing.Size(204, 360)
         Me.Frame10.Text = "Деформации в бетоне"
@@ -520,7 +519,7 @@ Partial Class MainForm
         Me.Grid2.Col = 3
         Me.Grid2.Text = "A, мм2"
         Me.Grid2.Col = 4
-        Me.Grid2.Text = "Деформация"
+        Me.Grid2.Text = "Деформ."
         '
         'Frame9: K(M), K(N) and the capacities
         '
@@ -691,28 +690,26 @@ Partial Class MainForm
         '
         'Label25, Button1-3
         '
-        Me.Label25.Location = New System.Drawing.Point(312, 630)
+        Me.Label25.Location = New System.Drawing.Point(880, 632)
         Me.Label25.Name = "Label25"
-        Me.Label25.Size = New System.Drawing.Size(100, 16)
+        Me.Label25.Size = New System.Drawing.Size(60, 16)
         Me.Label25.Text = "Label25"
-        Me.Button1.Location = New System.Drawing.Point(418, 626)
+        Me.Button1.Location = New System.Drawing.Point(944, 628)
         Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(100, 24)
+        Me.Button1.Size = New System.Drawing.Size(72, 24)
         Me.Button1.Text = "Button1"
-        Me.Button2.Location = New System.Drawing.Point(524, 626)
+        Me.Button2.Location = New System.Drawing.Point(1020, 628)
         Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(100, 24)
+        Me.Button2.Size = New System.Drawing.Size(72, 24)
         Me.Button2.Text = "Button2"
-        Me.Button3.Location = New System.Drawing.Point(630, 626)
+        Me.Button3.Location = New System.Drawing.Point(1096, 628)
         Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(100, 24)
+        Me.Button3.Size = New System.Drawing.Size(72, 24)
         Me.Button3.Text = "Button3"
         '
         'MainForm
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1176, 674)
+        Me.ClientSize = New System.Drawing.Size(1176, 680)
         Me.Controls.Add(Me.Frame1)
         Me.Controls.Add(Me.Frame2)
         Me.Controls.Add(Me.Frame4)
