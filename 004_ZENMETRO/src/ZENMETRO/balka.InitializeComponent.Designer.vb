@@ -1188,12 +1188,12 @@ Partial Class balka
         Me._Label3_4.Location = New System.Drawing.Point(126, 39)
         Me._Label3_4.Name = "_Label3_4"
         Me._Label3_4.Size = New System.Drawing.Size(62, 16)
-        Me._Label3_4.Text = "Q1 (кг):"
+        Me._Label3_4.Text = "Qmax (кг):"
         Me.Label3.SetIndex(Me._Label3_4, CType(4, Short))
         Me._Text1_26.Location = New System.Drawing.Point(188, 36)
         Me._Text1_26.Name = "_Text1_26"
         Me._Text1_26.Size = New System.Drawing.Size(44, 20)
-        Me._Text1_26.Text = "0"
+        Me._Text1_26.Text = "5000"
         Me.Text1.SetIndex(Me._Text1_26, CType(26, Short))
         Me._Label3_24.Location = New System.Drawing.Point(126, 61)
         Me._Label3_24.Name = "_Label3_24"
