@@ -53,7 +53,7 @@ Partial Friend Class balka
         Hig = Val(Text1(25).Text)
         a = 0
         B = 0
-        If Toolbar4_Button1.Checked = True Then '169 сечение
+        If _Toolbar4_Button1.Checked = True Then '169 сечение
             fi9ol = Val(Text1(0).Text) * 100
             ok = Val(Text1(1).Text) * 100
             ' The scale is the smaller of the two fits, leaving 15 px on each side. Example: a
@@ -100,7 +100,7 @@ Partial Friend Class balka
                 .FillRectangle(ob, CInt(P1.Width / 2 - ok * Dili / 2), CInt(P1.Height / 2 - fi9ol * Dili / 2), CInt(ok * Dili), CInt(fi9ol * Dili))
                 .DrawRectangle(pen1, CInt(P1.Width / 2 - ok * Dili / 2), CInt(P1.Height / 2 - fi9ol * Dili / 2), CInt(ok * Dili), CInt(fi9ol * Dili))
 
-                If Toolbar4_Button2.Checked = True Then
+                If _Toolbar4_Button2.Checked = True Then
                     .FillRectangle(ob, CInt(P1.Width / 2 - a * Dili / 2), CInt(P1.Height / 2 + (fi9ol / 2 - jh1) * Dili), CInt(a * Dili), CInt(jh1 * Dili))
                     .DrawRectangle(pen1, CInt(P1.Width / 2 - a * Dili / 2), CInt(P1.Height / 2 + (fi9ol / 2 - jh1) * Dili), CInt(a * Dili), CInt(jh1 * Dili))
                     .FillRectangle(ob, CInt(P1.Width / 2 - B * Dili / 2), CInt(P1.Height / 2 - fi9ol * Dili / 2), CInt(B * Dili), CInt((fi9ol - jh1 - jh0) * Dili))
@@ -113,7 +113,7 @@ Partial Friend Class balka
                     .DrawRectangle(pen1, CInt(P1.Width / 2 - ok * Dili / 2 + 35), CInt(P1.Height / 2 - fi9ol * Dili / 2 + 35), CInt(ok * Dili - 70), CInt(fi9ol * Dili - 70))
                     pen1.Color = Color.Black
                 End If
-                If Toolbar4_Button3.Checked() Then
+                If _Toolbar4_Button3.Checked() Then
                     .FillRectangle(ob, CInt(P1.Width / 2 - B * Dili / 2), CInt(P1.Height / 2 - (fi9ol / 2 - (fi9ol - jh0)) * Dili), CInt(B * Dili), CInt((fi9ol - jh0) * Dili))
                     .DrawRectangle(pen1, CInt(P1.Width / 2 - B * Dili / 2), CInt(P1.Height / 2 - (fi9ol / 2 - (fi9ol - jh0)) * Dili), CInt(B * Dili), CInt((fi9ol - jh0) * Dili))
                     pen1.Color = ColorTranslator.FromOle(&HC0FFFF)
@@ -121,7 +121,7 @@ Partial Friend Class balka
                     .DrawRectangle(pen1, CInt(P1.Width / 2 - ok * Dili / 2 + 35), CInt(P1.Height / 2 - fi9ol * Dili / 2 + 35), CInt(ok * Dili - 70), CInt(fi9ol * Dili - 70))
                     pen1.Color = Color.Black
                 End If
-                If Toolbar4_Button4.Checked() Then
+                If _Toolbar4_Button4.Checked() Then
                     .FillRectangle(ob, CInt(P1.Width / 2 - a * Dili / 2), CInt(P1.Height / 2 + (fi9ol / 2 - (fi9ol - jh0)) * Dili), CInt(a * Dili), CInt((fi9ol - jh0) * Dili))
                     .DrawRectangle(pen1, CInt(P1.Width / 2 - a * Dili / 2), CInt(P1.Height / 2 + (fi9ol / 2 - (fi9ol - jh0)) * Dili), CInt(a * Dili), CInt((fi9ol - jh0) * Dili))
                     pen1.Color = ColorTranslator.FromOle(&HC0FFFF)
@@ -276,7 +276,7 @@ met_nr:
             ok = qrkp
             ' Tee sections and unequal top and bottom covers get no legs here (ok = 0). Text7(40)
             ' is shown instead when legs were requested.
-            If Toolbar4_Button1.Checked = False Then ' 169
+            If _Toolbar4_Button1.Checked = False Then ' 169
                 ok = 0
                 If qrkp > 0 Then Text7(40).Visible = True
             End If
@@ -536,7 +536,7 @@ met_vr:
                 pen1.Color = Color.Black
             End If
 
-            If Toolbar4_Button1.Checked = False And ixm = 1 Then
+            If _Toolbar4_Button1.Checked = False And ixm = 1 Then
                 Text7(40).Visible = True
             End If
             ' This skips the krzv block, which is reached only through its label.

@@ -212,7 +212,9 @@ Partial Friend Class balka
 			fdwef.Checked = True
 		End If
 	End Sub
-	Private Sub balka_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	' Runs when balka is first shown and whenever it becomes the active window again, as VB6's
+	' Form_Activate did (without a window manager Mono raises no Activated, so Shown joins too).
+	Private Sub balka_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		IsInitializing = True
 		
 		If i_obrovik = 1 Then Exit Sub

@@ -598,14 +598,15 @@ nn17:
 		End If
 	End Sub
 	
-	Private Sub Timer11_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Timer11_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer11.Tick
 		Timer11.Enabled = False
-        ' Any error opening the file jumps to label 5, so Timer12(0) is enabled whether or not the
-        ' open succeeded.
+        ' Only an error opening or locking the file, that is another copy holding it, reaches label
+        ' 5, where Timer12(0) ends this copy.
         On Error GoTo 5
         ' Output mode creates the file or truncates an existing one. It is not closed here, so
-        ' file number 11 stays in use.
-        If Command() = "" Then FileOpen(11, shomedir & "zag", OpenMode.Output)
+        ' file number 11 stays in use and locked.
+        If Command() = "" Then FileOpen(11, shomedir & "zag", OpenMode.Output) : Lock(11)
+        Exit Sub
 5:
 		Timer12.Item(0).Enabled = True
 	End Sub

@@ -13,7 +13,7 @@ Partial Friend Class balka
 	''' One handler serves the whole timer array, so the index picks the action; each branch
 	''' disables its own timer first so it runs once per start.
 	''' </summary>
-	Private Sub Timer12_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Timer12_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer12.Tick
         Dim Index As Short = Timer12.GetIndex(eventSender)
 		If Index = 1 And Timer12(1).Enabled = True Then
 			Timer12(1).Enabled = False

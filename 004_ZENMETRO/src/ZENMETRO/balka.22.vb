@@ -17,6 +17,9 @@ Partial Friend Class balka
 		Dim rrr As Object
 		Dim lsd As String
 
+		' The registry keys and WMI read below exist only on Windows: a read that fails marks the
+		' check as failed (errlab1), as every later step does.
+		On Error GoTo errlab1
 		kproc = My.Computer.Registry.LocalMachine.OpenSubKey(ir, False).SubKeyCount
 
 		rrr = My.Computer.Registry.LocalMachine.OpenSubKey("HARDWARE\\DESCRIPTION\\SYSTEM\\CentralProcessor\\0", False)

@@ -17,6 +17,8 @@ Partial Friend Class balka
 
         Dim i As Integer
 
+        ' A registry key missing on this system marks the check as failed (Met), as later steps do.
+        On Error GoTo Met
         i = My.Computer.Registry.LocalMachine.OpenSubKey(keyPath, False).SubKeyCount
         Dim regIDs As Object = My.Computer.Registry.LocalMachine.OpenSubKey("HARDWARE\\DESCRIPTION\\SYSTEM\\CentralProcessor\\0", False)
 

@@ -63,7 +63,7 @@ Partial Class balka
         pen1.Width = 2
         p5.ForeColor = Color.Black
         pen1.Color = Color.Black
-        Graf5.DrawLine(pen1, 30, kl / 2, r - 30, kl / 2)
+        Graf5.DrawLine(pen1, 30, CSng(kl / 2), r - 30, CSng(kl / 2))
         ' qkr_rstn becomes the sum of enabled spans before span itrpro, the offset of this beam on
         ' the shared axis.
         For j = 6 To 12
@@ -98,7 +98,7 @@ Partial Class balka
 
                 x1 = 30 + qr / qsc
                 y1 = kl / 2 + 5
-                Graf5.DrawLine(pen1, 30 + qr / qsc, kl / 2 - 5, x1, y1)
+                Graf5.DrawLine(pen1, CSng(30 + qr / qsc), CSng(kl / 2 - 5), x1, y1)
             End If
         Next j
         ' qkr1 keeps the whole-axis scale; from here on qsc is the scale of this beam alone.
@@ -219,20 +219,20 @@ Partial Class balka
                             x1 = q
                             ' Positive shear is plotted below the axis because y grows downward.
                             y1 = kl / 2 + qrtq * qm
-                            Graf5.DrawEllipse(pen1, q - ktid / 2, kl / 2 + qrtq * qm - ktid / 2, ktid, ktid)
+                            Graf5.DrawEllipse(pen1, CSng(q - ktid / 2), CSng(kl / 2 + qrtq * qm - ktid / 2), ktid, ktid)
                             Dim myBrush As New SolidBrush(Color.FromArgb(255, 0, 0))
                             myBrush.Color = System.Drawing.ColorTranslator.FromOle(&H8000) 'цвет = зеленый
-                            Graf5.FillEllipse(myBrush, q - ktid / 2, kl / 2 + qrtq * qm - ktid / 2, ktid, ktid)
+                            Graf5.FillEllipse(myBrush, CSng(q - ktid / 2), CSng(kl / 2 + qrtq * qm - ktid / 2), ktid, ktid)
 
                             If isq = 30 Then
                                 x1 = q
                                 y1 = kl / 2 + qrtq * qm
-                                Graf5.DrawLine(pen1, q, kl / 2, x1, y1)
+                                Graf5.DrawLine(pen1, CSng(q), CSng(kl / 2), x1, y1)
                             End If
                             If isq = r - 30 Then
                                 x1 = q
                                 y1 = kl / 2 + qrtq * qm
-                                Graf5.DrawLine(pen1, q, kl / 2, x1, y1)
+                                Graf5.DrawLine(pen1, CSng(q), CSng(kl / 2), x1, y1)
                             End If
                             If isq <> 30 Then
                                 x1 = q
@@ -251,17 +251,17 @@ Partial Class balka
 
                             x1 = q
                             y1 = kl / 2 + qrtq * qm
-                            Graf5.DrawLine(pen1, q, kl / 2, x1, y1)
+                            Graf5.DrawLine(pen1, CSng(q), CSng(kl / 2), x1, y1)
                             If isq = 30 Then
 
                                 x1 = q
                                 y1 = kl / 2 + qrtq * qm
-                                Graf5.DrawLine(pen1, q, kl / 2, x1, y1)
+                                Graf5.DrawLine(pen1, CSng(q), CSng(kl / 2), x1, y1)
                             End If
                             If isq = r - 30 Then
                                 x1 = q
                                 y1 = kl / 2 + qrtq * qm
-                                Graf5.DrawLine(pen1, q, kl / 2, x1, y1)
+                                Graf5.DrawLine(pen1, CSng(q), CSng(kl / 2), x1, y1)
 
                             End If
                             If isq <> 30 Then

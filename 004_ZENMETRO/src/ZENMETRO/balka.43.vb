@@ -15,39 +15,39 @@ Partial Friend Class balka
 		Dim svvs As Short
 		
 		If iarm_sva = 1 And i_kvbur = 2 Then 
-			CType(obrovik.Toolbar1.Items.Item(6), ToolStripButton).Checked = True
-            obrovik.Text5(4).Text = VB6.Format(Module1.i_bur_d_obrovik, "0")
+			CType(Ui.MainForm.Toolbar1.Items.Item(6), ToolStripButton).Checked = True
+            Ui.MainForm.Text5(4).Text = VB6.Format(Module1.i_bur_d_obrovik, "0")
         Else
-            CType(obrovik.Toolbar1.Items.Item(1), ToolStripButton).Checked = True
+            CType(Ui.MainForm.Toolbar1.Items.Item(1), ToolStripButton).Checked = True
             ' Section sizes are in metres and the obrovik fields in mm. Cover Text1(20) is in cm,
             ' hence the *10 elsewhere.
-            obrovik.t1.Text = VB6.Format(Val(Text1(0).Text) * 1000, "0")
-            obrovik.t2.Text = VB6.Format(Val(Text1(1).Text) * 1000, "0")
+            Ui.MainForm.ResultBoxOne.Text = VB6.Format(Val(Text1(0).Text) * 1000, "0")
+            Ui.MainForm.ResultBoxTwo.Text = VB6.Format(Val(Text1(1).Text) * 1000, "0")
         End If
-        obrovik.t3.Text = VB6.Format(jndm_p / 1000, "0.0##")
+        Ui.MainForm.ResultBoxThree.Text = VB6.Format(jndm_p / 1000, "0.0##")
 
 
         If iarm_sva = 0 Then
             If is2 <= 2 Then
-                obrovik.Text1.Text = VB6.Format(jndm_mx0, "0.0##")
+                Ui.MainForm.Text1.Text = VB6.Format(jndm_mx0, "0.0##")
             End If
             If is2 > 2 Then
-                obrovik.Text1.Text = VB6.Format(jndm_mx1, "0.0##")
+                Ui.MainForm.Text1.Text = VB6.Format(jndm_mx1, "0.0##")
             End If
 
-            obrovik.Text2.Text = VB6.Format(jndm_my, "0.0##")
+            Ui.MainForm.Text2.Text = VB6.Format(jndm_my, "0.0##")
         Else
-            obrovik.Text1.Text = VB6.Format(nsvmx, "0.0##")
-            obrovik.Text2.Text = VB6.Format(nsvmy, "0.0##")
+            Ui.MainForm.Text1.Text = VB6.Format(nsvmx, "0.0##")
+            Ui.MainForm.Text2.Text = VB6.Format(nsvmy, "0.0##")
         End If
 
 
         If iarm_sva = 1 And i_kvbur = 2 Then 
-			obrovik.Text10.Text = "s1"
+			Ui.MainForm.Text10.Text = "s1"
 			' This is the same handshake with the marker "s1". In this mode no bar grid is filled
 			' before waiting.
 			Do 
-			Loop While obrovik.Text10.Text = "s1"
+			Loop While Ui.MainForm.Text10.Text = "s1"
 		Else
 			qrkn1 = qrkn
 			qls1 = irkn_obrovik
@@ -60,15 +60,15 @@ Partial Friend Class balka
 			If qrdn = 0 Then qrkn1 = 0
 			If jrdn_obrovik = 0 Then qls1 = 0
 			
-            obrovik.MS1.Rows = 1
-			obrovik.MS1.Rows = 2
-			obrovik.MS1.Row = 1
+            Ui.MainForm.FlexGridOne.Rows = 1
+			Ui.MainForm.FlexGridOne.Rows = 2
+			Ui.MainForm.FlexGridOne.Row = 1
 			If qrkn1 <> 0 And qls1 <> 0 Then
 				' Two rows per bar, one per face, minus four shared corners, plus two. For
 				' example, qrkn1=3 and qls1=4 give 12.
-				obrovik.MS1.Rows = 2 * qrkn1 + 2 * qls1 - 4 + 2
+				Ui.MainForm.FlexGridOne.Rows = 2 * qrkn1 + 2 * qls1 - 4 + 2
 			Else
-                obrovik.MS1.Rows = 2 * qrkn1 + 2 * qls1 + 2
+                Ui.MainForm.FlexGridOne.Rows = 2 * qrkn1 + 2 * qls1 + 2
             End If
 
             ' The span between the cover lines is split into qls1-1 gaps, in mm. For example, a
@@ -87,24 +87,24 @@ Partial Friend Class balka
 				If ikrn < i3 And (i = 1 Or i = qrkn1) Then GoTo bal91
 				For j = 1 To 2
 					
-					obrovik.MS1.Col = 0
-                    obrovik.MS1.Text = Str(obrovik.MS1.Row)
-                    obrovik.MS1.Col = 1
+					Ui.MainForm.FlexGridOne.Col = 0
+                    Ui.MainForm.FlexGridOne.Text = Str(Ui.MainForm.FlexGridOne.Row)
+                    Ui.MainForm.FlexGridOne.Col = 1
 					
-                    obrovik.MS1.Text = VB6.Format(svvs, "0")
+                    Ui.MainForm.FlexGridOne.Text = VB6.Format(svvs, "0")
 
-                    obrovik.MS1.Col = 2
-					If j = 1 Then obrovik.MS1.Text = VB6.Format(-Val(Text1(0).Text) * 1000 / 2 + Val(Text1(20).Text) * 10, "0")
-					If j = 2 Then obrovik.MS1.Text = VB6.Format(Val(Text1(0).Text) * 1000 / 2 - Val(Text1(20).Text) * 10, "0")
-					obrovik.MS1.Col = 3
-					obrovik.MS1.Text = VB6.Format(ikrn * 10, "0")
-					obrovik.MS1.Col = 5
-					obrovik.MS1.Text = VB6.Format(Val(Combo2.Text), "0")
-					obrovik.MS1.Col = 6
-					obrovik.MS1.Text = VB6.Format(Val(Combo3.Text), "0")
-					obrovik.MS1.Col = 7
-                    obrovik.MS1.Text = "0.025"
-                    obrovik.MS1.Row = obrovik.MS1.Row + 1
+                    Ui.MainForm.FlexGridOne.Col = 2
+					If j = 1 Then Ui.MainForm.FlexGridOne.Text = VB6.Format(-Val(Text1(0).Text) * 1000 / 2 + Val(Text1(20).Text) * 10, "0")
+					If j = 2 Then Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Text1(0).Text) * 1000 / 2 - Val(Text1(20).Text) * 10, "0")
+					Ui.MainForm.FlexGridOne.Col = 3
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(ikrn * 10, "0")
+					Ui.MainForm.FlexGridOne.Col = 5
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Combo2.Text), "0")
+					Ui.MainForm.FlexGridOne.Col = 6
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Combo3.Text), "0")
+					Ui.MainForm.FlexGridOne.Col = 7
+                    Ui.MainForm.FlexGridOne.Text = "0.025"
+                    Ui.MainForm.FlexGridOne.Row = Ui.MainForm.FlexGridOne.Row + 1
 
                 Next j
 
@@ -118,41 +118,41 @@ bal91:
 				
 				If i3 <= ikrn And (i = 1 Or i = qls1) Then GoTo bal92
 				For j = 1 To 2
-					obrovik.MS1.Col = 0
-                    obrovik.MS1.Text = Str(obrovik.MS1.Row)
-                    obrovik.MS1.Col = 1
-					If j = 1 Then obrovik.MS1.Text = VB6.Format(-Val(Text1(1).Text) * 1000 / 2 + Val(Text1(20).Text) * 10, "0")
-					If j = 2 Then obrovik.MS1.Text = VB6.Format(Val(Text1(1).Text) * 1000 / 2 - Val(Text1(20).Text) * 10, "0")
-					obrovik.MS1.Col = 2
-					obrovik.MS1.Text = VB6.Format(svvs, "0")
-					obrovik.MS1.Col = 3
-					obrovik.MS1.Text = VB6.Format(i3 * 10, "0")
-					obrovik.MS1.Col = 5
-					obrovik.MS1.Text = VB6.Format(Val(Combo2.Text), "0")
-					obrovik.MS1.Col = 6
-					obrovik.MS1.Text = VB6.Format(Val(Combo3.Text), "0")
-					obrovik.MS1.Col = 7
-                    obrovik.MS1.Text = "0.025"
-                    obrovik.MS1.Row = obrovik.MS1.Row + 1
+					Ui.MainForm.FlexGridOne.Col = 0
+                    Ui.MainForm.FlexGridOne.Text = Str(Ui.MainForm.FlexGridOne.Row)
+                    Ui.MainForm.FlexGridOne.Col = 1
+					If j = 1 Then Ui.MainForm.FlexGridOne.Text = VB6.Format(-Val(Text1(1).Text) * 1000 / 2 + Val(Text1(20).Text) * 10, "0")
+					If j = 2 Then Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Text1(1).Text) * 1000 / 2 - Val(Text1(20).Text) * 10, "0")
+					Ui.MainForm.FlexGridOne.Col = 2
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(svvs, "0")
+					Ui.MainForm.FlexGridOne.Col = 3
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(i3 * 10, "0")
+					Ui.MainForm.FlexGridOne.Col = 5
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Combo2.Text), "0")
+					Ui.MainForm.FlexGridOne.Col = 6
+					Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Combo3.Text), "0")
+					Ui.MainForm.FlexGridOne.Col = 7
+                    Ui.MainForm.FlexGridOne.Text = "0.025"
+                    Ui.MainForm.FlexGridOne.Row = Ui.MainForm.FlexGridOne.Row + 1
                 Next j
 bal92:
                 svvs = svvs + sgg
 			Next i
 		End If
 		If ib_otchet = 1 Then
-            obrovik.Chk3.Checked = True
+            Ui.MainForm.OptionCheckThree.Checked = True
         Else
-            obrovik.Chk3.CheckState = System.Windows.Forms.CheckState.Unchecked
+            Ui.MainForm.OptionCheckThree.CheckState = System.Windows.Forms.CheckState.Unchecked
         End If
-        obrovik.Text10.Text = "s"
+        Ui.MainForm.Text10.Text = "s"
 		' Busy-waits until the obrovik form replaces "s" with its result. The lines below only test
 		' that text for a "-".
 		Do 
-		Loop While obrovik.Text10.Text = "s"
+		Loop While Ui.MainForm.Text10.Text = "s"
 		
-        If InStr(1, obrovik.Text10.Text, "-") >= 1 Then ssvaya = "!"
+        If InStr(1, Ui.MainForm.Text10.Text, "-") >= 1 Then ssvaya = "!"
 
-        If InStr(1, obrovik.Text10.Text, "-") >= 1 And iarm_sva = 1 And i_kvbur = 2 Then  'если слева сжатая арматура
+        If InStr(1, Ui.MainForm.Text10.Text, "-") >= 1 And iarm_sva = 1 And i_kvbur = 2 Then  'если слева сжатая арматура
             qsvon = -1
         End If
 

@@ -363,8 +363,8 @@ Partial Friend Class balka
 		kifa.Close()
 		Form5.Close()
 		keyhttp.Close()
-		obrovik.Text7.Text = "end"
-		obrovik.Close()
+		Ui.MainForm.Text7.Text = "end"
+		Ui.MainForm.Close()
 		If VB.Command() = "" Then FileClose(11)
 		' End stops the process right after this, so no later handler runs.
 		If kpod <> 0 Then kpod = -3

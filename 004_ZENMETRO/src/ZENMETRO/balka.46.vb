@@ -567,12 +567,12 @@ rss:
 
 
     Private Sub _Command9_1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-        obrovik.WindowState = System.Windows.Forms.FormWindowState.Normal
+        Ui.MainForm.WindowState = System.Windows.Forms.FormWindowState.Normal
 
-        obrovik.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        obrovik.Visible = True
-        obrovik.Show()
-        obrovik.Focus()
+        Ui.MainForm.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Ui.MainForm.Visible = True
+        Ui.MainForm.Show()
+        Ui.MainForm.Focus()
     End Sub
 
     Private Sub _mnuspravka_2_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _mnuspravka_2.Click

@@ -363,7 +363,7 @@ Namespace ZENMETRO
                     If Math.Abs(qprip) > Val(Text1(26).Text) And qhh1 < qst Then Text1(26).Text = VB6.Format(Math.Abs(qprip), "0")
                 End If
             Next
-            Op6(0).CheckState = System.Windows.Forms.CheckState.Checked
+            Op6(0).Checked = True
             If MS1.Rows > 2 Then If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & "***Выполняем расчет на сосредоточенный силы, приближенные к опоре слева***" & vbCrLf
             If MS1.Rows > 2 Then Text5.Text = Text5.Text & vbCrLf & "***Выполняем расчет на сосредоточенный силы, приближенные к опоре слева***" & vbCrLf
             ' qswmax keeps the largest qsw1 over all shear cases, and sqsw, qswh0, sqsws and iqsw
@@ -464,8 +464,8 @@ Namespace ZENMETRO
             ' tolerance). It still runs if that value is 0 or equals the span, or if
             ' _Toolbar3_Button6, Option7(6) or Option7(12) is checked. Example: Text1(0) = 0.6 and
             ' Text1(20) = 4 give qhh1 = 56, compared as 0.56.
-            If qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4671
-            If qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4671
+            If qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4671
+            If qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4671
             If qprip < 0 Then
                 Text1(27).Text = Str(Val(Text1(0).Text) * 100 - Val(Text1(25).Text)) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -496,8 +496,8 @@ Namespace ZENMETRO
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 4672
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
-            If 2 * qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4672
-            If 2 * qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4672
+            If 2 * qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4672
+            If 2 * qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4672
             If qprip < 0 Then
                 Text1(27).Text = Str(2 * (Val(Text1(0).Text) * 100 - Val(Text1(25).Text))) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -527,8 +527,8 @@ Namespace ZENMETRO
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 467
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
-            If 3 * qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 467
-            If 3 * qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 467
+            If 3 * qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 467
+            If 3 * qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 467
             If qprip < 0 Then
                 Text1(27).Text = Str(3 * (Val(Text1(0).Text) * 100 - Val(Text1(25).Text))) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -558,8 +558,8 @@ Namespace ZENMETRO
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 467
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
-            If 2.4 * qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 467
-            If 2.4 * qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 467
+            If 2.4 * qhh1 / 100 > qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 467
+            If 2.4 * qhh1 / 100 > qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 467
             If qprip < 0 Then
                 Text1(27).Text = Str(2.4 * (Val(Text1(0).Text) * 100 - Val(Text1(25).Text))) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -589,11 +589,11 @@ Namespace ZENMETRO
             ' still runs and the report says q = 0. With no load of any kind, the check is
             ' skipped.
             If (Module1.qrmax1 <> 0 Or Module1.qrmax2 <> 0) And qrtqsv = 0 And qnt = 0 Then
-                Op6(1).CheckState = System.Windows.Forms.CheckState.Checked : qrtqsv = 0.00000001 : qnt = 0.00000001 : iqsw_ = 1
+                Op6(1).Checked = True : qrtqsv = 0.00000001 : qnt = 0.00000001 : iqsw_ = 1
                 Text1(27).Text = "0.00000001"
             Else
                 If qrtqsv = 0 And qnt = 0 And qpt = 0 Then GoTo 94
-                Op6(1).CheckState = System.Windows.Forms.CheckState.Checked : Text1(27).Text = VB6.Format(qrtqsv * 1000, "0")
+                Op6(1).Checked = True : Text1(27).Text = VB6.Format(qrtqsv * 1000, "0")
             End If
 2345:
             qsw1 = 0 : If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & vbCrLf & "РАСЧЕТ СЕЧЕНИЯ НА РАСПРЕДЕЛЕННУЮ НАГРУЗКУ" & vbCrLf
@@ -674,7 +674,7 @@ Namespace ZENMETRO
 94:
             '-------------------РАСЧЕТ НА ПРИБЛИЖЕННЫЕ СИЛЫ СПРАВА
             If _Toolbar3_Button6.Checked = True And _Toolbar3_Button2.Checked = True Or Option7(6).Checked Or Option7(12).Checked Then GoTo 41
-            Op6(0).CheckState = System.Windows.Forms.CheckState.Checked
+            Op6(0).Checked = True
             If MS1.Rows > 2 Then If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & vbCrLf & "***Выполняем расчет на сосредоточенный силы, приближенные к опоре справа***" & vbCrLf
             If MS1.Rows > 2 Then Text5.Text = Text5.Text & vbCrLf & vbCrLf & "***Выполняем расчет на сосредоточенный силы, приближенные к опоре справа***" & vbCrLf
             MS2.Col = 1
@@ -752,8 +752,8 @@ Namespace ZENMETRO
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 4681
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
-            If qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4681
-            If qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4681
+            If qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4681
+            If qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4681
             If qprip > 0 Then
                 Text1(27).Text = Str(Val(Text1(0).Text) * 100 - Val(Text1(25).Text)) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -782,8 +782,8 @@ Namespace ZENMETRO
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 4682
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
-            If 2 * qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4682
-            If 2 * qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 4682
+            If 2 * qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4682
+            If 2 * qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 4682
             If qprip > 0 Then
                 Text1(27).Text = Str(2 * (Val(Text1(0).Text) * 100 - Val(Text1(25).Text))) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -814,8 +814,8 @@ Namespace ZENMETRO
 
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
-            If 3 * qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 41
-            If 3 * qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 41
+            If 3 * qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 41
+            If 3 * qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 41
             If qprip > 0 Then
                 Text1(27).Text = Str(3 * (Val(Text1(0).Text) * 100 - Val(Text1(25).Text))) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -845,8 +845,8 @@ Namespace ZENMETRO
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 41
             If qprip > 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(25).Text)
             If qprip < 0 Then qhh1 = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
-            If 2.4 * qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 41
-            If 2.4 * qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).CheckState = 0 And Option7(12).CheckState = 0 Then GoTo 41
+            If 2.4 * qhh1 / 100 > qpril - qrmmax4 + 0.001 And qrmmax4 <> 0 And qrmmax4 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 41
+            If 2.4 * qhh1 / 100 > qpril - qrmmax2 + 0.001 And qrmmax2 <> 0 And qrmmax2 <> qpril And (_Toolbar3_Button6.Checked = False) And Option7(6).Checked = False And Option7(12).Checked = False Then GoTo 41
             If qprip > 0 Then
                 Text1(27).Text = Str(2.4 * (Val(Text1(0).Text) * 100 - Val(Text1(25).Text))) & "/" & VB6.Format(Math.Abs(qprip) * 1000, "0")
                 TextBox39.Text = Text1(20).Text : Text1(20).Text = Text1(25).Text : Text1(25).Text = TextBox39.Text
@@ -920,8 +920,8 @@ Namespace ZENMETRO
             krnss = 0
             If trsch = -1 Then mnvrprt.CheckState = System.Windows.Forms.CheckState.Checked Else mnvrprt.CheckState = System.Windows.Forms.CheckState.Unchecked
             If i105 = -1 Then mn_progib(0).CheckState = System.Windows.Forms.CheckState.Checked Else mn_progib(0).CheckState = System.Windows.Forms.CheckState.Unchecked
-            If dfr3 = -1 Then Op6(0).CheckState = System.Windows.Forms.CheckState.Checked Else Op6(0).CheckState = System.Windows.Forms.CheckState.Unchecked
-            If dfr4 = -1 Then Op6(1).CheckState = System.Windows.Forms.CheckState.Checked Else Op6(1).CheckState = System.Windows.Forms.CheckState.Unchecked
+            If dfr3 = -1 Then Op6(0).Checked = True Else Op6(0).Checked = False
+            If dfr4 = -1 Then Op6(1).Checked = True Else Op6(1).Checked = False
             Text1(17).Text = s11 : Text1(16).Text = s12
             Text1(26).Text = yy1
             Text1(27).Text = yy2

@@ -6,7 +6,7 @@ Namespace ZENMETRO
 Partial Friend Class balka
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub cmdrasch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmdrasch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdrasch.Click
 		Dim Index As Short = cmdrasch.GetIndex(eventSender)
 		
 		Dim qn, kolfix, ed, qshag, shagfix, ir, ie, ir1, k13, k14, n1, kch1 As Short
