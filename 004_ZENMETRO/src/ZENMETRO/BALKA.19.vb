@@ -92,7 +92,7 @@ Partial Friend Class balka
             eventArgs.Handled = True
         End If
     End Sub
-    Private Sub Text1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Text1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text1.TextChanged
 
         ' Does its work only while IsInitializing is True and returns at once otherwise, so none
         ' of the checks below run outside that state.
