@@ -1,36 +1,9 @@
-Imports System.Threading
 Imports Xunit
 Imports ZENMETRO
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' The program runs through its own start (My.MyApplication.Main) on a thread of its own; the tests
-' read and click balka through Invoke. The test host has a command line, so the program runs in its
-' non-interactive mode: no prompts and no lock file.
 Public Class BalkaTests
-    Private Shared Function Start() As balka
-        Dim t As New Thread(Sub() Global.My.MyApplication.Main(New String() {}))
-        t.SetApartmentState(ApartmentState.STA)
-        t.IsBackground = True
-        t.Start()
-        Dim f As balka = Nothing
-        ' Waits for balka and for Timer10's count-down, which ends by unlocking its frames.
-        For i As Integer = 1 To 600
-            Thread.Sleep(100)
-            If f Is Nothing Then f = Application.OpenForms.OfType(Of balka)().FirstOrDefault()
-            If f IsNot Nothing AndAlso Read(f, Function() f.Text28.Text <> "") Then Return f
-        Next
-        Throw New TimeoutException("balka did not start")
-    End Function
-
-    Private Shared Function Read(Of T)(f As Form, a As Func(Of T)) As T
-        Return CType(f.Invoke(a), T)
-    End Function
-
-    Private Shared Sub Close(f As Form)
-        f.Invoke(Sub() f.Close())
-    End Sub
-
     <Fact>
     Public Sub StartShowsBalkaInDemoMode()
         Dim f As balka = Start()
@@ -52,10 +25,7 @@ Public Class BalkaTests
         Dim f As balka = Start()
         Try
             f.Invoke(Sub()
-                         ' The state that a passed licence check leaves (Timer2, Timer4, Timer8, xxx).
-                         f.kl.Visible = False
-                         dsys4 = 4 : dsys44 = 4 : dsys5 = 5 : dsys55 = 5 : dsys6 = 1 : dsys66 = 1 : dsys7 = 4 : dsys77 = 4
-                         syscheck = "ss" : sys1 = "1" : sys11 = "1" : dsyss = 1 : dsysss = 1 : sys99 = "1" : sys999 = "1"
+                         SetLicensedState(f)
                          f.Command7.PerformClick()     ' forces mode
                          f.Command1.PerformClick()     ' given M and Q
                          f.Text1(0).Text = "0.3" : f.Text1(1).Text = "0.2" : f.Text1(20).Text = "4"
