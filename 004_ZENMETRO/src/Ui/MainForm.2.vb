@@ -238,9 +238,9 @@ Partial Class MainForm
         rb = Val(balka.Text1(5).Text) * 10
         s12 = Val(balka.Combo2.Text) * 10
         sm = Val(ResultBoxThree.Text)                 'силы
-        ' s11 is the strain at which the elastic bar stress s3 * _counter * 10 reaches the
+        ' s11 is the strain at which the elastic bar stress s3 * les * 10 reaches the
         ' strength. It is recomputed per bar further down from that bar's own strength.
-        s11 = s12 / (_counter * 10)
+        s11 = s12 / (les * 10)
         rbt = Val(balka.Text1(6).Text) * 10
 
         ' Strain limits: s13 is the extreme compressive strain (0.0035), and ebel and s14 are the
@@ -744,12 +744,12 @@ Partial Class MainForm
                     dd4 = xr - Math.Cos(kk1) * (i11 - (i11 / 2 + mss(1, dd))) - Math.Sin(kk1) * (i3 - (i3 / 2 - mss(2, dd)))
                     If kxr = 4 Then dd4 = xr - dd4
                 End If
-                s11 = mss(6, dd) / (_counter * 10)
+                s11 = mss(6, dd) / (les * 10)
                 ' Bars at the first-pass strain are elastic up to s11 and at the column 6 strength
                 ' beyond.
                 s3 = 0.0035 - 0.0035 * dd4 / xr
                 If s3 >= 0 And s3 < s11 Then
-                    s5 = s3 * _counter * 10
+                    s5 = s3 * les * 10
                 Else
                     s5 = mss(6, dd)
                 End If
@@ -1047,12 +1047,12 @@ Partial Class MainForm
                             dd4 = xr - Math.Cos(kk1) * (i11 - (i11 / 2 + mss(1, dd))) - Math.Sin(kk1) * (i3 - (i3 / 2 - mss(2, dd)))
                             If kxr = 4 Then dd4 = xr - dd4
                         End If
-                        ' Each bar's own strength divided by _counter * 10 gives its elastic limit
+                        ' Each bar's own strength divided by les * 10 gives its elastic limit
                         ' strain.
-                        s11 = mss(6, dd) / (_counter * 10)
+                        s11 = mss(6, dd) / (les * 10)
                         s15 = esv1 * (esv + (xr - dd4) / xr * (1 - esv))
                         If s15 >= 0 And s15 < s11 Then
-                            s5 = s15 * _counter * 10
+                            s5 = s15 * les * 10
                         Else
                             s5 = mss(6, dd)
                         End If
@@ -1542,12 +1542,12 @@ Partial Class MainForm
                         ' column 5. Beyond the elastic limit a bar takes that strength with the
                         ' sign of its strain.
                         If dd4 < xn Then
-                            s11 = mss(6, dd) / (_counter * 10)
+                            s11 = mss(6, dd) / (les * 10)
                         Else
-                            s11 = mss(5, dd) / (_counter * 10)
+                            s11 = mss(5, dd) / (les * 10)
                         End If
                         If Math.Abs(s15) >= 0 And Math.Abs(s15) < s11 Then
-                            s5 = s15 * _counter * 10
+                            s5 = s15 * les * 10
                         Else
                             If s15 >= 0 Then
                                 s5 = mss(6, dd) * Math.Sign(s15)
@@ -2250,6 +2250,53 @@ l96:
     Private Sub bufer()
         My.Computer.Clipboard.Clear()
         MsgBox("Ошибка доступа к буферу обмена.", MsgBoxStyle.Critical, "Ошибка")
+    End Sub
+
+    ' "Расчет": the check of the section as the form holds it.
+    Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
+        CalculateNormalSection()
+    End Sub
+
+    ' balka's handshake (obrovik_sv): balka writes "s1" or "s" here and waits until the text changes.
+    ' The section is checked and K(N) and K(M) are written back; a failed check leaves -1 in nkfn or
+    ' nkfm, so the text then holds the "-" that balka looks for.
+    Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text10.TextChanged
+        If Text10.Text <> "s" And Text10.Text <> "s1" Then Exit Sub
+        nkfn = 0
+        nkfm = 0
+        CalculateNormalSection()
+        Text10.Text = Format(nkfn, "0.0##") & " " & Format(nkfm, "0.0##")
+    End Sub
+
+    ' The shape buttons work as one group: a click presses its button.
+    Private Sub Toolbar1_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Toolbar1_Button1.Click, _Toolbar1_Button2.Click, _Toolbar1_Button3.Click, _Toolbar1_Button4.Click, _Toolbar1_Button5.Click, _Toolbar1_Button6.Click, _Toolbar1_Button7.Click
+        eventSender.Checked = True
+    End Sub
+
+    ' A pressed shape button (clicked, or set by balka) releases the others and enables the
+    ' dimensions that CalculateNormalSection checks and reports for that shape (formb = its index).
+    Private Sub Toolbar1_Button_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Toolbar1_Button1.CheckedChanged, _Toolbar1_Button2.CheckedChanged, _Toolbar1_Button3.CheckedChanged, _Toolbar1_Button4.CheckedChanged, _Toolbar1_Button5.CheckedChanged, _Toolbar1_Button6.CheckedChanged, _Toolbar1_Button7.CheckedChanged
+        Dim formb As Integer
+        If Not eventSender.Checked Then Exit Sub
+        formb = Toolbar1.Items.IndexOf(eventSender)
+        For Each b As ToolStripItem In Toolbar1.Items
+            If TypeOf b Is ToolStripButton And b IsNot eventSender Then CType(b, ToolStripButton).Checked = False
+        Next b
+        ResultBoxOne.Enabled = formb <= 5
+        ResultBoxTwo.Enabled = formb <= 3
+        ResultBoxSix.Enabled = formb = 2 Or formb = 3
+        _Text5_0.Enabled = formb >= 2 And formb <= 5
+        _Text5_1.Enabled = formb >= 2 And formb <= 5
+        _Text5_2.Enabled = formb >= 2 And formb <= 5
+        _Text5_3.Enabled = formb >= 3 And formb <= 5
+        _Text5_4.Enabled = formb >= 6
+        _Text5_5.Enabled = formb = 7
+    End Sub
+
+    ' The window only hides, keeping the section, until balka writes "end" into Text7 at its own close.
+    Private Sub MainForm_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Visible = False
+        If Text7.Text <> "end" Then eventArgs.Cancel = True
     End Sub
 End Class
 End Namespace

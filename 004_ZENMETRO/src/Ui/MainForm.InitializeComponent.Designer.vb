@@ -6,6 +6,7 @@ Partial Class MainForm
         MyBase.New()
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        _borderPen = New Pen(Color.Black)
     End Sub
     ' The designer's layout of this form was lost with its resources: the controls are laid out
     ' plainly, each in the frame its declaration group names, with the captions the code reads or

@@ -1,0 +1,108 @@
+Imports Xunit
+Imports ZENMETRO
+
+' Ui.MainForm (obrovik), opened with balka's "НДМ" button. balka's materials are used: Rb 148,
+' Rs = Rsc 3550 kg/cm2, Es 2000000 kg/cm2 (less_).
+Public Class ObrovikTests
+    Private Shared Function Open(f As balka) As Ui.MainForm
+        Return Read(f, Function()
+                           SetLicensedState(f)
+                           f._Command9_1.PerformClick()
+                           Return Global.My.MyProject.Forms.MainForm
+                       End Function)
+    End Function
+
+    ' Fills the form as balka's obrovik_sv does (shape button, sizes in mm, N in t, Mx and My in t*m,
+    ' one grid row per bar: x, y from the centre, diameter, Rs, Rsc, Es,ult), then writes "s" into
+    ' Text10 and returns what the form writes back.
+    Private Shared Function Handshake(f As balka, m As Ui.MainForm, shape As Integer, sizes As String(), n As String, mx As String, my As String, bars As Integer(,)) As String
+        Return Read(f, Function()
+                           CType(m.Toolbar1.Items(shape), ToolStripButton).Checked = True
+                           If shape = 1 Then
+                               m.ResultBoxOne.Text = sizes(0) : m.ResultBoxTwo.Text = sizes(1)
+                           Else
+                               m.Text5(4).Text = sizes(0) : m.Text5(5).Text = sizes(1)
+                           End If
+                           m.ResultBoxThree.Text = n : m.Text1.Text = mx : m.Text2.Text = my
+                           m.FlexGridOne.Rows = 1
+                           m.FlexGridOne.Rows = bars.GetLength(0) + 2
+                           For i As Integer = 1 To bars.GetLength(0)
+                               m.FlexGridOne.Row = i
+                               For c As Integer = 1 To 3
+                                   m.FlexGridOne.Col = c : m.FlexGridOne.Text = CStr(bars(i - 1, c - 1))
+                               Next
+                               m.FlexGridOne.Col = 5 : m.FlexGridOne.Text = CStr(Val(f.Combo2.Text))
+                               m.FlexGridOne.Col = 6 : m.FlexGridOne.Text = CStr(Val(f.Combo3.Text))
+                               m.FlexGridOne.Col = 7 : m.FlexGridOne.Text = "0.025"
+                           Next
+                           m.Text10.Text = "s"
+                           Return m.Text10.Text
+                       End Function)
+    End Function
+
+    <Fact>
+    Public Sub HandshakeGivesKnAndKmOfRectangleAndRing()
+        Dim f As balka = Start()
+        Try
+            Dim m As Ui.MainForm = Open(f)
+            ' Rectangle 300 x 600 with 4 bars of 20 mm, N 50 t, Mx 8 t*m, with the report (balka's
+            ' ib_otchet). Nmax without M = (180000 - 1257) mm2 * 1480 t/m2 + 1257 mm2 * 35500 t/m2
+            ' = 309.15 t, so K(N) = 50 / 309.15 = 0.162; the capacity about the 300 mm side is
+            ' 10.93 t*m, so K(M) = 8 / 10.93 = 0.732.
+            ' The test host runs a shadow copy of App.exe; the pictures that the report pastes are
+            ' in the test's own folder.
+            sdir_ = AppDomain.CurrentDomain.BaseDirectory & IO.Path.DirectorySeparatorChar
+            f.Invoke(Sub() m.OptionCheckThree.Checked = True)
+            Assert.Equal("0.162 0.732", Handshake(f, m, 1, {"600", "300"}, "50", "8", "0", New Integer(,) {{-110, -260, 20}, {110, -260, 20}, {-110, 260, 20}, {110, 260, 20}}))
+            Assert.Equal("МАХ допустимый момент Мх = 10.9271", Read(f, Function() m.Label14.Text))
+            Assert.Contains("Коэффициент использования K(М) = 0.732", Read(f, Function() Global.My.MyProject.Forms.Form3.R1.Text))
+            ' Ring D 600, d 300 with 4 bars, N 100 t, Mx 10 and My 5 t*m: Nmax without M =
+            ' 356.6 t gives K(N) 0.28; the axis angle atan(My / Mx) gives the capacities 22.32 and
+            ' 10.90 t*m, so K(M) = (10 + 5) / (22.32 + 10.90) = 0.452.
+            f.Invoke(Sub() m.OptionCheckThree.Checked = False)
+            Assert.Equal("0.28 0.452", Handshake(f, m, 7, {"600", "300"}, "100", "10", "5", New Integer(,) {{-159, -159, 20}, {159, -159, 20}, {-159, 159, 20}, {159, 159, 20}}))
+            Assert.False(Read(f, Function() m.ResultBoxOne.Enabled))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CalculateButtonChecksTheClickedShape()
+        Dim f As balka = Start()
+        Try
+            Dim m As Ui.MainForm = Open(f)
+            ' The user presses "Кольцевое" and "Расчет" for a ring D 400, d 200 with no bars:
+            ' Nmax without M = 94245 mm2 * 1480 t/m2 = 139.48 t, so K(N) = 20 / 139.48 = 0.143.
+            Dim kn As String = Read(f, Function()
+                                           m._Toolbar1_Button7.PerformClick()
+                                           m.Text5(4).Text = "400" : m.Text5(5).Text = "200"
+                                           m.ResultBoxThree.Text = "20" : m.Text1.Text = "3"
+                                           m.Command1.PerformClick()
+                                           Return m.Text8.Text
+                                       End Function)
+            Assert.Equal("Коэффициент использования N: 0.143", kn)
+            Assert.False(Read(f, Function() m._Toolbar1_Button1.Checked))
+            Assert.StartsWith("Коэффициент использования M: ", Read(f, Function() m.Text6.Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HandshakeWritesMinusWhenTheCheckFails()
+        Dim f As balka = Start()
+        Try
+            Dim m As Ui.MainForm = Open(f)
+            ' In balka's batch run (i_obrovik = 1) an N beyond Nmax without M (88.8 t for 300 x 200
+            ' with no bars) ends the check silently with nkfn = -1.
+            i_obrovik = 1
+            Dim r As String = Handshake(f, m, 1, {"300", "200"}, "100", "2", "0", New Integer(,) {})
+            Assert.Contains("-", r)
+            Assert.Equal(-1.0, nkfn)
+        Finally
+            i_obrovik = 0
+            Close(f)
+        End Try
+    End Sub
+End Class
