@@ -14,13 +14,13 @@ Partial Friend Class formq
 	Public WithEvents Text11 As System.Windows.Forms.TextBox
 	Public WithEvents Text10 As System.Windows.Forms.TextBox
 	Public WithEvents Frame2 As System.Windows.Forms.GroupBox
-	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
 		MsgBox("Значение нагрузки необходимо задавать с учетом собственного веса конструкции.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, "Справка")
 	End Sub
-	Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command8.Click
 		MsgBox("В расчете учитываются силы с привязкой Х<C=2*h0.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, "Справка")
 	End Sub
-	Private Sub formq_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub formq_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 		Dim i As Short
 		If balka.Combo6.SelectedIndex <> 0 Then
 			Check1.Enabled = True
@@ -38,7 +38,7 @@ Partial Friend Class formq
 		If balka.Combo6.SelectedIndex <> 0 Then Check2.Enabled = False
 		If balka.Combo6.SelectedIndex <> 0 Then Frame2.Visible = True
 	End Sub
-	Private Sub formq_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs)
+	Private Sub formq_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 	End Sub
 	Private Sub Option7_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option7.CheckedChanged
 		' The array raises this event for the button being cleared as well as the one being set.
@@ -80,66 +80,107 @@ Partial Friend Class formq
 		If Check1.CheckState = 1 And Check1.Enabled = True Then Command2_Click(Command2, New System.EventArgs())
 		If Check2.CheckState = 1 And Check2.Enabled = True Then Command2_Click(Command2, New System.EventArgs())
 	End Sub
-	' "Принять h0 с основной схемы": h0 = h - a from balka's section of the span chosen here (h and b
-	' per span in st12, in metres; the section now on balka when none is kept), a = Text1(20) in cm.
-	' Example: h 0.5 m and a 3 cm give h0 = 470 mm. b goes to the hidden Text6.
-	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	' "Принять h0 с основной схемы": h0 = h - a from balka's section of the span chosen here (h per
+	' span in st12, in metres; the section now on balka when none is kept), a = Text1(20) in cm.
+	' Example: h 0.5 m and a 3 cm give h0 = 470 mm.
+	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
 		Dim i As Short
-		Dim h, b As Double
+		Dim h As Double
 		h = Val(balka.Text1(0).Text)
-		b = Val(balka.Text1(1).Text)
 		For i = 6 To 12
-			If Option7(i).Checked And Val(st12(0, i)) > 0 Then h = Val(st12(0, i)) : b = Val(st12(1, i))
+			If Option7(i).Checked And Val(st12(0, i)) > 0 Then h = Val(st12(0, i))
 		Next i
 		Text4.Text = VB6.Format(h * 1000 - Val(balka.Text1(20).Text) * 10, "0")
-		Text6.Text = VB6.Format(b * 1000, "0")
 	End Sub
-	Private Sub Text11_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	' Ticked: X1 = L / 3 (mm), kept in the hidden Text15; unticked: Text15 shows for the user's X1.
+	Private Sub Check3_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check3.CheckStateChanged
+		If Check3.CheckState = System.Windows.Forms.CheckState.Checked Then Text15.Text = VB6.Format(Val(Text9.Text) / 3, "0")
+		Label16.Visible = Check3.CheckState = System.Windows.Forms.CheckState.Unchecked
+		Text15.Visible = Check3.CheckState = System.Windows.Forms.CheckState.Unchecked
+	End Sub
+	' Ticked: C = 2h0 (mm), kept in the hidden Text16; unticked: Text16 shows for the user's C.
+	Private Sub Check5_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check5.CheckStateChanged
+		If Check5.CheckState = System.Windows.Forms.CheckState.Checked Then Text16.Text = VB6.Format(2 * Val(Text4.Text), "0")
+		Label17.Visible = Check5.CheckState = System.Windows.Forms.CheckState.Unchecked
+		Text16.Visible = Check5.CheckState = System.Windows.Forms.CheckState.Unchecked
+	End Sub
+	' "Принять As по результатам основного расчета": the bottom bars that balka's calculation took for
+	' the span chosen here, as it keeps them in st14 (count in row 30, diameter in cm in row 33).
+	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
+		Dim i As Short
+		For i = 6 To 12
+			If Option7(i).Checked Then
+				Text1.Text = VB6.Format(Val(st14(30, i)), "0")
+				Combo1.Text = VB6.Format(Val(st14(33, i)) * 10, "0")
+			End If
+		Next i
+	End Sub
+	' "Принять Asw ...": the stirrups of that span: the diameter's index in row 10 of st14 (the order
+	' of Combo3, -1 when none was taken), the count in row 31, the step (mm) on that index's line of
+	' balka's step list in row 19.
+	Private Sub Command3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command3.Click
+		Dim i, k As Short
+		For i = 6 To 12
+			k = Val(st14(10, i))
+			If Option7(i).Checked And st14(10, i) <> "" And k >= 0 And k <= UBound(Split(st14(19, i), vbCrLf)) Then
+				Combo3.SelectedIndex = k
+				Text5.Text = VB6.Format(Val(st14(31, i)), "0")
+				Text3.Text = Split(st14(19, i), vbCrLf)(k)
+			End If
+		Next i
+	End Sub
+	Private Sub Text11_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text11.TextChanged
 		Dim i As Short
 		' Only the first comma is replaced here. Writing Text raises this event again, which
-		' handles the next comma, so "1,5,2" becomes "1.5.2".
+		' handles the next comma, so "1,5,2" becomes "1.5.2". Writing Text puts the caret at the
+		' start; it goes back after the point, so typing "1,5" gives "1.5".
 		ss = Text11.Text
 		i = InStr(1, ss, ",")
 		If i > 0 Then
 			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
 			Text11.Text = ss
+			Text11.SelectionStart = i
 		End If
 	End Sub
-	Private Sub Text12_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text12_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text12.TextChanged
 		Dim i As Short
 		ss = Text12.Text
 		i = InStr(1, ss, ",")
 		If i > 0 Then
 			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
 			Text12.Text = ss
+			Text12.SelectionStart = i
 		End If
 	End Sub
 	
-	Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text10.TextChanged
 		Dim i As Short
 		ss = Text10.Text
 		i = InStr(1, ss, ",")
 		If i > 0 Then
 			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
 			Text10.Text = ss
+			Text10.SelectionStart = i
 		End If
 	End Sub
-	Private Sub Text13_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text13_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text13.TextChanged
 		Dim i As Short
 		ss = Text13.Text
 		i = InStr(1, ss, ",")
 		If i > 0 Then
 			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
 			Text13.Text = ss
+			Text13.SelectionStart = i
 		End If
 	End Sub
-	Private Sub Text2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text2.TextChanged
 		Dim i As Short
 		ss = Text2.Text
 		i = InStr(1, ss, ",")
 		If i > 0 Then
 			ss = VB.Left(ss, i - 1) & "." & VB.Right(ss, Len(ss) - i)
 			Text2.Text = ss
+			Text2.SelectionStart = i
 		End If
 	End Sub
 	Private Sub redss()
@@ -275,7 +316,7 @@ Partial Friend Class formq
 		Form3.Show()
 		On Error GoTo 0
 	End Sub
-	Private Sub formq_FormClosing(sender As Object, e As FormClosingEventArgs)
+	Private Sub formq_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 		balka.Enabled = True
 		Visible = False
 		' The form is already hidden and balka re-enabled before this, even when closing is
