@@ -6,7 +6,7 @@ Namespace ZENMETRO
 Partial Friend Class Fm4
 	Inherits System.Windows.Forms.Form
 	
-	Dim pen1 As Pen
+	Dim pen1 As New Pen(Color.Black)
 
     Private Sub ris()
         Dim MyBitmap As New Bitmap(P1.ClientRectangle.Width, P1.ClientRectangle.Height)

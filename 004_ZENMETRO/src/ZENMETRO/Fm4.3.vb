@@ -48,7 +48,7 @@ Partial Friend Class Fm4
             Image1.Visible = True
         End If
     End Sub
-    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
         ' Blinks the warning by swapping the label colour between &HC0 and the frame background.
         ' Exit Sub stops the next line from switching it straight back in the same tick. Any other
         ' colour, such as &H800000, is left unchanged.

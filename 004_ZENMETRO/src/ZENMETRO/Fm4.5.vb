@@ -8,7 +8,7 @@ Partial Friend Class Fm4
 	''' <summary>
 	''' A fore colour matching neither value is left unchanged, so blinking never starts.
 	''' </summary>
-	Private Sub Timer2_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Timer2_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer2.Tick
 		' OLE 192 is RGB(192,0,0); integer comparison matches equal RGB even where Color objects
 		' differ.
 		If System.Drawing.ColorTranslator.ToOle(Label9.ForeColor) = 192 Then

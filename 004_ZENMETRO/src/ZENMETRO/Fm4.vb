@@ -31,7 +31,7 @@ Partial Friend Class Fm4
     Friend WithEvents text3_15 As System.Windows.Forms.TextBox
     Friend WithEvents text3_14 As System.Windows.Forms.TextBox
 
-    Private Sub Ch1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Ch1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ch1.CheckStateChanged
         ' Once Fm4_Load has set the flag, every change redraws. Before that, changes are ignored.
         If Not IsInitializing Then
             Exit Sub
@@ -39,7 +39,7 @@ Partial Friend Class Fm4
         ris()
     End Sub
 
-    Private Sub Ch2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Ch2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ch2.CheckStateChanged
         If Not IsInitializing Then
             Exit Sub
         End If
@@ -49,7 +49,7 @@ Partial Friend Class Fm4
         ras()
     End Sub
 
-    Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
         Dim kk1w As Short
         Dim p As Double = 0
         ' A visible balka.kl blocks all three slab modes with the same message.
@@ -76,7 +76,7 @@ Partial Friend Class Fm4
         Close()
     End Sub
 
-    Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
         Dim kk1w As Short
         Dim p As Double = 0
         If balka.kl.Visible = True Then MsgBox("Расчет армирования плиты в деморежиме недоступен !", MsgBoxStyle.Information, "Расчет плиты") : Exit Sub
@@ -95,7 +95,7 @@ Partial Friend Class Fm4
         Close()
     End Sub
 
-    Private Sub Command3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Command3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command3.Click
         Dim kk1w As Short
         If balka.kl.Visible = True Then MsgBox("Расчет армирования плиты в деморежиме недоступен !", MsgBoxStyle.Information, "Расчет плиты") : Exit Sub
         If Val(Text3(12).Text) <= 0 Or Val(Text3(11).Text) <= 0 Then
@@ -114,12 +114,15 @@ Partial Friend Class Fm4
         Close()
     End Sub
 
-    Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command8.Click
         My.Computer.Clipboard.Clear()
         My.Computer.Clipboard.SetImage(Me.P1.Image)
     End Sub
 
-    Private Sub Fm4_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Fm4_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.VisibleChanged
+        ' Without a window manager (Xvfb) no Activated comes: each Show runs this through
+        ' VisibleChanged, and hiding does not.
+        If Not Me.Visible Then Exit Sub
         ' This marks the dialog as activated, so a later Fm4_Load no longer hides it.
         i_start_fm4 = 1
         ' "vvv" asks for a hidden run: the dialog computes while invisible, then closes in mode 3.
@@ -138,7 +141,7 @@ Partial Friend Class Fm4
         End If
     End Sub
 
-    Private Sub Fm4_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Fm4_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim i As Short
         Dim w As String
         IsInitializing = True
@@ -214,7 +217,7 @@ Partial Friend Class Fm4
         Label12.Text = VB6.Format(Val(balka.Text1(0).Text) * 1000, "0")
     End Sub
 
-    Private Sub Fm4_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Fm4_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim i As Short
         Dim w As String
         For i = 0 To 35
@@ -298,7 +301,7 @@ Partial Friend Class Fm4
         If balka.TextBox38.Text <> "" Then e.Cancel = True
     End Sub
 
-    Private Sub Label12_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Label12_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label12.Click
         MsgBox("Толщину плиты можно задать на основной форме (параметр h).", MsgBoxStyle.Information, "Толщина плиты")
     End Sub
 
@@ -308,8 +311,44 @@ Partial Friend Class Fm4
         ' cleared state before pro and ras recalculate, and ris is not called here.
         CType(Tbr1.Items(4), System.Windows.Forms.ToolStripButton).Checked = False
         CType(Tbr1.Items(5), System.Windows.Forms.ToolStripButton).Checked = False
+        ' The Tbr buttons do not check themselves on a click: the clicked one is checked, the other cleared.
+        _Tbr2_Button1.Checked = Button Is _Tbr2_Button1
+        _Tbr2_Button2.Checked = Button Is _Tbr2_Button2
         Tbr1.Refresh()
         pro()
+        ras()
+    End Sub
+
+    Private Sub Tbr1_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Tbr1_Button1.Click, _Tbr1_Button2.Click, _Tbr1_Button4.Click, _Tbr1_Button5.Click
+        Dim Button As System.Windows.Forms.ToolStripItem = CType(eventSender, System.Windows.Forms.ToolStripItem)
+        ' Button1 (the uniform load) stays checked. Button4 and Button5 choose the side of the
+        ' triangular load, one of them, and clear Tbr2's choice (slots 23–26).
+        If Button Is _Tbr1_Button1 Or Button Is _Tbr1_Button2 Then Exit Sub
+        _Tbr1_Button4.Checked = Button Is _Tbr1_Button4
+        _Tbr1_Button5.Checked = Button Is _Tbr1_Button5
+        _Tbr2_Button1.Checked = False
+        _Tbr2_Button2.Checked = False
+        Tbr1.Refresh()
+        pro()
+        ris()
+        ras()
+    End Sub
+
+    Private Sub Tb1_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles __Tb1_0_Button1.Click, __Tb1_0_Button2.Click, __Tb1_0_Button3.Click, __Tb1_1_Button1.Click, __Tb1_1_Button2.Click, __Tb1_1_Button3.Click, __Tb1_2_Button1.Click, __Tb1_2_Button2.Click, __Tb1_2_Button3.Click, __Tb1_3_Button1.Click, __Tb1_3_Button2.Click, __Tb1_3_Button3.Click
+        Dim Button As System.Windows.Forms.ToolStripButton = CType(eventSender, System.Windows.Forms.ToolStripButton)
+        Dim i As Short
+        ' An edge is hinged, fixed or free: of the three buttons of its strip only the clicked one
+        ' stays checked, also when CheckOnClick has just cleared it (slots 10–21).
+        For i = 1 To 3
+            CType(Button.Owner.Items(i), System.Windows.Forms.ToolStripButton).Checked = Button.Owner.Items(i) Is Button
+        Next i
+        If Not IsInitializing Then
+            Exit Sub
+        End If
+        ' The same order as Ch2_CheckStateChanged: pro runs before ris and ras.
+        pro()
+        ris()
+        P1.Refresh()
         ras()
     End Sub
 

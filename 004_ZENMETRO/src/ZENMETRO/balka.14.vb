@@ -265,6 +265,11 @@ Partial Friend Class balka
 			Call mrastt()
 		End If
 	End Sub
+	' Fm4 leaves its design mode here and hides. As VB6 ran Form_Activate after Fm4's balka.Show,
+	' balka_Activated runs once Fm4's click is done, also where no window manager activates balka.
+	Private Sub TextBox38_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox38.TextChanged
+		If TextBox38.Text <> "" Then BeginInvoke(New EventHandler(AddressOf balka_Activated), Me, EventArgs.Empty)
+	End Sub
 	Private Sub balka_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		' Resizing only happens while IsInitializing is True, and Activated sets it to True.
 		If IsInitializing = False Then Exit Sub

@@ -24,9 +24,9 @@ Partial Friend Class balka
 		smx2 = " MXпр"
 		qrmmaxcrc4 = Val(Fm4.text3_13.Text)
 		
-		' Slab mode needs item 3 unpressed on all four toolbars and both spans over five times
+		' Slab mode needs item 3 unchecked on all four toolbars and both spans over five times
 		' Text1(0). A zero Text1(0) makes each ratio infinite for a positive span.
-		If Fm4.Tb1(0).Items.Item(3).Pressed = False And Fm4.Tb1(1).Items.Item(3).Pressed = False And Fm4.Tb1(2).Items.Item(3).Pressed = False And Fm4.Tb1(3).Items.Item(3).Pressed = False And Val(Fm4.Text3(6).Text) / Val(Text1(0).Text) > 5 And Val(Fm4.Text3(8).Text) / Val(Text1(0).Text) > 5 Then
+		If CType(Fm4.Tb1(0).Items.Item(3), ToolStripButton).Checked = False And CType(Fm4.Tb1(1).Items.Item(3), ToolStripButton).Checked = False And CType(Fm4.Tb1(2).Items.Item(3), ToolStripButton).Checked = False And CType(Fm4.Tb1(3).Items.Item(3), ToolStripButton).Checked = False And Val(Fm4.Text3(6).Text) / Val(Text1(0).Text) > 5 And Val(Fm4.Text3(8).Text) / Val(Text1(0).Text) > 5 Then
 			irejrpl = 1
 		Else
 			irejrpl = 0
@@ -84,7 +84,7 @@ Partial Friend Class balka
 		smx2 = " MYпр"
 		qrmmaxcrc4 = Val(Fm4.text3_14.Text)
 		
-		If Fm4.Tb1(0).Items.Item(3).Pressed = False And Fm4.Tb1(1).Items.Item(3).Pressed = False And Fm4.Tb1(2).Items.Item(3).Pressed = False And Fm4.Tb1(3).Items.Item(3).Pressed = False And Val(Fm4.Text3(6).Text) / Val(Text1(0).Text) > 5 And Val(Fm4.Text3(8).Text) / Val(Text1(0).Text) > 5 Then
+		If CType(Fm4.Tb1(0).Items.Item(3), ToolStripButton).Checked = False And CType(Fm4.Tb1(1).Items.Item(3), ToolStripButton).Checked = False And CType(Fm4.Tb1(2).Items.Item(3), ToolStripButton).Checked = False And CType(Fm4.Tb1(3).Items.Item(3), ToolStripButton).Checked = False And Val(Fm4.Text3(6).Text) / Val(Text1(0).Text) > 5 And Val(Fm4.Text3(8).Text) / Val(Text1(0).Text) > 5 Then
 			irejrpl = 1
 		Else 
 			irejrpl = 0

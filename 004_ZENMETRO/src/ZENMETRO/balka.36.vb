@@ -605,7 +605,7 @@ spro:
         Text5.Text = Text5.Text & vbCrLf & vbCrLf & "Расчет сечения на распределенную нарузку" & vbCrLf
 
         ' Выбираем нагрузку
-        If Fm4.Tbr1.Items.Item(4).Pressed = True Or Fm4.Tbr1.Items.Item(5).Pressed = True Then
+        If CType(Fm4.Tbr1.Items.Item(4), ToolStripButton).Checked = True Or CType(Fm4.Tbr1.Items.Item(5), ToolStripButton).Checked = True Then
             q1 = Val(Fm4.Text3(6).Text) / 10
         Else
             q1 = Val(Fm4.Text3(8).Text) / 10
