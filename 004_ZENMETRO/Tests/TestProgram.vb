@@ -24,8 +24,9 @@ Friend Module TestProgram
         Return CType(f.Invoke(a), T)
     End Function
 
+    ' balka's own closing ends the process (End), so the tests dispose of it instead.
     Friend Sub Close(f As Form)
-        f.Invoke(Sub() f.Close())
+        f.Invoke(Sub() f.Dispose())
     End Sub
 
     ' The state that a passed licence check leaves (Timer2, Timer4, Timer8, xxx); call it on balka's thread.

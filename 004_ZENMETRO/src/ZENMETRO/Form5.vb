@@ -19,6 +19,12 @@ Partial Friend Class Form5
 		Controls.Add(TextBox1)
 		ClientSize = New Size(216, 36)
 		ShowInTaskbar = False
+		Text = "Zenmetro_sv_xxx1"
+	End Sub
+
+	' A message from the companion starts balka's Timer13, which reads it on its next tick.
+	Private Sub TextBox1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox1.TextChanged
+		balka.Timer13.Enabled = True
 	End Sub
 End Class
 End Namespace

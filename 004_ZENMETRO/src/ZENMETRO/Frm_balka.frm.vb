@@ -13,25 +13,20 @@ Partial Friend Class balka
     ''' Keeps the current file name in sf_ and clears sf, so mnuSAVE_Click runs with no current
     ''' name; sf_ is cleared again once the save returns.
     ''' </summary>
-    Public Sub mnuSAVEAS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub mnuSAVEAS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSAVEAS.Click
         sf_ = sf
         sf = ""
         Call mnuSAVE_Click(mnuSAVE, New System.EventArgs())
         sf_ = ""
     End Sub
 
-    Public Sub mnuspravka_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub mnuspravka_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuspravka.Click
         Dim Index As Short = mnuspravka.GetIndex(eventSender)
         If Index = 1 Then
-            Dim ispr As String
             Dim shp As String
             shp = shomedir & "sp63.pdf"
-            ' start treats its first quoted argument as the window title, so the PDF path is
-            ' passed twice: once as the title and once as the file to open. /d sets the working
-            ' directory to shomedir.
-            ispr = "cmd /q /c start /b /d""" & shomedir & """ """ & shp & """ """ & shp & """"
-
-            Shell(ispr, AppWinStyle.MinimizedFocus)
+            ' The system's opener (xdg-open) shows the PDF in its viewer.
+            Process.Start("xdg-open", """" & shp & """")
         End If
 
         If Index = 2 Then fdf_Click()
@@ -39,7 +34,7 @@ Partial Friend Class balka
 
     End Sub
 
-    Public Sub mnuspravka3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub mnuspravka3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuspravka3.Click
         Dim Index As Short = mnuspravka3.GetIndex(eventSender)
 
         If Index = 4 Then drg_Click()

@@ -185,25 +185,16 @@ Partial Friend Class balka
 		End If
 	End Sub
 	Private Sub fdf_Click()
-		Dim kans As String
 		Dim file1 As String
 		
 		file1 = shomedir & "help_bl.pdf"
-		' The first quoted argument after start is taken as the window title, so the path is given
-		' twice: once as title, once as the document to open. shomedir must end with a path
+		' The system's opener (xdg-open) shows the PDF in its viewer. shomedir must end with a path
 		' separator, since the file name is appended directly.
-		kans = "cmd /q /c start /b /d" & Chr(34) & shomedir & Chr(34) & " " & Chr(34) & file1 & Chr(34) & " " & Chr(34) & file1 & Chr(34)
-		Call Shell(kans, AppWinStyle.MinimizedFocus)
+		Process.Start("xdg-open", """" & file1 & """")
 	End Sub
 	Private Sub fdgdt_Click()
-		Dim s As String
-		Dim kans As String
-		
-		s = My.Application.Info.DirectoryPath
-		' Same start pattern as the help file: the first quoted address is the window title and
-		' the second is what gets opened.
-		kans = "cmd /q /c start /b /d" & Chr(34) & s & Chr(34) & " " & Chr(34) & "http:\\" & "www.beamdesign.example" & Chr(34) & " " & Chr(34) & "http:\\" & "www.beamdesign.example" & Chr(34)
-		Call Shell(kans, AppWinStyle.MinimizedFocus)
+		' The system's opener (xdg-open) shows the site in its browser.
+		Process.Start("xdg-open", "http://" & "www.beamdesign.example")
 	End Sub
 	Sub fdwef_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles fdwef.Click
 		' fdwef only acts while erfref is checked, so it cannot be turned off directly.
@@ -219,11 +210,16 @@ Partial Friend Class balka
 		
 		If i_obrovik = 1 Then Exit Sub
 		' Command7 runs only once per session, and only when the program was started without
-		' command-line arguments.
+		' command-line arguments. The batch runs start here too: "wall" and "ton" read 1.rms, write
+		' 1.rmo and end the program; "svaya" takes given forces (Command1) as they do, then runs
+		' svaya for each message of its companion (Timer13).
 		If ifz = 0 And Command() = "" Then
 			Call Command7_Click(Command7, New System.EventArgs())
 			ifz = 1
 		End If
+		If ifz = 0 And Command() = "svaya" Then ifz = 1 : Command1_Click(Command1, New System.EventArgs())
+		If ifz = 0 And Command() = "wall" Then ifz = 1 : wall()
+		If ifz = 0 And Command() = "ton" Then ifz = 1 : ton()
 		If TextBox38.Text <> "" Then
 			_Toolbar4_Button2.Checked = False
 			_Toolbar4_Button3.Checked = False

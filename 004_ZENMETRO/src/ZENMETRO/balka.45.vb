@@ -329,7 +329,7 @@ Partial Friend Class balka
 
 	End Sub
 
-	Private Sub balka_FormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub balka_FormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim otv As Short
 		' The prompt and the log file apply only when the program was started without command line
 		' arguments.

@@ -566,7 +566,7 @@ rss:
     End Sub
 
 
-    Private Sub _Command9_1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub _Command9_1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _Command9_1.Click
         Ui.MainForm.WindowState = System.Windows.Forms.FormWindowState.Normal
 
         Ui.MainForm.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

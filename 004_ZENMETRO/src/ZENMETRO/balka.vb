@@ -301,7 +301,7 @@ Namespace ZENMETRO
 	Dim iris1uu As Short
 	Dim iris1uu1 As Short
 	Dim jmaxn As Single
-	Dim st13(,) As String
+	Dim st13(9, 12) As String
 	Dim qls As Double
 	Dim is2 As Short
 	Dim ijj45 As Short
@@ -477,7 +477,7 @@ Namespace ZENMETRO
 	Dim qrmaxnhhh2 As Double
 	Dim kmlr As Short
 	Dim ktip As Short
-	Dim kmas As Short
+	Dim kmas As Short = 1
 	Dim ktid As Short
 	Dim spo2 As String
 	Dim sra1 As String

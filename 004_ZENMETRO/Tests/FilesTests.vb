@@ -1,0 +1,141 @@
+Imports System.IO
+Imports Xunit
+Imports ZENMETRO
+
+' balka's files (save and open), its command-line batch run, and the link with its companion program.
+Public Class FilesTests
+    Private Shared ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+
+    <Fact>
+    Public Sub SaveThenOpenGivesBackTheInputs()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "zen7_section.txt")
+        File.Delete(path)
+        Dim f As balka = Start()
+        Dim boxes As New List(Of String)
+        Try
+            f.Invoke(Sub()
+                         f.Text1(0).Text = "0.25" : f.Text1(17).Text = "300000" : f.Combo2.Text = "4450 (A500)"
+                         AnswerFileDialog(Sub() f.mnuSAVEAS.PerformClick(), path)
+                         f.Text1(0).Text = "0.3" : f.Text1(17).Text = "1" : f.Combo2.Text = "2250 (A-I)"
+                         AnswerFileDialog(Sub() f.mnuOPEN.PerformClick(), path, boxes)
+                     End Sub)
+            Assert.Empty(boxes)
+            Assert.Equal("0.25", Read(f, Function() f.Text1(0).Text))
+            Assert.Equal("300000", Read(f, Function() f.Text1(17).Text))
+            Assert.Equal("4450 (A500)", Read(f, Function() f.Combo2.Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    ' A file that save did not write stops at its first line with a message, and no input changes.
+    <Fact>
+    Public Sub OpenOfAnotherFileChangesNoInput()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "zen7_other.txt")
+        File.WriteAllText(path, "1,2,3" & vbCrLf)
+        Dim f As balka = Start()
+        Try
+            Dim boxes As New List(Of String)
+            f.Invoke(Sub()
+                         f.Text1(0).Text = "0.22"
+                         AnswerFileDialog(Sub() f.mnuOPEN.PerformClick(), path, boxes)
+                     End Sub)
+            Assert.Equal({"Открытие файла"}, boxes)
+            Assert.Equal("0.22", Read(f, Function() f.Text1(0).Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    ' The start of "App.exe wall" reads 1.rms (a header, then five meshes), writes 1.rmo and a report per
+    ' mesh, and ends. Mesh S1: M = 300000 kg*cm on b = 100 cm, h0 = 30 - 4 = 26 cm, Rb = 148, Rs = 3550
+    ' kg/cm2 gives am = 0.030 and As = (1 - Sqrt(1 - 2 am)) Rb b h0 / Rs = 3.301 cm2. Mesh S3 has no moment
+    ' and is written as "none".
+    <Fact>
+    Public Sub WallRunFromTheCommandLineWritesItsResults()
+        Dim mesh = Function(m As String) """1.15"",""0.8"",""" & m & """,""5000"",""3550 (A400)"",""4"",""148"",""10.7"",""0.3"",""1"",""0"",""200"",""6"",""0"","
+        File.WriteAllText(IO.Path.Combine(Folder, "1.rms"), """1"",""6"",""0"",""1"",""0.4"",""0.3"",""1.15"",#FALSE#,#FALSE#,""306000"",""4100 (A400)"",""188"",""15.8"",0," &
+                          mesh("300000") & mesh("200000") & mesh("0") & mesh("100000") & mesh("50000"))
+        File.Delete(IO.Path.Combine(Folder, "1.rmo"))
+        File.Delete(IO.Path.Combine(Folder, "sys$$$s1.rrr"))
+        Run(New ProcessStartInfo("mono", """" & IO.Path.Combine(Folder, "App.exe") & """ wall") With {.UseShellExecute = False})
+        Dim rmo As String() = File.ReadAllLines(IO.Path.Combine(Folder, "1.rmo"))
+        Assert.Contains(""" 3.301""", rmo)
+        Assert.Single(rmo, Function(l) l = """none""")
+        Assert.True(File.Exists(IO.Path.Combine(Folder, "sys$$$s1.rrr")))
+    End Sub
+
+    ' The companion writes "2_" and its fields into the hidden mailbox (Form5.TextBox1); the import runs
+    ' only in the interactive program (no command line) with the licence passed, so the test runs this
+    ' assembly again as the program's host (Main below) and reads what it prints. Fields: 1 span, L =
+    ' 6000 mm (kept as 6.0 m), h = 500 mm, no cantilever, b = 300 mm, rectangle, q = 1000 kg/m of which
+    ' half long-term.
+    <Fact>
+    Public Sub MailboxImportFillsTheScheme()
+        Dim output As String = Run(New ProcessStartInfo("mono", """" & IO.Path.Combine(Folder, "ZENMETRO.Tests.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Contains("scheme 0.5 0.3 6.0 6.0 0.5 0.5", output)
+    End Sub
+
+    ' The program run by MailboxImportFillsTheScheme: the state a passed licence check leaves (Timer10
+    ' writes "ok" then), the companion's message, every question answered Yes or OK.
+    Public Shared Sub Main()
+        Dim f As balka = Start()
+        f.Invoke(Sub()
+                     SetLicensedState(f)
+                     f.Text28.Text = "ok"
+                     Dim answer As New Timer With {.Interval = 200}
+                     AddHandler answer.Tick, Sub() AnswerBoxes()
+                     answer.Start()
+                     Global.My.MyProject.Forms.Form5.TextBox1.Text = "2_1|6000|500|0|300|0|1000/0.5|"
+                 End Sub)
+        For i As Integer = 1 To 600
+            If Read(f, Function() Global.My.MyProject.Forms.Form5.TextBox1.Text) = "123" Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Console.WriteLine(Read(f, Function() String.Join(" ", "scheme", f.Text1(0).Text, f.Text1(1).Text, f.Text1(2).Text, st12(2, 7), f.Text10.Text, f.Text100.Text)))
+        Environment.Exit(0)
+    End Sub
+
+    ' Runs a program to its end (two minutes at most) and gives what it printed.
+    Private Shared Function Run(si As ProcessStartInfo) As String
+        Using p As Process = Process.Start(si)
+            Dim output = If(si.RedirectStandardOutput, p.StandardOutput.ReadToEndAsync(), Nothing)
+            Dim ended As Boolean = p.WaitForExit(120000)
+            If Not ended Then p.Kill()
+            Assert.True(ended)
+            Return output?.Result
+        End Using
+    End Function
+
+    Private Shared Sub AnswerBoxes()
+        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+            box.DialogResult = If(box.Controls.OfType(Of Button)().Any(Function(b) b.Text = "Yes"), DialogResult.Yes, DialogResult.OK)
+        Next
+    End Sub
+
+    ' Runs click, giving Mono's file dialog the path and its button; any other box is noted and closed.
+    Private Shared Sub AnswerFileDialog(click As Action, path As String, Optional boxes As List(Of String) = Nothing)
+        ' Mono's file dialog opens on the desktop folder and stops on a message where there is none.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+                                       Dim name = Controls(box).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If name IsNot Nothing Then
+                                           name.Text = path
+                                           Controls(box).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                                       Else
+                                           boxes?.Add(box.Text)
+                                           box.DialogResult = DialogResult.OK
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            click()
+        End Using
+    End Sub
+
+    Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
+    End Function
+End Class
