@@ -477,7 +477,7 @@ Namespace ZENMETRO
 	Dim qrmaxnhhh2 As Double
 	Dim kmlr As Short
 	Dim ktip As Short
-	Dim kmas As Short
+	Dim kmas As Short = 1
 	Dim ktid As Short
 	Dim spo2 As String
 	Dim sra1 As String
