@@ -12,7 +12,7 @@ Partial Friend Class balka
 	
 	Private Const SYNCHRONIZE As Integer = &H100000
 	
-	Private Sub MS5_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub MS5_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MS5.DblClick
 		
 		Dim n, S2 As Short
 		Dim D3 As Short

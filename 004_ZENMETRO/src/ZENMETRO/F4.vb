@@ -20,5 +20,17 @@ Partial Friend Class F4
 		Controls.AddRange(New Control() {P1, ewe})
 		ClientSize = New Size(900, 456)
 	End Sub
+
+	' The grid step (shf55, mm) is asked for as balka asks its steps ("N - Шаг ...", shh_Click), and
+	' the picture shown is made again with its grid.
+	Private Sub ewe_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ewe.Click
+		Dim s As String = InputBox("Введите шаг сетки, мм", "Шаг сетки")
+		If s = "" Then Exit Sub
+		shf55 = VB6.Format(Math.Abs(Val(Replace(s, ",", "."))), "0")
+		If Text = "Схемы" Then balka.p2_Click(balka.p2, New System.EventArgs())
+		If Text = "Эпюра Q (т)" Then balka.p3_Click(balka.p3, New System.EventArgs())
+		If Text = "Эпюра M (тм)" Then balka.p4_Click(balka.p4, New System.EventArgs())
+		If Text = "Эпюра T (тм)" Then balka.p5_Click(balka.p5, New System.EventArgs())
+	End Sub
 End Class
 End Namespace

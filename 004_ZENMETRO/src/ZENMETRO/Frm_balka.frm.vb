@@ -68,7 +68,7 @@ Partial Friend Class balka
 
     End Sub
 
-    Private Sub MS1_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub MS1_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MS1.DblClick
         Dim kol, prebuzkol, k, i As Short
         MS1.Col = 1
         ss = InputBox("Задайте расчетное значение вертикальной сосредоточенной силы (0-убрать силу), т", "Сосредоточенная сила")
@@ -211,7 +211,7 @@ m200:
         If ikons = 0 Then Call rism()
 
     End Sub
-    Private Sub MS6_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub MS6_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MS6.DblClick
         Dim kol, prebuzkol, k, i As Short
         Dim val1 As String
         MS6.Col = 1
@@ -357,7 +357,7 @@ m300:
         If ikons = 0 Then Call rism()
 
     End Sub
-    Private Sub MS4_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub MS4_dblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MS4.DblClick
         Dim kol, prebuzkol, k, i As Short
         MS4.Col = 1
         ss = InputBox("Задайте расчетное значение сосредоточенного крутящего момента (0-убрать момент), тм", "Крутящий момент")

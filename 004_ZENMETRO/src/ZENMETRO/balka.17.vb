@@ -4,7 +4,29 @@ Namespace ZENMETRO
 Partial Friend Class balka
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub Option7_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	' Number of spans (Combo6 index 0 = one span): spans 1 to n, Option7(7) to Option7(6 + n), are in
+	' use and the others off, as risq, rism and rasch_prolet read them; a span that goes out of use
+	' hands the selection to span 1, one that comes into use without a length takes the length of
+	' the span before it (the diagrams divide by every span's length). The stored span results no
+	' longer fit.
+	Private Sub Combo6_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Combo6.SelectedIndexChanged
+		Dim i As Short
+		For i = 8 To 11
+			Option7(i).Enabled = (i - 7 <= Combo6.SelectedIndex)
+			If Not Option7(i).Enabled And Option7(i).Checked Then Option7(7).Checked = True
+			If Option7(i).Enabled And Val(st12(2, i)) = 0 Then st12(2, i) = st12(2, i - 1)
+		Next i
+		If Not IsInitializing Then Exit Sub
+		m_obn()
+		pro()
+		ris1()
+		risq()
+		rist()
+		ch3jk()
+		If ikons = 0 Then rism()
+	End Sub
+	
+	Private Sub Option7_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option7.CheckedChanged
 		If IsInitializing Then
 			
 			'UPGRADE_WARNING: Couldn't resolve default property of object eventSender.Checked. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -332,7 +354,7 @@ iop7met3:
 		End If
 	End Sub
 	
-	Private Sub P1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub P1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles P1.Click
         If ktr = 1 Or kfw = 17925 Then Exit Sub
         P1.Visible = False
         sys9 = sys8
@@ -388,7 +410,7 @@ iop7met3:
         pen1.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
     End Sub
 
-    Private Sub p5_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Friend Sub p5_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p5.Click
         p5.Visible = False
         Dim rr As Integer
         Dim cc As Integer

@@ -219,7 +219,7 @@ nn17:
 nn17:
     End Sub
 	
-	Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text10.TextChanged
 		If Me.IsInitializing = False Then Exit Sub
 		Dim ik149 As Short
 		Dim ss149 As String
@@ -248,7 +248,7 @@ nn17:
         If ikons = 0 Then rism()
 	End Sub
 	
-	Private Sub Text10_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text10_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text10.Enter
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -274,7 +274,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-    Private Sub Text14_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Text14_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text14.Enter
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -296,7 +296,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-	Private Sub Text16_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Text16_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text16.Enter
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -317,7 +317,7 @@ nn17:
         If ss <> "" Then Text160.Text = ss
 		Command9.Item(7).Focus()
 	End Sub
-    Private Sub Text14_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Text14_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text14.TextChanged
         If Me.IsInitializing = False Then Exit Sub
         Dim ik149 As Short
         Dim ss149 As String
@@ -342,7 +342,7 @@ nn17:
 
     End Sub
 
-    Private Sub Text16_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Text16_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text16.TextChanged
         If Me.IsInitializing = False Then Exit Sub
         Dim ik149 As Short
         Dim ss149 As String

@@ -285,7 +285,7 @@ error_3:
 
 	End Sub
 
-	Private Sub Toolbar1_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Toolbar1_Button2.Click, _Toolbar1_Button3.Click
+	Private Sub Toolbar1_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Toolbar1_Button1.Click, _Toolbar1_Button2.Click, _Toolbar1_Button3.Click
 		Dim a As System.Windows.Forms.ToolStripItem = CType(eventSender, System.Windows.Forms.ToolStripItem)
 		' In mode 2, either span button returns to mode 1 without changing the span count.
 		If (a.Owner.Items.IndexOf(a) = 1 Or a.Owner.Items.IndexOf(a) = 2) And ktip = 2 Then
@@ -308,26 +308,26 @@ error_3:
 
     End Sub
 
-    Private Sub Toolbar2_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Toolbar2_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Toolbar2_Button1.Click, _Toolbar2_Button2.Click, _Toolbar2_Button3.Click, _Toolbar2_Button4.Click
         Dim a As System.Windows.Forms.ToolStripItem = CType(eventSender, System.Windows.Forms.ToolStripItem)
-        ' Button 1 moves 100 of height from Frame11 to Frame12, button 2 the reverse; the frame
-        ' that shrinks must be at least 1000 high.
+        ' Button 1 moves 100 twips of height from Frame11 to Frame12, button 2 the reverse; the
+        ' frame that shrinks must be at least 1000 twips high.
         If a.Owner.Items.IndexOf(a) = 1 Then
-            If Frame11.Height < 1000 Then GoTo provv
-            Frame11.Height = VB6.TwipsToPixelsY(Frame11.Height - 100)
-            p3.Height = VB6.TwipsToPixelsY(p3.Height - 100)
-            Frame12.Top = VB6.TwipsToPixelsY(Frame12.Top - 100)
-            Frame12.Height = VB6.TwipsToPixelsY(Frame12.Height + 100)
-            p4.Height = VB6.TwipsToPixelsY(p4.Height + 100)
-            p5.Height = VB6.TwipsToPixelsY(p5.Height + 100)
+            If Frame11.Height < VB6.TwipsToPixelsY(1000) Then GoTo provv
+            Frame11.Height = Frame11.Height - VB6.TwipsToPixelsY(100)
+            p3.Height = p3.Height - VB6.TwipsToPixelsY(100)
+            Frame12.Top = Frame12.Top - VB6.TwipsToPixelsY(100)
+            Frame12.Height = Frame12.Height + VB6.TwipsToPixelsY(100)
+            p4.Height = p4.Height + VB6.TwipsToPixelsY(100)
+            p5.Height = p5.Height + VB6.TwipsToPixelsY(100)
         ElseIf a.Owner.Items.IndexOf(a) = 2 Then
-            If Frame12.Height < 1000 Then GoTo provv
-            Frame11.Height = VB6.TwipsToPixelsY(Frame11.Height + 100)
-            p3.Height = VB6.TwipsToPixelsY(p3.Height + 100)
-            Frame12.Top = VB6.TwipsToPixelsY(Frame12.Top + 100)
-            Frame12.Height = VB6.TwipsToPixelsY(Frame12.Height - 100)
-            p4.Height = VB6.TwipsToPixelsY(p4.Height - 100)
-            p5.Height = VB6.TwipsToPixelsY(p5.Height - 100)
+            If Frame12.Height < VB6.TwipsToPixelsY(1000) Then GoTo provv
+            Frame11.Height = Frame11.Height + VB6.TwipsToPixelsY(100)
+            p3.Height = p3.Height + VB6.TwipsToPixelsY(100)
+            Frame12.Top = Frame12.Top + VB6.TwipsToPixelsY(100)
+            Frame12.Height = Frame12.Height - VB6.TwipsToPixelsY(100)
+            p4.Height = p4.Height - VB6.TwipsToPixelsY(100)
+            p5.Height = p5.Height - VB6.TwipsToPixelsY(100)
         End If
 
         If a.Owner.Items.IndexOf(a) >= 3 Then

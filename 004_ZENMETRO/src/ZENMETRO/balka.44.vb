@@ -4,7 +4,7 @@ Namespace ZENMETRO
 Partial Class balka
     Inherits System.Windows.Forms.Form
 
-    Private Sub rasch_prolet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub rasch_prolet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rasch_prolet.Click
         ' iop7 is 1 while this routine runs cmd1_Click, so a nested call returns at once.
         If iop7 = 1 Then Exit Sub
         qmpre = 0

@@ -102,7 +102,7 @@ Partial Friend Class balka
 
     End Sub
 
-    Private Sub p2_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p2.Click
+    Friend Sub p2_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p2.Click
         ' The scheme is redrawn at the viewer's size and F4 gets a copy. The box is then restored
         ' and redrawn at its own size. It stays hidden meanwhile so the enlarged drawing never
         ' shows on the form. Clone keeps F4's image apart from later redraws into p2.
@@ -129,7 +129,7 @@ Partial Friend Class balka
 
     End Sub
 
-    Private Sub p3_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p3.Click
+    Friend Sub p3_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p3.Click
         Dim a, b As Integer
         p3.Visible = False
         a = p3.Width
@@ -152,7 +152,7 @@ Partial Friend Class balka
 
     End Sub
 
-    Private Sub p4_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p4.Click
+    Friend Sub p4_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p4.Click
         Dim a, b As Integer
         p4.Visible = False
         a = p4.Width

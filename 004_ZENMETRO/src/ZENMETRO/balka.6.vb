@@ -116,7 +116,7 @@ gfrt:
 		bdan.Show()
 	End Sub
 	
-	Private Sub Ch3_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Ch3_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ch3.CheckStateChanged
 		' The redraw runs only while IsInitializing is True. rism is skipped unless ikons is 0.
 		If Not IsInitializing Then Exit Sub
 		ris1()
@@ -125,7 +125,7 @@ gfrt:
 		If ikons = 0 Then rism()
 	End Sub
 	
-	Private Sub Ch3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub Ch3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Ch3.MouseUp
 		Dim Button As Short = eventArgs.Button \ &H100000
 		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = eventArgs.X
@@ -140,7 +140,7 @@ gfrt:
 		Next I
 	End Sub
 	
-	Private Sub Ch4_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub Ch4_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Ch4.MouseUp
 		Dim Button As Short = eventArgs.Button \ &H100000
 		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = eventArgs.X
@@ -153,14 +153,14 @@ gfrt:
 		Next I
 	End Sub
 	
-	Private Sub Ch4_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Ch4_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ch4.CheckStateChanged
 		If Not IsInitializing Then Exit Sub
 		ris1()
 		risq()
 		ch3jk()
 		If ikons = 0 Then rism()
 	End Sub
-	Private Sub Check2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Check2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check2.CheckStateChanged
 		If Not IsInitializing Then Exit Sub
 		Dim Index As Short = Check2.GetIndex(eventSender)
         Dim i As Short

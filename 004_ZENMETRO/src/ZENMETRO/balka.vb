@@ -251,7 +251,7 @@ Namespace ZENMETRO
 	Dim iqsw_trans As Short
 	Dim iqsw As Short
 	Dim sqsws_trans As String
-	Dim jqjx() As Single
+	Dim jqjx(12) As Single
 	Dim ikons As Short
 	Dim s80 As String
 	Dim s80_ As String
@@ -283,9 +283,9 @@ Namespace ZENMETRO
 	Dim kraspr As Short
 	Dim izpq As Short
 	Dim isq As Short
-	Dim jm(,) As Single
-	Dim jmm() As Single
-	Dim jmm_() As Single
+	Dim jm(6, 8) As Single
+	Dim jmm(6) As Single
+	Dim jmm_(6) As Single
 	Dim jpri As Single
 	Dim jpri_all As Single
 	Dim qplm As Double
@@ -301,7 +301,7 @@ Namespace ZENMETRO
 	Dim iris1uu As Short
 	Dim iris1uu1 As Short
 	Dim jmaxn As Single
-	Dim st13(,) As String
+	Dim st13(9, 12) As String
 	Dim qls As Double
 	Dim is2 As Short
 	Dim ijj45 As Short
@@ -426,7 +426,8 @@ Namespace ZENMETRO
 	Dim krplnam As Short
 	Dim qpril1 As Double
 	Dim irejrpl As Short
-	Dim stoze As String
+	' Number format of the diagram values, the one of Option7(0 to 5) checked at the start.
+	Dim stoze As String = "0.0##"
 	Dim kazk As Short
 	Dim ifz As Short
 	Dim sreg(,) As String
@@ -476,9 +477,12 @@ Namespace ZENMETRO
 	Dim qrmaxvhhh2 As Double
 	Dim qrmaxnhhh2 As Double
 	Dim kmlr As Short
-	Dim ktip As Short
-	Dim kmas As Short
-	Dim ktid As Short
+	' Diagram style at the start (Toolbar1, Toolbar2): values drawn as dots (ktip 1) of ktid pixels,
+	' a sample every kmas pixels (rism steps back to the pixel before a point force and finds the
+	' force there again only with a step of 2 or more).
+	Dim ktip As Short = 1
+	Dim kmas As Short = 2
+	Dim ktid As Short = 3
 	Dim spo2 As String
 	Dim sra1 As String
 	Dim sra3 As String

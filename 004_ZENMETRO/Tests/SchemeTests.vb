@@ -1,0 +1,126 @@
+Imports System.Reflection
+Imports System.Threading
+Imports Xunit
+Imports ZENMETRO
+
+' The beam scheme (scheme mode of Command7): spans, loads, diagrams and the design span by span.
+' The test host has a command line, so the span lengths that Text1_TextChanged keeps only for an
+' interactive user are put into st12 as the user's entry would leave them.
+Public Class SchemeTests
+    ' Two spans of 6 m under a uniform long-term load of 1 t/m, entered span by span.
+    Private Shared Sub TwoSpanBeam(f As balka)
+        f.Command7.PerformClick()      ' forces mode
+        f.Command1.PerformClick()      ' given forces
+        f.Command7.PerformClick()      ' scheme mode
+        st12(2, 7) = "6"
+        f.Combo6.SelectedIndex = 1     ' two spans: span 2 takes the length of span 1
+        f.Option7(7).Checked = True
+        f.Text10.Text = "1"
+        f.Option7(8).Checked = True
+        f.Text10.Text = "1"
+    End Sub
+
+    ' Module1's globals outlive a program start in this test process, so each test puts them back as
+    ' the start left them. ss, the program's shared scratch string, is empty at a real start: the
+    ' licence timers read it then (Timer8 keeps it in sys9 when the key file is missing).
+    Private Shared saved As Dictionary(Of FieldInfo, Object)
+
+    Private Shared Function Begin() As balka
+        ss = ""
+        Dim f As balka = Start()
+        saved = GetType(Module1).GetFields(BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).ToDictionary(Function(x) x, Function(x) CopyOf(x.GetValue(Nothing)))
+        Return f
+    End Function
+
+    Private Shared Sub Finish(f As balka)
+        Close(f)
+        For Each kv In saved
+            kv.Key.SetValue(Nothing, CopyOf(kv.Value))
+        Next
+    End Sub
+
+    Private Shared Function CopyOf(o As Object) As Object
+        If TypeOf o Is Array Then Return CType(o, Array).Clone()
+        Return o
+    End Function
+
+    <Fact>
+    Public Sub TwoSpanBeamUnderUniformLoadHasContinuousBeamMoments()
+        Dim f As balka = Begin()
+        Try
+            f.Invoke(Sub() TwoSpanBeam(f))
+            ' M at the middle support = -q L^2 / 8 = -4.5 tm; the largest span moment is
+            ' 9 q L^2 / 128 = 2.53 tm; the end shears are 3 q L / 8 = 2.25 t and 5 q L / 8 = 3.75 t.
+            Assert.Equal(-4.5, qrmmaxi(7, 1), 2)
+            Assert.InRange(qrmmaxi(7, 3), 2.5, 2.56)
+            Assert.InRange(qrmmaxi(8, 3), 2.5, 2.56)
+            Assert.Equal(2.25, qrmaxi(7, 1), 2)
+            Assert.Equal(3.75, qrmaxi(8, 1), 2)
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RaschProletDesignsEverySpanAndKeepsItsResults()
+        Dim f As balka = Begin()
+        Try
+            f.Invoke(Sub()
+                         TwoSpanBeam(f)
+                         SetLicensedState(f)
+                         f.rasch_prolet.PerformClick()
+                     End Sub)
+            ' Each span is designed for its support moment of 4.5 tm and its span moment; the
+            ' utilisation of the bending design is kept per span in st14(22) as "text^colour".
+            For Each i As Integer In {7, 8}
+                Dim m As String = Split(st14(22, i), "^")(0)
+                Assert.EndsWith(":0.94", m)
+            Next
+            Assert.EndsWith(":0.94", Read(f, Function() f.Text8(0).Text))
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PointForceBeyondTheSpanIsMarkedAndReported()
+        Dim f As balka = Begin()
+        Dim title As String = ""
+        ' The message box is modal: it is read and closed from this thread.
+        Dim answer As New Thread(Sub()
+                                     For i As Integer = 1 To 300
+                                         Thread.Sleep(100)
+                                         Dim box As Form = Read(f, Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal))
+                                         If box IsNot Nothing Then
+                                             title = Read(box, Function() box.Text)
+                                             box.Invoke(Sub() box.Close())
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub)
+        Try
+            f.Invoke(Sub()
+                         f.Command7.PerformClick()
+                         f.Command1.PerformClick()
+                         f.Command7.PerformClick()
+                         f.Text1(2).Text = "6"
+                         ' A force of 2 t at 7 m on a span of 6 m.
+                         f.MS1.Rows = 3
+                         f.MS1.Row = 1
+                         f.MS1.Col = 1 : f.MS1.Text = "2"
+                         f.MS1.Col = 2 : f.MS1.Text = "7"
+                         f.MS1.Col = 3 : f.MS1.Text = "0"
+                     End Sub)
+            answer.Start()
+            f.Invoke(Sub() f._Toolbar3_Button5.PerformClick())   ' fixed right end: the scheme is checked again
+            answer.Join()
+            Assert.Equal("Нагрузки", title)
+            Assert.Equal(System.Drawing.Color.Red, Read(f, Function()
+                                                f.MS1.Row = 1 : f.MS1.Col = 2
+                                                Return f.MS1.CellBackColor
+                                            End Function))
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+End Class
