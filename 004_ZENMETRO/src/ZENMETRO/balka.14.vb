@@ -265,7 +265,7 @@ Partial Friend Class balka
 			Call mrastt()
 		End If
 	End Sub
-	Private Sub balka_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub balka_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 		' Resizing only happens while IsInitializing is True, and Activated sets it to True.
 		If IsInitializing = False Then Exit Sub
 		' Any error here skips the resize and is otherwise ignored.

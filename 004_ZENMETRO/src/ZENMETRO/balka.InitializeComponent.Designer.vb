@@ -1964,8 +1964,8 @@ Partial Class balka
         Me._Toolbar3_Button4.ToolTipText = "Шарнир справа"
         Me._Toolbar3_Button5.Text = "З"
         Me._Toolbar3_Button5.ToolTipText = "Заделка справа"
-        Me._Toolbar3_Button6.Text = "ЗЗ"
-        Me._Toolbar3_Button6.ToolTipText = "Заделка с обеих сторон"
+        Me._Toolbar3_Button6.Text = "К"
+        Me._Toolbar3_Button6.ToolTipText = "Консоль: заделка слева, свободный конец справа"
         Me.Combo6.Items.AddRange(New Object() {"1", "2", "3", "4", "5"})
         Me.Combo6.Location = New System.Drawing.Point(330, 40)
         Me.Combo6.Name = "Combo6"
@@ -2264,9 +2264,9 @@ Partial Class balka
         Me._Toolbar2_Button2.Text = "▼"
         Me._Toolbar2_Button2.ToolTipText = "Высота эпюры Q больше, эпюры M меньше"
         Me._Toolbar2_Button3.Text = "-"
-        Me._Toolbar2_Button3.ToolTipText = "Масштаб эпюр меньше"
+        Me._Toolbar2_Button3.ToolTipText = "Точки эпюр чаще"
         Me._Toolbar2_Button4.Text = "+"
-        Me._Toolbar2_Button4.ToolTipText = "Масштаб эпюр больше"
+        Me._Toolbar2_Button4.ToolTipText = "Точки эпюр реже"
         Me._Command9_5.Location = New System.Drawing.Point(400, 40)
         Me._Command9_5.Name = "_Command9_5"
         Me._Command9_5.Size = New System.Drawing.Size(54, 23)
@@ -2302,11 +2302,11 @@ Partial Class balka
         Me.Toolbar1.Dock = System.Windows.Forms.DockStyle.None
         Me.ToolStripSeparator1.Visible = False
         Me._Toolbar1_Button1.Text = "+"
-        Me._Toolbar1_Button1.ToolTipText = "Больше значений на эпюрах"
+        Me._Toolbar1_Button1.ToolTipText = "Точки эпюр крупнее"
         Me._Toolbar1_Button2.Text = "-"
-        Me._Toolbar1_Button2.ToolTipText = "Меньше значений на эпюрах"
+        Me._Toolbar1_Button2.ToolTipText = "Точки эпюр мельче"
         Me._Toolbar1_Button3.Text = "*"
-        Me._Toolbar1_Button3.ToolTipText = "Значения в характерных точках"
+        Me._Toolbar1_Button3.ToolTipText = "Эпюры штриховкой"
         Me._Label12_3.Location = New System.Drawing.Point(400, 40)
         Me._Label12_3.Name = "_Label12_3"
         Me._Label12_3.Size = New System.Drawing.Size(112, 16)
