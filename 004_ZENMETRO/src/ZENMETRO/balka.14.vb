@@ -266,7 +266,7 @@ Partial Friend Class balka
 	Private Sub TextBox38_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox38.TextChanged
 		If TextBox38.Text <> "" Then BeginInvoke(New EventHandler(AddressOf balka_Activated), Me, EventArgs.Empty)
 	End Sub
-	Private Sub balka_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub balka_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 		' Resizing only happens while IsInitializing is True, and Activated sets it to True.
 		If IsInitializing = False Then Exit Sub
 		' Any error here skips the resize and is otherwise ignored.
