@@ -8,7 +8,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             Return Strings.Format(Expression, Style)
         End Function
 
+        ' A selection of a RichTextBox in more than one font has no SelectionFont: it becomes the
+        ' default font, bold or not, as VB6's SelBold set the whole selection.
         Public Function FontChangeBold(ByVal CurrentFont As Font, ByVal Bold As Boolean) As Font
+            If CurrentFont Is Nothing Then CurrentFont = Control.DefaultFont
             Return New Font(CurrentFont, If(Bold, CurrentFont.Style Or FontStyle.Bold, CurrentFont.Style And Not FontStyle.Bold))
         End Function
 

@@ -4,7 +4,7 @@ Namespace ZENMETRO
 Partial Friend Class balka
     Inherits Form
 
-    Private Sub Text1_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Text1_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text1.Enter
         Dim Index As Short = Text1.GetIndex(eventSender)
         Dim sss As String = Text1(Index).Text
         If Index <= 2 Or Index = 3 Or Index = 7 Or Index = 11 Or Index = 15 Or Index = 20 Or Index = 22 Or Index = 23 Or Index = 25 Or Index = 30 Or Index = 35 Then
@@ -79,7 +79,7 @@ Partial Friend Class balka
         End If
 102:
     End Sub
-    Private Sub Text1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Text1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Text1.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Dim Index As Short = Text1.GetIndex(eventSender)
         If KeyAscii = 44 Then

@@ -124,7 +124,7 @@ again:
 		
 	End Sub
 	
-	Private Sub Op6_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Op6_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Op6.CheckedChanged
 		' Handlers of this form run only while IsInitializing is True.
 		If Not IsInitializing Then Exit Sub
 		' CheckedChanged fires for both the button that was cleared and the one that was checked.
@@ -147,7 +147,7 @@ again:
 		End If
 	End Sub
 	
-	Private Sub Option1_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Option1_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option1.CheckedChanged
 		If Not IsInitializing Then Exit Sub
 		If eventSender.Checked Then
 			Text1(13).Text = 1800
@@ -155,7 +155,7 @@ again:
 		End If
 	End Sub
 	
-	Private Sub Option2_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Option2_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option2.CheckedChanged
 		If Not IsInitializing Then Exit Sub
 		If eventSender.Checked Then
 			Text1(13).Text = 2900
@@ -163,7 +163,7 @@ again:
 		End If
 	End Sub
 	
-	Private Sub Option3_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Option3_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option3.CheckedChanged
 		If Not IsInitializing Then Exit Sub
 		If eventSender.Checked Then
 			Dim Index As Short = Option3.GetIndex(eventSender)

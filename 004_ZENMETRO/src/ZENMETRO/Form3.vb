@@ -16,6 +16,9 @@ Partial Friend Class Form3
 	Private Sub InitializeComponent()
 		R1 = New System.Windows.Forms.RichTextBox With {.Dock = DockStyle.Fill, .HideSelection = False}
 		Controls.Add(R1)
+		' The report is coloured (redss) before the form is shown; Mono's RichTextBox keeps that
+		' only once its window exists, which asking for its handle makes.
+		Dim h As IntPtr = R1.Handle
 		ClientSize = New Size(700, 560)
 		Text = "Отчет"
 	End Sub

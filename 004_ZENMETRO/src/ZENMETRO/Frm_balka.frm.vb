@@ -47,6 +47,10 @@ Partial Friend Class balka
 
 
     End Sub
+    ' "Справка": the program's help, as Руководство пользователя (mnuspravka(2)) opens it.
+    Public Sub m_spravk15_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_spravk15.Click
+        fdf_Click()
+    End Sub
     Public Sub mnvrprt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnvrprt.Click
         ' Unchecking also unchecks mn_progib(0) and disables fot75, fot50 and fot40. Checking
         ' again does not restore them.

@@ -789,6 +789,8 @@ Partial Class balka
             balkari = 180
         Else
             qpt = 1
+            ' sub_3939 reads the case and the temperature as isluch and qtpr.
+            isluch = qpt : qtpr = tempr
             If qh >= 4 And qh < 6 Then
                 ' Each step sets i1_trans to an index, calls sub_3939 and reads the result back
                 ' from i1_trans. The index must be set again before every call because the result
@@ -893,6 +895,7 @@ Partial Class balka
             ElseIf iogne = 1 Then
                 qpt = 2
                 tempr = 500
+                isluch = qpt : qtpr = tempr
 
                 If qh >= 4 And qh < 6 Then
                     i1_trans = 1

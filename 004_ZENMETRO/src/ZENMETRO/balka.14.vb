@@ -400,10 +400,10 @@ Partial Friend Class balka
 			Text22.Text = "438"
 		End If
         Dim koi As Short
-        ' The creep-table column is kbet - 5, and class 5 shares column 1 with class 6. For
-        ' example, kbet = 9 reads column 4.
+        ' The creep-table column is kbet - 5; B2 to B5, which table 6.12 does not list, read
+        ' column 1 (B10) as B12.5 does. For example, kbet = 9 reads column 4.
         koi = kbet - 5
-		If kbet = 5 Then koi = 1
+		If kbet <= 5 Then koi = 1
 		Dim kans As String
         Dim kansi As Short
         ' fot75, fot50 and fot40 choose rows 1, 2 and 3 of qkpb. If none is checked, kans stays
@@ -540,7 +540,7 @@ Partial Friend Class balka
 			_Text26_0.Visible = True
 		End If
 	End Sub
-	Sub hthy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Sub hthy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles hthy.Click
         Dim kdyh As Short
         Dim krhu As Short
         Dim hues As String

@@ -45,12 +45,12 @@ Partial Friend Class balka
 		
 	End Sub
 	
-	Private Sub Label17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Label17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label17.Click
 		' Clicking this label acts as a click on mnvrprt.
 		mnvrprt_Click(mnvrprt, New System.EventArgs())
 	End Sub
 	
-	Public Sub m_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Public Sub m_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m.Click
 		Dim Index As Short = m.GetIndex(eventSender)
 		sys9 = sys8
 		kbet = Index
@@ -107,7 +107,26 @@ Partial Friend Class balka
 		
 		mksewji1.Text = strvalue & " (мм) - Допустимая ширина непродолжительного раскрытия (метал. арматура)"
 	End Sub
-	Public Sub mn_progib_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	' K divides the design forces into service forces in the crack, deflection and fire reports
+	' (Val reads it from the front of the caption), so zero is refused as in mksewji_Click.
+	Public Sub kprklkf1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kprklkf1.Click
+		
+		Dim strvalue As String
+		Dim j As Short
+		
+		strvalue = InputBox("Введите значение коэффициента (усредненного) приведения расчетных нагрузок к нормативным К", "Трещины", "")
+		j = InStr(1, strvalue, ",", CompareMethod.Text)
+		
+		If j > 0 Then strvalue = Microsoft.VisualBasic.Left(strvalue, j - 1) & "." & Microsoft.VisualBasic.Right(strvalue, Len(strvalue) - j)
+		strvalue = VB6.Format(Val(strvalue), "0.0##")
+		j = InStr(1, strvalue, ",", CompareMethod.Text)
+		
+		If j > 0 Then strvalue = Microsoft.VisualBasic.Left(strvalue, j - 1) & "." & Microsoft.VisualBasic.Right(strvalue, Len(strvalue) - j)
+		If strvalue = "" Or Val(strvalue) = 0 Then Exit Sub
+		
+		kprklkf1.Text = strvalue & " - Коэффициент (усредненный) приведения расчетных нагрузок к нормативным К"
+	End Sub
+	Public Sub mn_progib_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mn_progib.Click
 		Dim Index As Short = mn_progib.GetIndex(eventSender)
 		
 		' Deflection can be switched on only while mnvrprt is checked, and fot75, fot50 and fot40

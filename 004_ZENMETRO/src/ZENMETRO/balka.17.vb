@@ -448,6 +448,25 @@ iop7met3:
         If t = "" Then Exit Sub
         pra.Text = t & " - Процент армирования (0-не учитывать)"
     End Sub
+    ''' <summary>
+    ''' Reserve factors on the required area in selection: ktre for the longitudinal bars, ktre1 for
+    ''' the stirrups. The factor leads the caption, where Val reads it; zero would leave no area.
+    ''' </summary>
+    Public Sub ktre_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles ktre.Click, ktre1.Click
+        Dim t As String
+        Dim tt As Short
+        Dim item As System.Windows.Forms.ToolStripMenuItem = eventSender
+        t = InputBox("Введите значение коэффициента запаса по площади арматуры", "Коэффициент запаса")
+        If t = "" Then Exit Sub
+        tt = InStr(1, t, ",", CompareMethod.Text)
+        sys9 = sys8
+        If tt > 0 Then t = Microsoft.VisualBasic.Left(t, tt - 1) & "." & Microsoft.VisualBasic.Right(t, Microsoft.VisualBasic.Len(t) - tt)
+        t = VB6.Format(Val(t), "0.0##")
+        tt = InStr(1, t, ",", CompareMethod.Text)
+        If tt > 0 Then t = Microsoft.VisualBasic.Left(t, tt - 1) & "." & Microsoft.VisualBasic.Right(t, Microsoft.VisualBasic.Len(t) - tt)
+        If Val(t) <= 0 Then Exit Sub
+        item.Text = t & Mid(item.Text, InStr(1, item.Text, " - "))
+    End Sub
     Public Sub qqq_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles qqq.Click
         qqq.Checked = True
         sys9 = sys8

@@ -180,7 +180,7 @@ metka:
     If rszo.Checked = True Then rszo.Checked = False Else rszo.Checked = True
   End Sub
 	
-	Public Sub rt1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Public Sub rt1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rt1.Click
 		Dim Index As Short = rt1.GetIndex(eventSender)
 		Dim k As Short
 		
@@ -349,6 +349,18 @@ metka:
         Text1(12).Text = VB6.Format(Fix(Math.Abs(Val(st4)) / 10), "0")
         stat()
         If iredd = 0 Then zapoma()
+    End Sub
+
+    ''' <summary>
+    ''' The largest number of stirrup legs that the stirrup selection tries (pop); it must be given
+    ''' when the longitudinal calculation is off (proverka).
+    ''' </summary>
+    Public Sub kst4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kst4.Click
+        Dim st4 As String
+        st4 = InputBox("Введите максимальное количество стержней", "Количество поперечных стержней")
+        If st4 = "" Then Exit Sub
+        sys9 = sys8
+        kst4.Text = VB6.Format(Fix(Math.Abs(Val(st4))), "0") & " - Максимальное количество стержней (при подборе)"
     End Sub
 
     Public Sub shp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles shp.Click

@@ -509,6 +509,22 @@ nn17:
         End If
 	End Sub
 	
+	' Rsw of the stirrups, picked from the list or typed; less_ reads it with Val before a
+	' calculation, so a typed comma becomes a point as in Text20 to Text22.
+	Private Sub Combo4_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Combo4.TextChanged
+		If Me.IsInitializing = False Then Exit Sub
+		
+		Dim ik149 As Short
+		
+        ss = Combo4.Text
+		
+        ik149 = InStr(1, ss, ",")
+        If ik149 > 0 Then
+            ss = Strings.Left(ss, ik149 - 1) & "." & Strings.Right(ss, Len(ss) - ik149)
+            Combo4.Text = ss
+        End If
+	End Sub
+	
 	Private Sub Text26_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text26.Click
 		' Only element 0 of the Text26 array forwards to hrthdcd_Click. Clicks on other elements
 		' do nothing.

@@ -353,6 +353,9 @@ err3:
 		Dim ofs, dss As Double
 		Dim I, dsss As Short
 		Dim sdir As String
+		' sys4 is the processor name that Timer8 reads from the Windows registry: where that read
+		' failed it is empty and Asc fails below, which marks the check as failed, as in Timer8.
+		On Error GoTo errlab7
 		If sys8 = sys8 And sys8 <> "" Then
 			sys9 = sys8
 		End If
@@ -385,7 +388,11 @@ err3:
 		End If
 		               
         Timer8.Enabled = True
+        Exit Sub
 
+errlab7:
+        dsys1 = -1
+        Resume Next
     End Sub
 	
 

@@ -429,7 +429,7 @@ provv:
 provv:
     End Sub
 
-	Private Sub Toolbar4_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Toolbar4_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Toolbar4_Button1.Click, _Toolbar4_Button2.Click, _Toolbar4_Button3.Click, _Toolbar4_Button4.Click
 		Dim a As System.Windows.Forms.ToolStripItem = CType(eventSender, System.Windows.Forms.ToolStripItem)
 		' A click on an unchecked button only checks it; the section change below runs only for a
 		' button that is already checked.

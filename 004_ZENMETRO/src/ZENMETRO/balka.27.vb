@@ -427,7 +427,21 @@ dfhgfd:
         kl.Visible = True
         Exit Sub
     End Sub
-    Private Sub Text15_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    ''' <summary>
+    ''' "Ключ", shown while the copy runs as a demo: opens the key entry Frame6(2) with the request
+    ''' code that tmr8 made. The key is typed into Text15, whose keystrokes start the check of
+    ''' Timer5 to Timer8; Command29 closes the entry.
+    ''' </summary>
+    Private Sub kl_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kl.Click
+        Frame6(2).Text = "Ключ (код " & s11sys & ")"
+        Frame6(2).Visible = True
+        Frame6(2).BringToFront()
+        Text15.Focus()
+    End Sub
+    Private Sub Command29_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command29.Click
+        Frame6(2).Visible = False
+    End Sub
+    Private Sub Text15_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text15.TextChanged
         ' The handler runs only while IsInitializing is True.
         If Not IsInitializing Then Exit Sub
 
@@ -450,7 +464,7 @@ dfhgfd:
 
         sys66 = Text15.Text
     End Sub
-    Private Sub Text15_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Text15_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Text15.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
         ' sys5 collects every key pressed, including control keys such as Backspace.

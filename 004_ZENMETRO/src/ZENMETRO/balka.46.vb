@@ -260,8 +260,11 @@ Partial Friend Class balka
 
     End Sub
 
-    Private Sub _cmdrasch_1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-
+    ' A click on Calculate starts a new fire resistance check: cmdrasch_Click runs ogne1 only with
+    ' iogne = -1, and ogne1 leaves 0 to 3 behind. This handler is joined before the array's, so it
+    ' runs first.
+    Private Sub _cmdrasch_1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _cmdrasch_1.Click
+        iogne = -1
 
     End Sub
 

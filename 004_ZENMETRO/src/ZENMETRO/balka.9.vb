@@ -194,7 +194,6 @@ L3:
 			If usv.Checked Then q = q + q1 : q55 = q55 + q1
 			qrmmaxcrc3 = 0
 			sys9 = sys8
-			MsgBox("!!!!!!")
 			If kot = 4 Then Exit Sub
 		End If
 		' b and h are in cm from here on, after being in metres. All formulas and kg*cm values in

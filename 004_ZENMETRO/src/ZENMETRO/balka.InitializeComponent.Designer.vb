@@ -594,7 +594,7 @@ Partial Class balka
         Me._m_17.Text = "Бетон - задать"
         Me.m.SetIndex(Me._m_17, CType(17, Short))
         Me.kur.Text = "1.0 - Коэффициент условий работы (yb)"
-        Me._hthy_0.Text = "3.4 - Коэффициент ползучести бетона (фb,cr - табл.6.12 СП63.13330.21012)"
+        Me._hthy_0.Text = "2.5 - Коэффициент ползучести бетона (фb,cr - табл.6.12 СП63.13330.21012)"
         Me._hthy_0.Enabled = False
         Me.hthy.SetIndex(Me._hthy_0, CType(0, Short))
         Me._hthy_2.Text = "0.0035 - Относительные деформации сжатого бетона (Eb2 - п.6.1.20 СП63.13330.2012)"
@@ -1101,12 +1101,16 @@ Partial Class balka
         Me._Toolbar4_Button1.Text = "П"
         Me._Toolbar4_Button1.Checked = True
         Me._Toolbar4_Button1.ToolTipText = "Прямоугольное сечение"
+        Me._Toolbar4_Button1.CheckOnClick = True
         Me._Toolbar4_Button2.Text = "I"
         Me._Toolbar4_Button2.ToolTipText = "Двутавровое сечение"
+        Me._Toolbar4_Button2.CheckOnClick = True
         Me._Toolbar4_Button3.Text = "T"
         Me._Toolbar4_Button3.ToolTipText = "Тавровое сечение (полка сверху)"
+        Me._Toolbar4_Button3.CheckOnClick = True
         Me._Toolbar4_Button4.Text = "⊥"
         Me._Toolbar4_Button4.ToolTipText = "Тавровое сечение (полка снизу)"
+        Me._Toolbar4_Button4.CheckOnClick = True
         '
         'Frame3: the given forces M, Q, q or c/Q1, N with their long-term shares
         '
