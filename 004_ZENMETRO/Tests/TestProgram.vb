@@ -6,6 +6,9 @@ Imports ZENMETRO
 ' its non-interactive mode: no prompts and no lock file.
 Friend Module TestProgram
     Friend Function Start() As balka
+        ' Module1 lives as long as the test host: each start counts its batch runs afresh, as a new
+        ' process does (from the seventh the licence checks run).
+        kcom = 0
         Dim t As New Thread(Sub() Global.My.MyApplication.Main(New String() {}))
         t.SetApartmentState(ApartmentState.STA)
         t.IsBackground = True

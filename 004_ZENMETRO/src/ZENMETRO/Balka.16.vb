@@ -209,7 +209,7 @@ again:
 		If Frame2.Text = "Армирование (верхняя)" And kchs = Index And Option3(Index).Checked Then Option3(Index).Checked = False : kchs = -1
 	End Sub
 	
-	Private Sub Option3_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub Option3_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Option3.MouseDown
 		' Dividing converts the WinForms codes to VB6 values. For example, MouseButtons.Left
 		' (&H100000) becomes 1 and Keys.Shift (&H10000) becomes 1.
 		Dim Button As Short = eventArgs.Button \ &H100000
@@ -217,6 +217,8 @@ again:
 		Dim X As Single = eventArgs.X
 		Dim Y As Single = eventArgs.Y
 		Dim Index As Short = Option3.GetIndex(eventSender)
+		' VB6's DblClick of the option buttons, once the second click has checked the button again.
+		If eventArgs.Clicks = 2 Then BeginInvoke(New MethodInvoker(Sub() Option3_DblClick(Index)))
 	End Sub
 End Class
 End Namespace

@@ -522,6 +522,7 @@ nn17:
         If ik149 > 0 Then
             ss = Strings.Left(ss, ik149 - 1) & "." & Strings.Right(ss, Len(ss) - ik149)
             Combo4.Text = ss
+            Combo4.SelectionStart = Len(ss)
         End If
 	End Sub
 	

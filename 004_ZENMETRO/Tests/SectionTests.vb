@@ -1,0 +1,177 @@
+Imports System.Threading
+Imports Xunit
+Imports ZENMETRO
+
+' balka's section design from its own controls: forces mode (Command7), given M and Q (Command1),
+' with the licensed state set by the test.
+Public Class SectionTests
+    Private Shared Sub Forces(f As balka, h As String, b As String, m As String, q As String)
+        SetLicensedState(f)
+        f.Command7.PerformClick()
+        f.Command1.PerformClick()
+        f.Text1(0).Text = h : f.Text1(1).Text = b : f.Text1(20).Text = "4"
+        f.Text1(17).Text = m : f.Text1(16).Text = q : f.Text1(27).Text = "1000"
+    End Sub
+
+    Private Shared Function Counts(f As balka) As String()
+        Return Read(f, Function() f.Text3.Text).Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    ' Closes the first message box that the program shows while a click runs and gives its caption.
+    Private Shared Function ClickAnswering(f As balka, click As Action) As String
+        Dim caption As String = Nothing
+        Dim t As New Thread(Sub()
+                                For i As Integer = 1 To 100
+                                    Thread.Sleep(100)
+                                    caption = Read(f, Function()
+                                                          Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.GetType().Name = "MessageBoxForm")
+                                                          If box Is Nothing Then Return Nothing
+                                                          box.Close()
+                                                          Return box.Text
+                                                      End Function)
+                                    If caption IsNot Nothing Then Exit For
+                                Next
+                            End Sub)
+        t.Start()
+        f.Invoke(click)
+        t.Join()
+        Return caption
+    End Function
+
+    <Fact>
+    Public Sub TSectionIsDesignedAsAFlangeWideRectangle()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         Forces(f, "0.5", "0.2", "1500000", "10000")
+                         ' T with the flange on top (the shape button's picture is not in the test's
+                         ' shadow copy of the program folder): b' = 0.6 m, hf = h - Text1(23) = 0.08 m.
+                         f._Toolbar4_Button1.Checked = False : f._Toolbar4_Button3.Checked = True
+                         f.Text1(15).Text = "0.6" : f.Text1(23).Text = "0.42"
+                         f.cmdrasch(1).PerformClick()
+                     End Sub)
+            ' The flange alone carries Rb bf hf (h0 - hf/2) = 148*60*8*42 > M, so the section is a
+            ' rectangle 60 cm wide: am = 0.0798, As = 9.59 cm2, three 22 mm bars (11.40 cm2) fit the
+            ' web; x = 4.56 cm lies in the flange and Mult = 3550*11.40*(46 - 2.28) gives M/Mult = 0.85.
+            Assert.Equal(3, CInt(Counts(f)(10)))
+            Assert.EndsWith(":0.85", Read(f, Function() f.Text8(0).Text))
+            ' Shear: the concrete alone is enough, Qb = 0.62.
+            Assert.EndsWith(":0.62", Read(f, Function() f.Text8(3).Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SelectionFindsTheLowestSectionOfTheGivenWidth()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         Forces(f, "0.5", "0.2", "500000", "5000")
+                         f.xxx1.PerformClick()
+                     End Sub)
+            ' Heights up to 0.5 m at the fixed width 0.2 m: the lowest that carries M (0.16 m, with
+            ' compressed bars as Am >= Ar) is kept and calculated again, whose drawing warns that
+            ' the cover is thinner than the bars.
+            Assert.Equal("Конструирование", ClickAnswering(f, Sub() f.cmdrasch(0).PerformClick()))
+            Assert.Equal("0.200", Read(f, Function() f.Text1(1).Text))
+            Assert.Equal("0.160", Read(f, Function() f.Text1(0).Text))
+            Assert.EndsWith(":0.91", Read(f, Function() f.Text8(0).Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReportHoldsTheInputAndTheCalculation()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         Forces(f, "0.3", "0.2", "500000", "5000")
+                         f.mnvrprt.PerformClick()
+                         f.ere.PerformClick()
+                     End Sub)
+            Dim r As String = Read(f, Function() Global.My.MyProject.Forms.Form3.R1.Text)
+            Assert.StartsWith("Исходные данные:", r)
+            Assert.Contains("Бетон В25", r)
+            ' Three 18 mm bars carry M but open a crack wider than 0.3 mm: the design is done again
+            ' with more area, three 20 mm bars, whose crack is 0.277 mm (the crack part of the report
+            ' is written only without a command line).
+            Assert.Contains("Прочность сечения обеспечена M <= Rs*As*(h0-0.5*X)=680876", r)
+            Assert.Contains("Расчет на поперечную силу", r)
+            Assert.Equal("Acrc:0.92 (продолж)", Read(f, Function() f.Text23.Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MissingDistributedLoadIsRefused()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         Forces(f, "0.3", "0.2", "500000", "5000")
+                         f.Text1(27).Text = "0"
+                     End Sub)
+            Assert.Equal("Исходные данные", ClickAnswering(f, Sub() f.cmdrasch(1).PerformClick()))
+            Assert.Equal("", Read(f, Function() f.Text3.Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CracksUnderCompressionReadTheFcrcTable()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         Forces(f, "0.3", "0.2", "500000", "5000")
+                         f.Text1(8).Text = "20"
+                         f.mnvrprt.PerformClick()
+                         f.cmdrasch(1).PerformClick()
+                     End Sub)
+            ' N = 20 t at e0 = 25 cm: four 14 mm bars a face; e/h0 = 1.38 and As*As1/(b h0) = 0.19
+            ' give Фcrc = 0.52 from the table and Gsl = 2031 kg/cm2, a crack of 0.18 mm of 0.3.
+            Assert.EndsWith(":0.88", Read(f, Function() f.Text8(4).Text))
+            Assert.Equal("Acrc:0.61 (продолж)", Read(f, Function() f.Text23.Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConcreteClassSetsStrengthsAndCreep()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub() f.m(8).PerformClick())
+            ' B20: Rb 117, Rbt 9.2 kg/cm2; фb,cr 2.8 at 40-75 % humidity (SP 63 table 6.12).
+            Assert.Equal("117.00", Read(f, Function() f.Text1(5).Text))
+            Assert.Equal("9.20", Read(f, Function() f.Text1(6).Text))
+            Assert.StartsWith("2.8 - ", Read(f, Function() f.hthy(0).Text))
+            ' The humidity choice is open while deflection is on, which needs the crack calculation.
+            f.Invoke(Sub()
+                         f.mnvrprt.PerformClick()
+                         f.mn_progib(0).PerformClick()
+                         f.fot40.PerformClick()
+                     End Sub)
+            Assert.StartsWith("4.0 - ", Read(f, Function() f.hthy(0).Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KeyMenuOpensTheKeyEntryAndTheDemoStays()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub() f.kl.PerformClick())
+            Assert.True(Read(f, Function() f._Frame6_2.Visible))
+            Assert.Equal("Ключ (код " & s11sys & ")", Read(f, Function() f._Frame6_2.Text))
+            f.Invoke(Sub() f.Command29.PerformClick())
+            Assert.False(Read(f, Function() f._Frame6_2.Visible))
+            Assert.True(Read(f, Function() f.kl.Visible))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+End Class
