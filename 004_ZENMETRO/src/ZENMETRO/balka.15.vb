@@ -126,6 +126,11 @@ Partial Friend Class balka
 		
 		kprklkf1.Text = strvalue & " - Коэффициент (усредненный) приведения расчетных нагрузок к нормативным К"
 	End Sub
+	' kprklkf(2), "ls <= 40*ds и ls <= 40см", is read by the crack spacing: a click switches it.
+	Public Sub kprklkf_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kprklkf.Click
+		Dim Index As Short = kprklkf.GetIndex(eventSender)
+		If Index = 2 Then kprklkf(2).Checked = Not kprklkf(2).Checked
+	End Sub
 	Public Sub mn_progib_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mn_progib.Click
 		Dim Index As Short = mn_progib.GetIndex(eventSender)
 		
