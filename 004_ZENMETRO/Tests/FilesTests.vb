@@ -79,6 +79,7 @@ Public Class FilesTests
     ' The program run by MailboxImportFillsTheScheme: the state a passed licence check leaves (Timer10
     ' writes "ok" then), the companion's message, every question answered Yes or OK.
     Public Shared Sub Main()
+        If Environment.GetEnvironmentVariable("ZENMETRO_TESTS_RUN") = "fire" Then SectionTests.Fire() : Return
         Dim f As balka = Start()
         f.Invoke(Sub()
                      SetLicensedState(f)
@@ -97,7 +98,7 @@ Public Class FilesTests
     End Sub
 
     ' Runs a program to its end (two minutes at most) and gives what it printed.
-    Private Shared Function Run(si As ProcessStartInfo) As String
+    Friend Shared Function Run(si As ProcessStartInfo) As String
         Using p As Process = Process.Start(si)
             Dim output = If(si.RedirectStandardOutput, p.StandardOutput.ReadToEndAsync(), Nothing)
             Dim ended As Boolean = p.WaitForExit(120000)
@@ -107,7 +108,7 @@ Public Class FilesTests
         End Using
     End Function
 
-    Private Shared Sub AnswerBoxes()
+    Friend Shared Sub AnswerBoxes()
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
             box.DialogResult = If(box.Controls.OfType(Of Button)().Any(Function(b) b.Text = "Yes"), DialogResult.Yes, DialogResult.OK)
         Next

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Threading
 Imports Xunit
 Imports ZENMETRO
@@ -20,33 +19,9 @@ Public Class SchemeTests
         f.Text10.Text = "1"
     End Sub
 
-    ' Module1's globals outlive a program start in this test process, so each test puts them back as
-    ' the start left them. ss, the program's shared scratch string, is empty at a real start: the
-    ' licence timers read it then (Timer8 keeps it in sys9 when the key file is missing).
-    Private Shared saved As Dictionary(Of FieldInfo, Object)
-
-    Private Shared Function Begin() As balka
-        ss = ""
-        Dim f As balka = Start()
-        saved = GetType(Module1).GetFields(BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).ToDictionary(Function(x) x, Function(x) CopyOf(x.GetValue(Nothing)))
-        Return f
-    End Function
-
-    Private Shared Sub Finish(f As balka)
-        Close(f)
-        For Each kv In saved
-            kv.Key.SetValue(Nothing, CopyOf(kv.Value))
-        Next
-    End Sub
-
-    Private Shared Function CopyOf(o As Object) As Object
-        If TypeOf o Is Array Then Return CType(o, Array).Clone()
-        Return o
-    End Function
-
     <Fact>
     Public Sub TwoSpanBeamUnderUniformLoadHasContinuousBeamMoments()
-        Dim f As balka = Begin()
+        Dim f As balka = Start()
         Try
             f.Invoke(Sub() TwoSpanBeam(f))
             ' M at the middle support = -q L^2 / 8 = -4.5 tm; the largest span moment is
@@ -57,13 +32,13 @@ Public Class SchemeTests
             Assert.Equal(2.25, qrmaxi(7, 1), 2)
             Assert.Equal(3.75, qrmaxi(8, 1), 2)
         Finally
-            Finish(f)
+            Close(f)
         End Try
     End Sub
 
     <Fact>
     Public Sub RaschProletDesignsEverySpanAndKeepsItsResults()
-        Dim f As balka = Begin()
+        Dim f As balka = Start()
         Try
             f.Invoke(Sub()
                          TwoSpanBeam(f)
@@ -78,13 +53,32 @@ Public Class SchemeTests
             Next
             Assert.EndsWith(":0.94", Read(f, Function() f.Text8(0).Text))
         Finally
-            Finish(f)
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SpanMomentAboveTheSupportMomentIsCheckedOnTheBottomBars()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         TwoSpanBeam(f)
+                         f.Text10.Text = "0.1"     ' span 2, chosen last, carries 0.1 t/m
+                         SetLicensedState(f)
+                         f.rasch_prolet.PerformClick()
+                     End Sub)
+            ' M at the middle support = -(1 + 0.1) 6^2 / 16 = -2.48 tm; the span moment of span 1,
+            ' 3.35 tm, is the larger, so its final check runs on the bottom bars as they lie.
+            Assert.InRange(qrmmaxi(7, 3), 3.3, 3.4)
+            Assert.EndsWith(":0.90", Split(st14(22, 7), "^")(0))
+        Finally
+            Close(f)
         End Try
     End Sub
 
     <Fact>
     Public Sub PointForceBeyondTheSpanIsMarkedAndReported()
-        Dim f As balka = Begin()
+        Dim f As balka = Start()
         Dim title As String = ""
         ' The message box is modal: it is read and closed from this thread.
         Dim answer As New Thread(Sub()
@@ -120,7 +114,7 @@ Public Class SchemeTests
                                                 Return f.MS1.CellBackColor
                                             End Function))
         Finally
-            Finish(f)
+            Close(f)
         End Try
     End Sub
 End Class

@@ -139,6 +139,62 @@ Public Class SectionTests
         End Try
     End Sub
 
+    ' The deflection is calculated in scheme mode only (Combo1(1) hidden), span by span.
+    <Fact>
+    Public Sub DeflectionOfASpanInSchemeMode()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         SetLicensedState(f)
+                         f.Command7.PerformClick() : f.Command1.PerformClick() : f.Command7.PerformClick()
+                         f.Text1(2).Text = "6" : f.Text10.Text = "1"
+                         f.mnvrprt.PerformClick()
+                         f.mn_progib(0).PerformClick()
+                         f.rasch_prolet.PerformClick()
+                     End Sub)
+            ' A simple beam of 6 m under 1 t/m (M = 4.5 tm) on 0.3 x 0.2 m: f = 5/48 L^2 (1/r), with the
+            ' curvature of the cracked section, is 36.7 mm, above L/200 = 30 mm.
+            Assert.Equal("36.7 мм", Read(f, Function() f.Text25.Text))
+            Assert.Equal(System.Drawing.Color.Red, Read(f, Function() f.Text25.BackColor))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    ' Fire resistance is checked only without a command line: the test runs this assembly again as
+    ' the program's host (FilesTests.Main runs Fire below) and reads what it prints.
+    <Fact>
+    Public Sub FireResistanceOfASlab()
+        Dim si As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZENMETRO.Tests.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        si.EnvironmentVariables("ZENMETRO_TESTS_RUN") = "fire"
+        Assert.Contains("fire R109/--", FilesTests.Run(si))
+    End Sub
+
+    ' A slab 0.15 m thick and 1 m wide under M = 300000 kg*cm, designed by selection: Text29 gives
+    ' the rating by loss of bearing capacity, R109 (the second rating needs the check mode).
+    Friend Shared Sub Fire()
+        Dim f As balka = Start()
+        f.Invoke(Sub()
+                     SetLicensedState(f)
+                     Dim answer As New System.Windows.Forms.Timer With {.Interval = 200}
+                     AddHandler answer.Tick, Sub() FilesTests.AnswerBoxes()
+                     answer.Start()
+                 End Sub)
+        ' The demo message of the start is up (modal) until the timer answers it.
+        Do While Read(f, Function() Application.OpenForms.Cast(Of Form)().Any(Function(x) x.Modal))
+            Thread.Sleep(100)
+        Loop
+        f.Invoke(Sub()
+                     f.Text1(0).Text = "0.15" : f.Text1(1).Text = "1"
+                     f.Command4.PerformClick()     ' "Плита"
+                     f.mn_progib(1).PerformClick()
+                     f.Text1(17).Text = "300000" : f.Text1(27).Text = "1000"
+                     f.cmdrasch(1).PerformClick()
+                 End Sub)
+        Console.WriteLine("fire " & Read(f, Function() f.Text29.Text))
+        Environment.Exit(0)
+    End Sub
+
     <Fact>
     Public Sub ConcreteClassSetsStrengthsAndCreep()
         Dim f As balka = Start()

@@ -59,12 +59,16 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Protected Overrides Sub HookUpEvents(ByVal o As TextBox)
             AddHandler o.TextChanged, Sub(s, e) RaiseEvent TextChanged(s, e)
             AddHandler o.Click, Sub(s, e) RaiseEvent Click(s, e)
-            ' Mono grabs the mouse for a box that a click focuses once Enter returns: had the handler
-            ' shown a modal box, that box took the button's release and every later click would come
-            ' back to this box. Enter is raised once the click is handled.
-            AddHandler o.Enter, Sub(s, e) o.BeginInvoke(New MethodInvoker(Sub() RaiseEvent Enter(s, e)))
+            AddHandler o.Enter, AfterClick(Sub(s, e) RaiseEvent Enter(s, e))
             AddHandler o.KeyPress, Sub(s, e) RaiseEvent KeyPress(s, e)
         End Sub
+        ' Mono grabs the mouse for a box that a click focuses once Enter returns: had the handler
+        ' shown a modal box, that box took the button's release and every later click would come
+        ' back to this box. The handler given runs once the click is handled (the program's plain
+        ' boxes that prompt on Enter are joined through it too).
+        Public Shared Function AfterClick(ByVal h As EventHandler) As EventHandler
+            Return Sub(s, e) CType(s, Control).BeginInvoke(h, s, e)
+        End Function
     End Class
 
     Public Class RadioButtonArray

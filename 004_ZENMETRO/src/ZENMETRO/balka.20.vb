@@ -248,7 +248,7 @@ nn17:
         If ikons = 0 Then rism()
 	End Sub
 	
-	Private Sub Text10_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text10.Enter
+	Private Sub Text10_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -263,7 +263,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-	Private Sub Text100_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text100.Enter
+	Private Sub Text100_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -274,7 +274,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-    Private Sub Text14_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text14.Enter
+    Private Sub Text14_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -285,7 +285,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-	Private Sub Text140_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text140.Enter
+	Private Sub Text140_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -296,7 +296,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-	Private Sub Text16_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text16.Enter
+	Private Sub Text16_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")
@@ -307,7 +307,7 @@ nn17:
 		Command9.Item(7).Focus()
 	End Sub
 	
-	Private Sub Text160_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text160.Enter
+	Private Sub Text160_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		ss = InputBox("Задайте значение", "Исходные данные")
 		Dim ik149 As Short
         ik149 = InStr(1, ss, ",")

@@ -253,7 +253,8 @@ Namespace ZENMETRO
                 Label13(0).Text = "> Итоговая проверка на момент " & vnime : Label13(0).Refresh() : Pb2.Value = 3
                 If trsch = -1 Then mnvrprt.CheckState = System.Windows.Forms.CheckState.Checked : If i105 = -1 Then mn_progib(0).CheckState = System.Windows.Forms.CheckState.Checked
                 qmmx = 0
-                krpsh = 1
+                ' Only the support moment's check runs with the faces exchanged (as modras does).
+                If Math.Abs(qrmmax1) >= qrmmax3 Then krpsh = 1
                 cmdrasch_Click(cmdrasch(1), New System.EventArgs())
                 krpsh = 0
             End If
