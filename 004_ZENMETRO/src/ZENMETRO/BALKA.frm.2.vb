@@ -136,7 +136,7 @@ Partial Class balka
 
             My.Computer.Clipboard.Clear()
             ' P1 is white only while ris() draws the copy that goes to the clipboard.
-            P1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            P1.BackColor = VB6.TranslateColor(&H8000000F)
 656:
 
         Else
@@ -270,7 +270,7 @@ Partial Class balka
             SendMessage(Form3.R1.Handle.ToInt32, &H302, 0, 0)
             My.Computer.Clipboard.Clear()
 345:
-            P1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            P1.BackColor = VB6.TranslateColor(&H8000000F)
         End If
         kot = 0
         ' With a command-line argument, the report is built without showing Form3 or redrawing.

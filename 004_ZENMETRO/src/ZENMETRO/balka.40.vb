@@ -137,8 +137,8 @@ Partial Friend Class balka
 	End Sub
 	Private Sub zas()
 		If ergr.Checked Then
-			Text1(30).BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-			Text1(35).BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+			Text1(30).BackColor = VB6.TranslateColor(&H8000000F)
+			Text1(35).BackColor = VB6.TranslateColor(&H8000000F)
 			Text1(30).ReadOnly = True
 			Text1(35).ReadOnly = True
 			Text1(35).Text = "-"
