@@ -7,7 +7,8 @@ Imports Xunit
 
 Public Class CommandTests
     ' Two foundations: Ф1 with meshes, upright bars and loops; Ф2 on a pile, with a round podk,
-    ' pile bars (code 600) and hooked bars (13), mirrored in X and turned by 90°.
+    ' pile bars (code 600) and hooked bars (13), mirrored in X and turned by 90°. Ф1's loops (18 mm)
+    ' and Ф2's hooked bars (8 mm) are of one series.
     Const Foundations As String = "A500,A240,A500,A240
 2
 Ф1,fund,B15,B15,B7.5,B25,B7.5,0,0,0,N,0
@@ -19,7 +20,7 @@ arm,2,12,11,2000,-950,-950,62,950,1900
 arm,2,10,7,1200,-550,-550,350,550,1100
 arm,1,10,7,1200,-550,-550,340,550,1100
 arm,7,16,-250,-250,50,1150
-arm,8,8,200,500,-275,-275,-275,275,275,275,275,-275,1150
+arm,8,18,200,500,-275,-275,-275,275,275,275,275,-275,1150
 next
 Ф2,fund,B20 F100 W4,B15,B7.5,B25,B7.5,6000,0,90,X,0
 sv,100,6000,0,-3000,600,600,3000
@@ -27,7 +28,7 @@ pl1,1,5000,-1000,0,2000,1500,500
 podk,100,6000,0,500,800,800,600
 arm,600,16,8,600,600,50,6000,0,-2950,400
 8,200
-arm,13,12,100,100,5050,-950,6950,-950,450
+arm,13,8,100,100,5050,-950,6950,-950,450
 end
 "
 
@@ -52,6 +53,8 @@ end
             Assert.All(found, Sub(i) Assert.Equal(h.All(Of Level)()(1).Id.IntegerValue, i.LevelId.IntegerValue))
             Assert.Equal(72, h.All(Of RebarBarType)().Count)
             Assert.Equal("12-А500", h.All(Of RebarBarType)().Single(Function(t) t.Name = "12-А500_ZENMETRO_F1").LookupParameter("Арм.Наименование").AsString())
+            ' The 8 mm type is named in full, not as a part of the 18 mm type's name made before it.
+            Assert.Equal("8-А240", h.All(Of RebarBarType)().Single(Function(t) t.Name = "8-A240_ZENMETRO_F2").LookupParameter("Арм.Наименование").AsString())
 
             Dim bars = h.All(Of Rebar)()
             Assert.Equal({7, 10}, found.Select(Function(i) bars.Where(Function(b) b.GetHostId().IntegerValue = i.Id.IntegerValue).Count()))
@@ -76,13 +79,13 @@ end
         Using h As New Host(0)
             Dim rtr = h.WriteRtr("g.rtr", "G
 #Земля;ИГЭ1;0;0;0;-2000;10000;0;0;-2500;10000;10000;0;-3000;0;10000;0;-2200
-#Земля;ИГЭ2;0;0;-2000;-6000;10000;0;-2500;-6500;10000;10000;-3000;-7000;0;10000;-2200;-6200
+#Земля;ИГЭ10;0;0;-2000;-6000;10000;0;-2500;-6500;10000;10000;-3000;-7000;0;10000;-2200;-6200
 $$kol:        2
 $$X:      1000.000
 $$Y:      2000.000
 $$kol1:00002
 ИГЭ1;R150G110B60#
-ИГЭ2;R210G190B120#
+ИГЭ10;R210G190B120#
 ")
             ' Twice in one add-in session: the second run finds the family and the types made.
             For run = 1 To 2
@@ -98,12 +101,13 @@ $$kol1:00002
                 Assert.Equal(4, Module1.list.Count)
             Next
 
-            Assert.Equal({"ИГЭ1_ZENMETRO", "ИГЭ2_ZENMETRO"}, h.All(Of FamilySymbol)().Select(Function(s) s.Name))
+            Assert.Equal({"ИГЭ1_ZENMETRO", "ИГЭ10_ZENMETRO"}, h.All(Of FamilySymbol)().Select(Function(s) s.Name))
             Dim layers = h.All(Of FamilyInstance)()
-            Assert.Equal({"ИГЭ1_ZENMETRO", "ИГЭ2_ZENMETRO", "ИГЭ1_ZENMETRO", "ИГЭ2_ZENMETRO"}, layers.Select(Function(l) l.Name))
+            Assert.Equal({"ИГЭ1_ZENMETRO", "ИГЭ10_ZENMETRO", "ИГЭ1_ZENMETRO", "ИГЭ10_ZENMETRO"}, layers.Select(Function(l) l.Name))
             Assert.Equal("(-1000, -2000, 0)", Host.Mm(layers(1).Location.Point))
             Assert.Equal(10000, layers(1).LookupParameter("X2").AsDouble() * Host.FootToMm, 0)
             Assert.Equal(-2000, layers(1).LookupParameter("Верх1").AsDouble() * Host.FootToMm, 0)
+            ' ИГЭ1's material does not reach ИГЭ10's records.
             Assert.Equal("Песок", h.Doc.GetElement(layers(1).Parameter(BuiltInParameter.MATERIAL_ID_PARAM).AsElementId()).Name)
             Dim clay = h.All(Of Material)().Single(Function(m) m.Name = "Глина").Color
             Assert.Equal({150, 110, 60}, {clay.Red, clay.Green, clay.Blue}.Select(Function(c) CInt(c)))

@@ -256,11 +256,11 @@ ee:
             sFileText = Mid(sFileText, obr, obr2 - obr)
             With dllForm1.dgv1
                 For i = 1 To .RowCount
-                    ' Each record is written as "#Земля;<name>" and gets the chosen material in
+                    ' Each record is written as "#Земля;<name>;" and gets the chosen material in
                     ' place of "Земля". Every row needs a material picked in column 1, since a
                     ' Nothing value cannot be turned into a string.
-                    r = "#" + "Земля;" + .Item(0, i - 1).Value.ToString
-                    rabochkol = "#" + .Item(1, i - 1).Value.ToString + ";" + .Item(0, i - 1).Value.ToString
+                    r = "#" + "Земля;" + .Item(0, i - 1).Value.ToString + ";"
+                    rabochkol = "#" + .Item(1, i - 1).Value.ToString + ";" + .Item(0, i - 1).Value.ToString + ";"
                     ' When the chosen material is already "Земля", the text is left as is.
                     If r <> rabochkol Then
                         sFileText = Replace(sFileText, r, rabochkol)

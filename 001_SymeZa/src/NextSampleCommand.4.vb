@@ -43,7 +43,7 @@ Partial Public Class NextSampleCommand
                         namerebbb = Format(i, "0") & "-" & rmas
                         ' Only the type of the first matching bar is edited; when nothing matches,
                         ' this pass does nothing.
-                        Dim rebars As List(Of Rebar) = New FilteredElementCollector(doc).OfClass(GetType(Rebar)).Cast(Of Rebar)().Where(Function(r) r.Name.Contains(namerebbb)).ToList()
+                        Dim rebars As List(Of Rebar) = New FilteredElementCollector(doc).OfClass(GetType(Rebar)).Cast(Of Rebar)().Where(Function(r) r.Name = namerebbb).ToList()
 
                         If rebars.Count > 0 Then
 

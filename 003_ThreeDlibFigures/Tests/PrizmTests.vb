@@ -14,6 +14,7 @@ Public Class PrizmTests
     <Fact>
     Public Sub SixDistinctPointsAreValid()
         Assert.True(Make(A, B, C, D, E, F).IsValid)
+        Assert.True(Make(New Vector4(0, 0, 0, 0), B, C, D, E, F).IsValid)  ' only the six points given count
     End Sub
 
     <Fact>

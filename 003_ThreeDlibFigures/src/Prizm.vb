@@ -221,7 +221,7 @@ Public Class Prizm
         Dim i As Integer
         Dim j As Integer
         For i = 0 To 5
-            For j = i + 1 To 6
+            For j = i + 1 To 5
                 If pts(i) = pts(j) Then Return False
             Next
         Next
