@@ -54,8 +54,6 @@ namespace Osadka
             sdir = "";
             sys9 = sys8;
 
-            // Registry names are stored with each character code lowered by a fixed amount: 3, 1,
-            // 2, 4 or 5, depending on the string. Each string must keep its own amount.
             cboHKey.SelectedIndex = 0;
 
             sss = cboHKey.Text;
