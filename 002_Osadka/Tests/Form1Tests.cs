@@ -1,5 +1,6 @@
 using System.Drawing;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using Osadka.My;
 using Xunit;
@@ -29,6 +30,17 @@ namespace Osadka.Tests
         {
             grid.Row = row;
             return Enumerable.Range(0, cols).Select(col => { grid.Col = col; return grid.Text; }).ToArray();
+        }
+
+        // The WM_CHAR message of each key, as a keystroke in the focused box sends it: SendKeys
+        // reaches no window here, as none is active without a window manager.
+        private static void Type(Control box, string keys)
+        {
+            var wndProc = typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance);
+            foreach (char key in keys)
+            {
+                wndProc.Invoke(box, new object[] { Message.Create(box.Handle, 0x0102, (System.IntPtr) key, System.IntPtr.Zero) });
+            }
         }
 
         [Fact]
@@ -116,16 +128,20 @@ namespace Osadka.Tests
         }
 
         [Fact]
-        public void KeyEntryLocksTheFormUntilItsCountEnds()
+        public void TypedKeyIsRefusedAndLocksTheFormUntilItsCountEnds()
         {
-            f.sys6 = "12345678";
+            f.kl.Visible = false;
+            Type(f.Text15, "12345678");
+            Assert.Equal("12345678", f.Text15.Text);
+            Assert.Equal("12345678", f.sys6);
             f.Timer10.Interval = 1;
             f.Command29.PerformClick();
             Assert.False(f.Frame1.Enabled);
             Assert.False(f.mnufile.Available);
-            // The check fails here: the registration step never starts.
-            Assert.False(f.Timer4.Enabled);
+            // The typed key reaches Timer2_Tick and yyy, which refuse it and show the key menu
+            // again; the registration step never starts.
             Assert.True(f.kl.Available);
+            Assert.False(f.Timer4.Enabled);
 
             var clock = System.Diagnostics.Stopwatch.StartNew();
             while (f.Timer10.Enabled && clock.ElapsedMilliseconds < 10000)

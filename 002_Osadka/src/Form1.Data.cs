@@ -14,7 +14,7 @@ namespace Osadka
         internal double qll, qdd;
         private string ss;
         private string s11sys, sys5, sys8, sys9;
-        // The code that Command29 reads.
+        // The code typed into Text15 (Text15_KeyPress), that Command29 reads.
         internal string sys6;
         private short dott;
         private double dsys2, dsys3;

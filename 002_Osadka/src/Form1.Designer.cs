@@ -205,6 +205,7 @@ namespace Osadka
             Frame8.Text = "Ключ";
             Frame8.SetBounds(396, 344, 380, 64);
             Text15.SetBounds(8, 26, 180, 20);
+            Text15.KeyPress += Text15_KeyPress;
             Command29.Text = "Ввод";
             Command29.SetBounds(196, 22, 92, 28);
             Command29.Click += Command29_Click;

@@ -7,7 +7,7 @@ using Microsoft.VisualBasic.CompilerServices;
 namespace Osadka
 {
     // The key check that Command29 runs, in the form that ZENMETRO's balka holds it (Timer2_Tick,
-    // Timer4_Tick, yyy, Timer10_Tick, cmdGetValue_Click, GetRegKeyValue).
+    // Timer4_Tick, yyy, Timer10_Tick, cmdGetValue_Click, GetRegKeyValue, Text15_KeyPress).
     internal partial class Form1
     {
         private string sys, sys1, sys2, sys3, sys4, sys11, sys22, sys33, sys44, shomedir;
@@ -480,6 +480,28 @@ namespace Osadka
                 // "Ключ...(ожидайте---> 3)". The dash count shrinks by one per tick.
                 kl.Text = "Ключ...(ожидайте" + new string('-', dott) + ">" + Conversion.Str(dott) + ")";
                 dott = (short) (dott - 1);
+            }
+        }
+
+        // balka's Timer5, restarted on each key, has no counterpart here.
+        private void Text15_KeyPress(object eventSender, KeyPressEventArgs eventArgs)
+        {
+            short KeyAscii = (short) Strings.Asc(eventArgs.KeyChar);
+
+            // sys5 collects every key pressed, including control keys such as Backspace.
+            sys5 = sys5 + Strings.Chr(KeyAscii);
+            if (Operators.CompareString(sys5, sys5, false) == 0)
+            {
+                sys6 = sys5;
+            }
+            else
+            {
+                sys6 = sys5;
+            }
+            eventArgs.KeyChar = Strings.Chr(KeyAscii);
+            if (KeyAscii == 0)
+            {
+                eventArgs.Handled = true;
             }
         }
 
