@@ -70,6 +70,29 @@ namespace Osadka.Tests
         }
 
         [Fact]
+        public void PeatDepthMarksTheLayerThatHoldsIt()
+        {
+            Dialogs.Answer(f.Command1.PerformClick, "Sand", "1.5", "2000", "1.85", "30", "0.3", "0", "28", "0.1", "0.5");
+            Dialogs.Answer(f.Command1.PerformClick, "Peat", "2", "500", "1.1", "10", "0.4", "0", "8", "0.1", "0.5");
+            System.Func<string[]> marks = () =>
+            {
+                f.Command16.PerformClick();
+                sloi table = MyProject.Forms.sloi;
+                string[] column = { Cells(table.ms1, 1, 8)[7], Cells(table.ms1, 2, 8)[7] };
+                table.Close();
+                return column;
+            };
+
+            // A tick sets CheckState, as a click does: Mono raises CheckStateChanged for that alone.
+            Assert.Equal(new[] { "Слои торфа" }, Dialogs.Answer(() => f.Check3.CheckState = CheckState.Checked, ""));
+            Assert.Equal(new[] { "Нет", "Нет" }, marks());
+
+            f.Check3.Checked = false;
+            Assert.Equal(new[] { "Слои торфа", "Слои торфа" }, Dialogs.Answer(() => f.Check3.CheckState = CheckState.Checked, "2,0", ""));
+            Assert.Equal(new[] { "Нет", "Да" }, marks());
+        }
+
+        [Fact]
         public void InfluencingPilesAreAddedAndDeleted()
         {
             f.Text1[9].Text = "0.3";

@@ -1,5 +1,6 @@
 using System;
 using Microsoft.VisualBasic;
+using Osadka.My;
 
 namespace Osadka
 {
@@ -60,6 +61,35 @@ namespace Osadka
             Array.Resize(ref values, values.Length + 1);
             values[values.Length - 1] = value;
             return values;
+        }
+
+        // Ticking Check3 asks for the depths of the peat layers, in m, one at a time as Command1
+        // asks for a layer's values, and lists them in sloi1's grid in place of the earlier ones,
+        // for Command16 to mark the soil layers that hold them. An empty reply, including Cancel,
+        // ends the list.
+        private void Check3_CheckStateChanged(object eventSender, EventArgs eventArgs)
+        {
+            if (!Check3.Checked)
+            {
+                return;
+            }
+            AxMSFlexGridLib.AxMSFlexGrid depths = MyProject.Forms.sloi1.ms1;
+            depths.Rows = 1;
+            while (true)
+            {
+                ss = Interaction.InputBox("Задайте глубину слоя торфа" + Conversion.Str(depths.Rows) + ", м:", "Слои торфа");
+                if (ss == "")
+                {
+                    return;
+                }
+                depths.Rows = depths.Rows + 1;
+                depths.Row = depths.Rows - 1;
+                depths.Col = 0;
+                depths.Text = Conversion.Str(depths.Row);
+                depths.Col = 1;
+                // A comma is turned into a point before Val, as in Command1.
+                depths.Text = Conversion.Str(Conversion.Val(ss.Replace(",", ".")));
+            }
         }
 
         // The captions that edwdfv_Click tests: the shape of the base, and a pile cap or not.

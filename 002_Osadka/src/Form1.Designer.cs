@@ -190,6 +190,7 @@ namespace Osadka
             Command16.Click += Command16_Click;
             Check3.Text = "Учет слоев торфа";
             Check3.SetBounds(8, 96, 200, 24);
+            Check3.CheckStateChanged += Check3_CheckStateChanged;
             Command18.Text = "?";
             Command18.SetBounds(252, 94, 36, 28);
             Command18.Click += Command18_Click;

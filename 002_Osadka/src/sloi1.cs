@@ -17,7 +17,8 @@ namespace Osadka
             ms1.Text = "№";
             ms1.Col = 1;
             ms1.Text = "Глубина, м";
-            ms1.Row = 1;
+            // No depth until Form1.Check3 is ticked: a blank row would read as depth 0.
+            ms1.Rows = 1;
             Controls.Add(ms1);
             Text = "Слои торфа";
         }
