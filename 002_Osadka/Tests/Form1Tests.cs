@@ -1,5 +1,6 @@
 using System.Drawing;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using Osadka.My;
 using Xunit;
@@ -31,6 +32,17 @@ namespace Osadka.Tests
             return Enumerable.Range(0, cols).Select(col => { grid.Col = col; return grid.Text; }).ToArray();
         }
 
+        // The WM_CHAR message of each key, as a keystroke in the focused box sends it: SendKeys
+        // reaches no window here, as none is active without a window manager.
+        private static void Type(Control box, string keys)
+        {
+            var wndProc = typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance);
+            foreach (char key in keys)
+            {
+                wndProc.Invoke(box, new object[] { Message.Create(box.Handle, 0x0102, (System.IntPtr) key, System.IntPtr.Zero) });
+            }
+        }
+
         [Fact]
         public void LayerTableShowsTheEnteredLayers()
         {
@@ -55,6 +67,29 @@ namespace Osadka.Tests
 
             table.Close();
             Assert.True(f.Enabled);
+        }
+
+        [Fact]
+        public void PeatDepthMarksTheLayerThatHoldsIt()
+        {
+            Dialogs.Answer(f.Command1.PerformClick, "Sand", "1.5", "2000", "1.85", "30", "0.3", "0", "28", "0.1", "0.5");
+            Dialogs.Answer(f.Command1.PerformClick, "Peat", "2", "500", "1.1", "10", "0.4", "0", "8", "0.1", "0.5");
+            System.Func<string[]> marks = () =>
+            {
+                f.Command16.PerformClick();
+                sloi table = MyProject.Forms.sloi;
+                string[] column = { Cells(table.ms1, 1, 8)[7], Cells(table.ms1, 2, 8)[7] };
+                table.Close();
+                return column;
+            };
+
+            // A tick sets CheckState, as a click does: Mono raises CheckStateChanged for that alone.
+            Assert.Equal(new[] { "Слои торфа" }, Dialogs.Answer(() => f.Check3.CheckState = CheckState.Checked, ""));
+            Assert.Equal(new[] { "Нет", "Нет" }, marks());
+
+            f.Check3.Checked = false;
+            Assert.Equal(new[] { "Слои торфа", "Слои торфа" }, Dialogs.Answer(() => f.Check3.CheckState = CheckState.Checked, "2,0", ""));
+            Assert.Equal(new[] { "Нет", "Да" }, marks());
         }
 
         [Fact]
@@ -116,16 +151,20 @@ namespace Osadka.Tests
         }
 
         [Fact]
-        public void KeyEntryLocksTheFormUntilItsCountEnds()
+        public void TypedKeyIsRefusedAndLocksTheFormUntilItsCountEnds()
         {
-            f.sys6 = "12345678";
+            f.kl.Visible = false;
+            Type(f.Text15, "12345678");
+            Assert.Equal("12345678", f.Text15.Text);
+            Assert.Equal("12345678", f.sys6);
             f.Timer10.Interval = 1;
             f.Command29.PerformClick();
             Assert.False(f.Frame1.Enabled);
             Assert.False(f.mnufile.Available);
-            // The check fails here: the registration step never starts.
-            Assert.False(f.Timer4.Enabled);
+            // The typed key reaches Timer2_Tick and yyy, which refuse it and show the key menu
+            // again; the registration step never starts.
             Assert.True(f.kl.Available);
+            Assert.False(f.Timer4.Enabled);
 
             var clock = System.Diagnostics.Stopwatch.StartNew();
             while (f.Timer10.Enabled && clock.ElapsedMilliseconds < 10000)

@@ -190,6 +190,7 @@ namespace Osadka
             Command16.Click += Command16_Click;
             Check3.Text = "Учет слоев торфа";
             Check3.SetBounds(8, 96, 200, 24);
+            Check3.CheckStateChanged += Check3_CheckStateChanged;
             Command18.Text = "?";
             Command18.SetBounds(252, 94, 36, 28);
             Command18.Click += Command18_Click;
@@ -205,6 +206,7 @@ namespace Osadka
             Frame8.Text = "Ключ";
             Frame8.SetBounds(396, 344, 380, 64);
             Text15.SetBounds(8, 26, 180, 20);
+            Text15.KeyPress += Text15_KeyPress;
             Command29.Text = "Ввод";
             Command29.SetBounds(196, 22, 92, 28);
             Command29.Click += Command29_Click;
