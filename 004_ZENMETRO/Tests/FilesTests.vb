@@ -65,6 +65,33 @@ Public Class FilesTests
         Assert.True(File.Exists(IO.Path.Combine(Folder, "sys$$$s1.rrr")))
     End Sub
 
+    ' "App.exe svaya" and the companion's message (Main below sends it, as the program's host with that
+    ' command line): 1.rms holds the header (N = 50 t, reports asked for), a pedestal section for Mx (h x b
+    ' = 0.6 x 0.4 m, Mx = 1000000 kg*cm), the same for My (0.4 x 0.6 m, My = 1000000 kg*cm), cover 5 cm,
+    ' Rb 148, A400, and four slab faces left out ("plus", "minus"). The design gives 2 bars of 12 mm across
+    ' Mx and 3 across My; the second direction checks the section with both by the deformation model: bars
+    ' at (+-250, +-150) and (0, +-150) mm, N 50 t, Mx = My = 10 t*m, K(M) = 0.951. Its record gets
+    ' b_rezult_obrovik and, with N >= 0, b_rezult_obrovik1 and ndmax_sys$$$.rtf; the first gets none.
+    <Fact>
+    Public Sub SvayaRunChecksThePedestalByTheDeformationModel()
+        Dim face = Function(s As String) """" & s & """,""1"",""1.2"",""5"",""0"",""0"",""3550 (A400)"",""148"",""10.7"",""1"",""0"",""200"","
+        File.WriteAllText(IO.Path.Combine(Folder, "1.rms"), """0"",""0"",""0"",""0"",""0"",""0"",1,0,0,0,0,""0"",1,""0"",""6"",""0"",""50000"",""1"",#FALSE#," &
+                          """188"",""15.8"",""306000"",""4100 (A400)"",0,0,-1,0,""0.4"",""0.3"",""1.15"",""0"",""2850 (A400)"",1,""0""," &
+                          """0.6"",""0.4"",""2"",""5"",""1000000"",""1"",""1000"",""3550 (A400)"",-1,""148"",""10.7"",""0"",""0"",""0"",""200""," &
+                          """0.4"",""0.6"",""2"",""5"",""1000000"",""1"",""1000"",""148"",""10.7"",""0"",""0"",""0"",""0""," &
+                          face("plus") & face("minus") & face("plus") & face("minus"))
+        File.Delete(IO.Path.Combine(Folder, "1.rmo"))
+        File.Delete(IO.Path.Combine(Folder, "ndmax_sys$$$.rtf"))
+        Run(New ProcessStartInfo("mono", """" & IO.Path.Combine(Folder, "ZENMETRO.Tests.exe") & """ svaya") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim rmo As String() = File.ReadAllLines(IO.Path.Combine(Folder, "1.rmo"))
+        Assert.Equal({"#FALSE#,#FALSE#,#FALSE#", "#TRUE#,#TRUE#,#FALSE#"}, rmo.Where(Function(l) l.StartsWith("#")))
+        Assert.Equal({"12,2", "12,3"}, rmo.Where(Function(l) l.StartsWith("12,")))
+        ' Mono's RichTextBox writes the report's Cyrillic letters as codes; its figures stand as they are.
+        Dim report As String = File.ReadAllText(IO.Path.Combine(Folder, "ndmax_sys$$$.rtf"))
+        Assert.Contains("Mx = 10.0", report)
+        Assert.Matches("K\(.+?\) = 0\.951", report)
+    End Sub
+
     ' The companion writes "2_" and its fields into the hidden mailbox (Form5.TextBox1); the import runs
     ' only in the interactive program (no command line) with the licence passed, so the test runs this
     ' assembly again as the program's host (Main below) and reads what it prints. Fields: 1 span, L =
@@ -76,7 +103,8 @@ Public Class FilesTests
         Assert.Contains("scheme 0.5 0.3 6.0 6.0 0.5 0.5", output)
     End Sub
 
-    ' The program run by MailboxImportFillsTheScheme: the state a passed licence check leaves (Timer10
+    ' The program run by MailboxImportFillsTheScheme (and, with the command line "svaya", by
+    ' SvayaRunChecksThePedestalByTheDeformationModel): the state a passed licence check leaves (Timer10
     ' writes "ok" then), the companion's message, every question answered Yes or OK.
     Public Shared Sub Main()
         If Environment.GetEnvironmentVariable("ZENMETRO_TESTS_RUN") = "fire" Then SectionTests.Fire() : Return
@@ -87,7 +115,7 @@ Public Class FilesTests
                      Dim answer As New Timer With {.Interval = 200}
                      AddHandler answer.Tick, Sub() AnswerBoxes()
                      answer.Start()
-                     Global.My.MyProject.Forms.Form5.TextBox1.Text = "2_1|6000|500|0|300|0|1000/0.5|"
+                     Global.My.MyProject.Forms.Form5.TextBox1.Text = If(Command() = "svaya", "rms", "2_1|6000|500|0|300|0|1000/0.5|")
                  End Sub)
         For i As Integer = 1 To 600
             If Read(f, Function() Global.My.MyProject.Forms.Form5.TextBox1.Text) = "123" Then Exit For

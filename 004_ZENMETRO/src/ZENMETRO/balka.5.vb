@@ -313,6 +313,17 @@ Partial Friend Class balka
 					kcom = kcom - 1
 					Continue Do
 				End If
+				' The НДМ check (obrovik_sv) puts the bars of this first direction (Mx of the
+				' pedestal, Nmax of the pile) on the faces across them and takes the moment (kg*cm)
+				' in t*m, as nsvmx is read. A pile is checked in each direction, the pedestal in the
+				' second, where both sets of bars are known and i_obrovik_otch picks its report.
+				irkn_obrovik = qrkn
+				jrdn_obrovik = qrdn
+				If is2 <= 2 Then jndm_mx0 = Val(Text1.Item(17).Text) / 100000 Else jndm_mx1 = Val(Text1.Item(17).Text) / 100000
+				If iarm_sva <> 0 Then
+					jndm_p = qdsvn
+					obrovik_sv()
+				End If
 			End If
 4845:
 			' The report file is opened only on the first pass, and only after the first
@@ -604,6 +615,10 @@ Partial Friend Class balka
 					kcom = kcom - 1
 					Continue Do
 				End If
+				' The section's moment and N for the НДМ check, as in the first direction.
+				jndm_my = Val(Text1.Item(17).Text) / 100000
+				jndm_p = qdsvn
+				obrovik_sv()
 48451:
 				WriteLine(6, b_rezult_obrovik, b_rezult_obrovik1, b_rezult_obrovik2)
 				If iarm_sva = 1 And i_kvbur = 2 Then
