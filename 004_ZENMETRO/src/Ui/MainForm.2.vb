@@ -2261,27 +2261,7 @@ l96:
     ' The section is checked and K(N) and K(M) are written back; a failed check leaves -1 in nkfn or
     ' nkfm, so the text then holds the "-" that balka looks for.
     Private Sub Text10_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text10.TextChanged
-        Dim r, a As Double
         If Text10.Text <> "s" And Text10.Text <> "s1" Then Exit Sub
-        ' "s1" comes for balka's round bored pile, whose bars obrovik_sv leaves out: its
-        ' i_bur_kol_obrovik bars of i_bur_diam_obrovik mm (from 1.rms) stand evenly on the circle at
-        ' balka's cover a (cm, to the bar axis), in the columns that obrovik_sv fills for a rectangle.
-        If Text10.Text = "s1" Then
-            r = Val(Text5(4).Text) / 2 - Val(balka.Text1(20).Text) * 10
-            FlexGridOne.Rows = 1
-            FlexGridOne.Rows = i_bur_kol_obrovik + 2
-            For kn As Integer = 1 To i_bur_kol_obrovik
-                a = 2 * Math.PI * kn / i_bur_kol_obrovik
-                FlexGridOne.Row = kn
-                FlexGridOne.Col = 0 : FlexGridOne.Text = Str(kn)
-                FlexGridOne.Col = 1 : FlexGridOne.Text = Format(r * Math.Cos(a), "0")
-                FlexGridOne.Col = 2 : FlexGridOne.Text = Format(r * Math.Sin(a), "0")
-                FlexGridOne.Col = 3 : FlexGridOne.Text = Format(i_bur_diam_obrovik, "0")
-                FlexGridOne.Col = 5 : FlexGridOne.Text = Format(Val(balka.Combo2.Text), "0")
-                FlexGridOne.Col = 6 : FlexGridOne.Text = Format(Val(balka.Combo3.Text), "0")
-                FlexGridOne.Col = 7 : FlexGridOne.Text = "0.025"
-            Next kn
-        End If
         nkfn = 0
         nkfm = 0
         CalculateNormalSection()
