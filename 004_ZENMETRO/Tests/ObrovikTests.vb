@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports Xunit
 Imports ZENMETRO
 
@@ -62,6 +63,58 @@ Public Class ObrovikTests
             f.Invoke(Sub() m.OptionCheckThree.Checked = False)
             Assert.Equal("0.28 0.452", Handshake(f, m, 7, {"600", "300"}, "100", "10", "5", New Integer(,) {{-159, -159, 20}, {159, -159, 20}, {-159, 159, 20}, {159, 159, 20}}))
             Assert.False(Read(f, Function() m.ResultBoxOne.Enabled))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    ' The user's click on a cell of the grid (its cells are 64 pixels wide and a line of its font
+    ' high) and the keys then typed.
+    Private Shared Sub TypeIntoCell(g As AxMSFlexGridLib.AxMSFlexGrid, row As Integer, col As Integer, keys As String)
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim h As Integer = g.Font.Height + 4
+        GetType(Control).GetMethod("OnMouseDown", flags).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, col * 64 + 32, row * h + h \ 2, 0)})
+        For Each k As Char In keys
+            GetType(Control).GetMethod("OnKeyPress", flags).Invoke(g, {New KeyPressEventArgs(k)})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BarsTypedIntoTheGridAreChecked()
+        Dim f As balka = Start()
+        Try
+            Dim m As Ui.MainForm = Open(f)
+            ' Rectangle 500 x 250, N 30 t, 4 bars of 18 mm at x +-85, y +-210, typed cell by cell
+            ' (the last diameter first as 19, then Backspace). Typing into the blank last row makes
+            ' it a bar, numbered and with balka's Rs and Rsc and Es,ult 0.025, as obrovik_sv writes
+            ' it. The Text10 handshake gives these bars K(M) 0.973 for Mx 6 and 1.459 for Mx 9
+            ' (capacity 6.167 t*m).
+            f.Invoke(Sub()
+                         m.ResultBoxOne.Text = "500" : m.ResultBoxTwo.Text = "250" : m.ResultBoxThree.Text = "30"
+                         Dim bars As String(,) = {{"-85", "-210", "18"}, {"85", "-210", "18"}, {"-85", "210", "18"}, {"85", "210", "19" & ChrW(8) & "8"}}
+                         For i As Integer = 1 To 4
+                             For c As Integer = 1 To 3
+                                 TypeIntoCell(m.FlexGridOne, i, c, bars(i - 1, c - 1))
+                             Next
+                         Next
+                     End Sub)
+            Dim cell As Func(Of Integer, Integer, String) = Function(r, c) Read(f, Function()
+                                                                                      m.FlexGridOne.Row = r : m.FlexGridOne.Col = c
+                                                                                      Return m.FlexGridOne.Text
+                                                                                  End Function)
+            Assert.Equal(6, Read(f, Function() m.FlexGridOne.Rows))
+            Assert.Equal(" 4", cell(4, 0))
+            Assert.Equal("18", cell(4, 3))
+            Assert.Equal("3550", cell(4, 6))
+            Assert.Equal("0.025", cell(4, 7))
+            Assert.Equal("", cell(5, 1))
+            Dim k As Func(Of String, String) = Function(mx) Read(f, Function()
+                                                                        m.Text1.Text = mx
+                                                                        m.Command1.PerformClick()
+                                                                        Return m.Text6.Text
+                                                                    End Function)
+            Assert.Equal("Коэффициент использования M: 0.973", k("6"))
+            Assert.Equal("Коэффициент использования M: 1.459", k("9"))
         Finally
             Close(f)
         End Try

@@ -14,6 +14,7 @@ Namespace AxMSFlexGridLib
         Private rows_ As Integer, cols_ As Integer, row_ As Integer, col_ As Integer
 
         Public Event DblClick As EventHandler
+        Public Event KeyPressEvent As DMSFlexGridEvents_KeyPressEventHandler
 
         Public Sub New()
             BackColor = Color.White
@@ -165,7 +166,8 @@ Namespace AxMSFlexGridLib
             End If
         End Sub
 
-        ' A click selects the cell under the mouse, outside the fixed row and column.
+        ' A click selects the cell under the mouse, outside the fixed row and column, and takes the
+        ' keyboard.
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             Dim c As Integer = (e.X - AutoScrollPosition.X) \ ColWidth, r As Integer = (e.Y - AutoScrollPosition.Y) \ RowHeight
             If r >= 1 AndAlso r < rows_ AndAlso c >= 1 AndAlso c < cols_ Then
@@ -173,7 +175,14 @@ Namespace AxMSFlexGridLib
                 col_ = c
                 Invalidate()
             End If
+            Focus()
             MyBase.OnMouseDown(e)
+        End Sub
+
+        ' A key typed into the grid is raised as the control's KeyPressEvent, with the key's code.
+        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            RaiseEvent KeyPressEvent(Me, New DMSFlexGridEvents_KeyPressEvent(CShort(AscW(e.KeyChar))))
         End Sub
 
         Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
@@ -185,6 +194,15 @@ Namespace AxMSFlexGridLib
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    Public Delegate Sub DMSFlexGridEvents_KeyPressEventHandler(ByVal sender As Object, ByVal e As DMSFlexGridEvents_KeyPressEvent)
+
+    Public Class DMSFlexGridEvents_KeyPressEvent
+        Public keyAscii As Short
+        Public Sub New(ByVal keyAscii As Short)
+            Me.keyAscii = keyAscii
         End Sub
     End Class
 End Namespace

@@ -2257,6 +2257,41 @@ l96:
         CalculateNormalSection()
     End Sub
 
+    ' The bars are typed into the grid: the cell clicked takes digits, the point and the minus (X and
+    ' Y are from the centre), Backspace takes its last character back, and a comma gets balka's
+    ' reminder (BALKA.19.vb Text1_KeyPress). Column 4 is the check's result. Typing into the blank
+    ' last row makes it a bar, numbered and with Rs, Rsc and Es,ult as obrovik_sv writes them, and
+    ' leaves a blank row below.
+    Private Sub FlexGridOne_KeyPressEvent(ByVal eventSender As System.Object, ByVal eventArgs As AxMSFlexGridLib.DMSFlexGridEvents_KeyPressEvent) Handles FlexGridOne.KeyPressEvent
+        Dim KeyAscii As Short = eventArgs.keyAscii
+        Dim r As Integer = FlexGridOne.Row
+        Dim c As Integer = FlexGridOne.Col
+        If KeyAscii = 44 Then
+            MsgBox("Используйте в качестве разделителя точку !", MsgBoxStyle.Exclamation, "Ввод данных")
+            Exit Sub
+        End If
+        If r = 0 Or c = 0 Or c = 4 Then Exit Sub
+        If KeyAscii = 8 Then
+            If FlexGridOne.Text <> "" Then FlexGridOne.Text = Strings.Left(FlexGridOne.Text, Len(FlexGridOne.Text) - 1)
+            Exit Sub
+        End If
+        If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> 46 And KeyAscii <> 45 Then Exit Sub
+        If r = FlexGridOne.Rows - 1 Then
+            FlexGridOne.Rows = r + 2
+            FlexGridOne.Col = 0
+            FlexGridOne.Text = Str(r)
+            FlexGridOne.Col = 5
+            FlexGridOne.Text = VB6.Format(Val(balka.Combo2.Text), "0")
+            FlexGridOne.Col = 6
+            FlexGridOne.Text = VB6.Format(Val(balka.Combo3.Text), "0")
+            FlexGridOne.Col = 7
+            FlexGridOne.Text = "0.025"
+            FlexGridOne.Col = c
+            FlexGridOne.Text = ""
+        End If
+        FlexGridOne.Text = FlexGridOne.Text & Chr(KeyAscii)
+    End Sub
+
     ' balka's handshake (obrovik_sv): balka writes "s1" or "s" here and waits until the text changes.
     ' The section is checked and K(N) and K(M) are written back; a failed check leaves -1 in nkfn or
     ' nkfm, so the text then holds the "-" that balka looks for.
