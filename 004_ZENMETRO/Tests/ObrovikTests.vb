@@ -115,6 +115,16 @@ Public Class ObrovikTests
                                                                     End Function)
             Assert.Equal("Коэффициент использования M: 0.973", k("6"))
             Assert.Equal("Коэффициент использования M: 1.459", k("9"))
+            ' No control that the form shows has its name for a caption.
+            Dim named As New List(Of String)
+            Dim look As Action(Of Control) = Sub(p)
+                                                 For Each c As Control In p.Controls
+                                                     If c.Visible And c.Text = c.Name Then named.Add(c.Name)
+                                                     look(c)
+                                                 Next
+                                             End Sub
+            f.Invoke(Sub() look(m))
+            Assert.Empty(named)
         Finally
             Close(f)
         End Try

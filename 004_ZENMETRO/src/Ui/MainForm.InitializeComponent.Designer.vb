@@ -10,8 +10,8 @@ Partial Class MainForm
     End Sub
     ' The designer's layout of this form was lost with its resources: the controls are laid out
     ' plainly, each in the frame its declaration group names, with the captions the code reads or
-    ' implies; a control whose caption nothing implies shows its name. Toolbar1 item 0 is the
-    ' separator, so balka's Items(1) is the rectangle and Items(6) the circle.
+    ' implies; a control that no code touches and nothing describes is hidden. Toolbar1 item 0 is
+    ' the separator, so balka's Items(1) is the rectangle and Items(6) the circle.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -452,35 +452,35 @@ Partial Class MainForm
         Me.Command2.Location = New System.Drawing.Point(8, 188)
         Me.Command2.Name = "Command2"
         Me.Command2.Size = New System.Drawing.Size(100, 24)
-        Me.Command2.Text = "Command2"
+        Me.Command2.Visible = False
         Me.Command3.Location = New System.Drawing.Point(114, 188)
         Me.Command3.Name = "Command3"
         Me.Command3.Size = New System.Drawing.Size(100, 24)
-        Me.Command3.Text = "Command3"
+        Me.Command3.Visible = False
         Me.Command4.Location = New System.Drawing.Point(220, 188)
         Me.Command4.Name = "Command4"
         Me.Command4.Size = New System.Drawing.Size(100, 24)
-        Me.Command4.Text = "Command4"
+        Me.Command4.Visible = False
         Me.Label19.Location = New System.Drawing.Point(8, 222)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(100, 16)
-        Me.Label19.Text = "Label19"
+        Me.Label19.Visible = False
         Me.Label21.Location = New System.Drawing.Point(114, 222)
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(100, 16)
-        Me.Label21.Text = "Label21"
+        Me.Label21.Visible = False
         Me.Label22.Location = New System.Drawing.Point(220, 222)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(100, 16)
-        Me.Label22.Text = "Label22"
+        Me.Label22.Visible = False
         Me.Label23.Location = New System.Drawing.Point(326, 222)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(100, 16)
-        Me.Label23.Text = "Label23"
+        Me.Label23.Visible = False
         Me.Label24.Location = New System.Drawing.Point(432, 222)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(100, 16)
-        Me.Label24.Text = "Label24"
+        Me.Label24.Visible = False
         Me.Text10.Location = New System.Drawing.Point(432, 188)
         Me.Text10.Name = "Text10"
         Me.Text10.Size = New System.Drawing.Size(100, 20)
@@ -624,7 +624,6 @@ Partial Class MainForm
         Me.Frame11.Location = New System.Drawing.Point(878, 284)
         Me.Frame11.Name = "Frame11"
         Me.Frame11.Size = New System.Drawing.Size(292, 336)
-        Me.Frame11.Text = "Frame11"
         Me.OptionCheckThree.Location = New System.Drawing.Point(8, 18)
         Me.OptionCheckThree.Name = "OptionCheckThree"
         Me.OptionCheckThree.Size = New System.Drawing.Size(276, 20)
@@ -637,11 +636,11 @@ Partial Class MainForm
         Me.OperationOptionOneA.Location = New System.Drawing.Point(8, 62)
         Me.OperationOptionOneA.Name = "OperationOptionOneA"
         Me.OperationOptionOneA.Size = New System.Drawing.Size(276, 20)
-        Me.OperationOptionOneA.Text = "OperationOptionOneA"
+        Me.OperationOptionOneA.Text = "Цвет по деформациям"
         Me.OperationOptionOneB.Location = New System.Drawing.Point(8, 84)
         Me.OperationOptionOneB.Name = "OperationOptionOneB"
         Me.OperationOptionOneB.Size = New System.Drawing.Size(276, 20)
-        Me.OperationOptionOneB.Text = "OperationOptionOneB"
+        Me.OperationOptionOneB.Visible = False
         Me.Op1Options.SetIndex(Me.OperationOptionOneA, CType(0, Short))
         Me.Op1Options.SetIndex(Me.OperationOptionOneB, CType(1, Short))
         Me.CaptionFour.Location = New System.Drawing.Point(8, 110)
@@ -656,15 +655,15 @@ Partial Class MainForm
         Me._Label6_0.Location = New System.Drawing.Point(8, 174)
         Me._Label6_0.Name = "_Label6_0"
         Me._Label6_0.Size = New System.Drawing.Size(90, 16)
-        Me._Label6_0.Text = "_Label6_0"
+        Me._Label6_0.Visible = False
         Me._Label6_1.Location = New System.Drawing.Point(100, 174)
         Me._Label6_1.Name = "_Label6_1"
         Me._Label6_1.Size = New System.Drawing.Size(90, 16)
-        Me._Label6_1.Text = "_Label6_1"
+        Me._Label6_1.Visible = False
         Me._Label6_2.Location = New System.Drawing.Point(192, 174)
         Me._Label6_2.Name = "_Label6_2"
         Me._Label6_2.Size = New System.Drawing.Size(90, 16)
-        Me._Label6_2.Text = "_Label6_2"
+        Me._Label6_2.Visible = False
         Me.Label6.SetIndex(Me._Label6_0, CType(0, Short))
         Me.Label6.SetIndex(Me._Label6_1, CType(1, Short))
         Me.Label6.SetIndex(Me._Label6_2, CType(2, Short))
@@ -689,24 +688,24 @@ Partial Class MainForm
         Me.Text7.Size = New System.Drawing.Size(134, 20)
         Me.Text7.Visible = False
         '
-        'Label25, Button1-3
+        'Label25, Button1-3: no code touches them
         '
         Me.Label25.Location = New System.Drawing.Point(880, 632)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(60, 16)
-        Me.Label25.Text = "Label25"
+        Me.Label25.Visible = False
         Me.Button1.Location = New System.Drawing.Point(944, 628)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(72, 24)
-        Me.Button1.Text = "Button1"
+        Me.Button1.Visible = False
         Me.Button2.Location = New System.Drawing.Point(1020, 628)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(72, 24)
-        Me.Button2.Text = "Button2"
+        Me.Button2.Visible = False
         Me.Button3.Location = New System.Drawing.Point(1096, 628)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(72, 24)
-        Me.Button3.Text = "Button3"
+        Me.Button3.Visible = False
         '
         'MainForm
         '
