@@ -74,6 +74,47 @@ Public Class FormqTests
     End Sub
 
     <Fact>
+    Public Sub Command5ChecksTheInclinedSectionUnderMomentAndReportsIt()
+        Dim f As balka = Start()
+        Try
+            ' balka's steels as they start: Rs 3550 (A400), Rsw 1750, Rbt 10.7 kg/cm2. L 300 mm and
+            ' h0 460 mm give X1 = 10 cm and C = 92 cm; two 16 mm bars (4.022 cm2) end 250 mm from
+            ' the section, two 8 mm stirrups (1.006 cm2) every 150 mm.
+            f.Invoke(Sub()
+                         SetLicensedState(f)
+                         f.Command9(9).PerformClick()
+                         Q().Text9.Text = "300" : Q().Text7.Text = "250" : Q().Text4.Text = "460"
+                         Q().Text1.Text = "2" : Q().Combo1.Text = "16"
+                         Q().Text3.Text = "150" : Q().Text5.Text = "2" : Q().Combo3.SelectedIndex = 2
+                         Q().Text2.Text = "10" : Q().Text10.Text = "2" : Q().Text13.Text = "1"
+                         Q().Check4.CheckState = CheckState.Checked
+                         Q().Command5.PerformClick()
+                     End Sub)
+            ' M = 10000*102 - 30*102^2/2 = 863940; lan = 3550*1.6/(4*2.5*10.7) = 53.08 cm > 25 cm, so
+            ' Ns = 3550*4.022*25/53.08 = 6724.3 and Ms = 6724.3*41.4 = 278385; qsw = 117.37 kg/cm and
+            ' Msw = 0.5*117.37*92^2 = 496696: M/(Ms+Msw) = 1.11.
+            Assert.Equal("1.11", Read(f, Function() Q().Text8(1).Text))
+            Assert.Equal(&HFF, Read(f, Function() System.Drawing.ColorTranslator.ToOle(Q().Text8(1).BackColor)))
+            Dim r As String = Read(f, Function() Global.My.MyProject.Forms.Form3.R1.Text)
+            Assert.StartsWith("Исходные данные:", r)
+            Assert.True(r.IndexOf("Схема:") < r.IndexOf("Реакция"))
+            Assert.Contains("ls < lan: Ns = Rs*As*ls/lan = 6724.3кг", r)
+            Assert.Contains("Проверка не выполняется. Прочность сечения не обеспечена", r)
+            Assert.True(Read(f, Function() Global.My.MyProject.Forms.Form3.Visible))
+            ' Bars anchored over 600 mm carry Rs*As = 14278 (Ms = 591113); 1 t at 500 mm lies on the
+            ' length and takes 1000*52 off M: 811940 / 1087809 = 0.75.
+            f.Invoke(Sub()
+                         Q().Text7.Text = "600" : Q().Text12.Text = "1" : Q().Text11.Text = "500"
+                         Q().Command5.PerformClick()
+                     End Sub)
+            Assert.Equal("0.75", Read(f, Function() Q().Text8(1).Text))
+            Assert.Equal(&HFF00, Read(f, Function() System.Drawing.ColorTranslator.ToOle(Q().Text8(1).BackColor)))
+        Finally
+            CloseBoth(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SpanLoadsWrittenByBalkaAreReadBackAfterSwitchingSpans()
         Dim f As balka = Start()
         Try

@@ -129,6 +129,91 @@ Partial Friend Class formq
 			End If
 		Next i
 	End Sub
+	' "Расчет": the inclined section under moment after SP 63.13330 8.1.35, M <= Ms + Msw, in balka's
+	' units (kg, cm). M is taken about the end of the section, X1 + C from the support, of the
+	' reaction Q, of q1 + q2 on that length and of P where X lies on it. Ns = Rs*As, times ls/lan where
+	' the bars' Ls is shorter than their anchorage length lan (10.3.24-10.3.25, straight bars in
+	' tension: alpha = 1, As,cal/As,ef = 1). Rs, Rsw and Rbt are balka's, as its less_ reads them.
+	Private Sub Command5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command5.Click
+		Dim nl, r, sp As String
+		Dim rs, rsw, rbt, qq, q, p, x, x1, c, a, h0, ls, ds, asum, asw, sw, e1, l0an, lan, ns, ms, qsw, msw, m, k As Double
+		' The ticks stand for L / 3 and 2h0 of the values now given.
+		Check3_CheckStateChanged(Check3, New System.EventArgs())
+		Check5_CheckStateChanged(Check5, New System.EventArgs())
+		rs = Val(balka.Combo2.Text) : rsw = Val(balka.Combo4.Text) : rbt = Val(balka.Text1(6).Text)
+		qq = Val(Text2.Text) * 1000 : q = (Val(Text10.Text) + Val(Text13.Text)) * 10 : p = Val(Text12.Text) * 1000
+		x = Val(Text11.Text) / 10 : x1 = Val(Text15.Text) / 10 : c = Val(Text16.Text) / 10
+		h0 = Val(Text4.Text) / 10 : ls = Val(Text7.Text) / 10 : ds = Val(Combo1.Text) / 10
+		asum = Val(Text1.Text) * qd(Combo1.SelectedIndex + 1)
+		asw = Val(Text5.Text) * qd(Combo3.SelectedIndex + 1) : sw = Val(Text3.Text) / 10
+		a = x1 + c
+		m = qq * a - q * a ^ 2 / 2
+		sp = "M = Q*(X1+C)-(q1+q2)*(X1+C)^2/2"
+		If x < a Then m = m - p * (a - x) : sp = sp & "-P*(X1+C-X)"
+		sp = sp & " = " & VB6.Format(m, "0.0") & "кг*см"
+		' Bond Rbond = eta1*eta2*Rbt: eta1 = 1.5 for smooth bars, 2.0 for cold-deformed, 2.5 for
+		' hot-rolled ribbed; eta2 = 0.9 above 32 mm.
+		e1 = 2.5
+		If InStr(balka.Combo2.Text, "(A-I)") > 0 Or InStr(balka.Combo2.Text, "(A240)") > 0 Then e1 = 1.5
+		If InStr(balka.Combo2.Text, "(B500)") > 0 Then e1 = 2
+		If ds > 3.2 Then e1 = e1 * 0.9
+		l0an = rs * ds / (4 * e1 * rbt)
+		lan = l0an
+		If lan < 15 * ds Then lan = 15 * ds
+		If lan < 20 Then lan = 20
+		ns = rs * asum
+		If ls < lan Then ns = ns * ls / lan
+		ms = ns * 0.9 * h0
+		qsw = rsw * asw / sw
+		msw = 0.5 * qsw * c ^ 2
+		k = m / (ms + msw)
+		Text8(1).Text = VB6.Format(k, "0.00")
+		If k <= 0.9 Then
+			Text8(1).BackColor = System.Drawing.ColorTranslator.FromOle(&HFF00)
+		ElseIf k <= 1 Then
+			Text8(1).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF)
+		Else
+			Text8(1).BackColor = System.Drawing.ColorTranslator.FromOle(&HFF)
+		End If
+		If Check4.CheckState <> System.Windows.Forms.CheckState.Checked Then Exit Sub
+		nl = vbCrLf
+		r = "Исходные данные:" & nl & "Схема:" & nl & nl & nl
+		r = r & "Реакция Q = " & VB6.Format(qq, "0.0") & "кг" & nl
+		r = r & "Распределенная нагрузка q1+q2 = " & VB6.Format(q, "0.0##") & "кг/см" & nl
+		r = r & "Сосредоточенная сила P = " & VB6.Format(p, "0.0") & "кг на расстоянии X = " & VB6.Format(x, "0.0#") & "см" & nl
+		r = r & "X1 = " & VB6.Format(x1, "0.0#") & "см, C = " & VB6.Format(c, "0.0#") & "см" & nl
+		r = r & "h0 = " & VB6.Format(h0, "0.0#") & "см, ls = " & VB6.Format(ls, "0.0#") & "см" & nl
+		r = r & "Материал: " & nl
+		r = r & "Расчетное сопротивление стали Rs = " & balka.Combo2.Text & "кг/см2" & nl
+		r = r & "Нижние стержни - " & VB6.Format(Val(Text1.Text), "0") & "шт. d" & Combo1.Text & nl
+		r = r & "Расчетное сопротивление арматуры Rsw = " & balka.Combo4.Text & "кг/см2" & nl
+		r = r & "В сечении стержней - " & VB6.Format(Val(Text5.Text), "0") & "шт. d=" & Combo3.Text & "мм" & nl
+		r = r & "Шаг хомутов Sw = " & VB6.Format(sw, "0.0#") & "см" & nl
+		r = r & "Rbt = " & balka.Text1(6).Text & "кг/см2" & nl & nl
+		r = r & "<< Расчет по наклонному сечению на действие момента >>" & nl & nl
+		r = r & "[Расчет железобетонного сечения согласно требований СП63.13330.2012 п.8.1.35]" & nl & nl
+		r = r & "Момент относительно конца наклонного сечения (X1+C = " & VB6.Format(a, "0.0#") & "см от опоры):" & nl & sp & nl
+		r = r & "Площадь продольной арматуры As = " & VB6.Format(asum, "0.0##") & "см2" & nl
+		r = r & "Базовая длина анкеровки (п.10.3.24) l0,an = Rs*ds/(4*η1*η2*Rbt) = " & VB6.Format(l0an, "0.0#") & "см" & nl
+		r = r & "Длина анкеровки (п.10.3.25) lan = " & VB6.Format(lan, "0.0#") & "см (не менее 15*ds и 20см)" & nl
+		If ls < lan Then
+			r = r & "ls < lan: Ns = Rs*As*ls/lan = " & VB6.Format(ns, "0.0") & "кг" & nl
+		Else
+			r = r & "ls >= lan: Ns = Rs*As = " & VB6.Format(ns, "0.0") & "кг" & nl
+		End If
+		r = r & "Ms = Ns*zs = Ns*0.9*h0 = " & VB6.Format(ms, "0.0") & "кг*см" & nl
+		r = r & "Площадь сечения хомутов Аsw = " & VB6.Format(asw, "0.000") & "см2" & nl
+		r = r & "Интенсивность хомутов (формула 8.59) qsw = Rsw*Asw/Sw = " & VB6.Format(qsw, "0.00") & "кг/см" & nl
+		r = r & "Msw = 0.5*qsw*C^2 = " & VB6.Format(msw, "0.0") & "кг*см" & nl
+		If k <= 1 Then
+			r = r & "M <= Ms+Msw = " & VB6.Format(ms + msw, "0.0") & "кг*см" & nl & "Проверка выполняется. Прочность сечения обеспечена" & nl
+		Else
+			r = r & "M > Ms+Msw = " & VB6.Format(ms + msw, "0.0") & "кг*см" & nl & "Проверка не выполняется. Прочность сечения не обеспечена" & nl
+		End If
+		r = r & "Коэффициент использования M/(Ms+Msw) = " & VB6.Format(k, "0.00") & nl
+		Form3.R1.Text = r
+		ere1()
+	End Sub
 	Private Sub Text11_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text11.TextChanged
 		Dim i As Short
 		' Only the first comma is replaced here. Writing Text raises this event again, which
