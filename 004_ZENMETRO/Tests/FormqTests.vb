@@ -101,6 +101,13 @@ Public Class FormqTests
             Assert.Contains("ls < lan: Ns = Rs*As*ls/lan = 6724.3кг", r)
             Assert.Contains("Проверка не выполняется. Прочность сечения не обеспечена", r)
             Assert.True(Read(f, Function() Global.My.MyProject.Forms.Form3.Visible))
+            ' redss marks the heading and leaves the rest of the report in the plain font.
+            Assert.Equal(&HC000C0, Read(f, Function()
+                                               Dim b As RichTextBox = Global.My.MyProject.Forms.Form3.R1
+                                               b.Select(r.IndexOf("<<"), 2)
+                                               Return System.Drawing.ColorTranslator.ToOle(b.SelectionColor)
+                                           End Function))
+            Assert.False(Read(f, Function() Global.My.MyProject.Forms.Form3.R1.Font.Bold))
             ' Bars anchored over 600 mm carry Rs*As = 14278 (Ms = 591113); 1 t at 500 mm lies on the
             ' length and takes 1000*52 off M: 811940 / 1087809 = 0.75.
             f.Invoke(Sub()

@@ -318,7 +318,7 @@ Partial Friend Class formq
 				Form3.R1.SelectionStart = d - 1
 				Form3.R1.SelectionLength = Len(ss)
 				Form3.R1.SelectionColor = System.Drawing.Color.Red
-				Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+				Form3.R1.SelectionFont = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
 				ii = d + 1
 				GoTo À
 			End If
@@ -335,7 +335,7 @@ Partial Friend Class formq
 				Form3.R1.SelectionStart = d - 1
 				Form3.R1.SelectionLength = Len(ss)
 				Form3.R1.SelectionColor = System.Drawing.Color.Black
-				Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+				Form3.R1.SelectionFont = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
 				ii = d + 1
 				GoTo Â
 			End If
@@ -350,7 +350,7 @@ Partial Friend Class formq
 			Form3.R1.SelectionStart = d - 1
 			Form3.R1.SelectionLength = iii - d + 1
 			Form3.R1.SelectionColor = System.Drawing.Color.Blue
-			Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+			Form3.R1.SelectionFont = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
 			ii = iii
 		Next 
 		
@@ -362,7 +362,7 @@ Partial Friend Class formq
 			' Adding 3 takes in the closing "***".
 			Form3.R1.SelectionLength = iii - d + 3
 			Form3.R1.SelectionColor = System.Drawing.Color.Lime
-			Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+			Form3.R1.SelectionFont = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
 			ii = iii
 		Next 
 		For ii = 1 To Len(Form3.R1.Text)
@@ -372,7 +372,7 @@ Partial Friend Class formq
 			Form3.R1.SelectionStart = d - 1
 			Form3.R1.SelectionLength = iii - d + 3
 			Form3.R1.SelectionColor = System.Drawing.ColorTranslator.FromOle(&HC000C0)
-			Form3.R1.Font = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
+			Form3.R1.SelectionFont = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
 			ii = iii
 		Next 
 	End Sub
