@@ -94,12 +94,17 @@ Public Class SectionTests
             Dim r As String = Read(f, Function() Global.My.MyProject.Forms.Form3.R1.Text)
             Assert.StartsWith("Исходные данные:", r)
             Assert.Contains("Бетон В25", r)
-            ' Three 18 mm bars carry M but open a crack wider than 0.3 mm: the design is done again
-            ' with more area, three 20 mm bars, whose crack is 0.277 mm (the crack part of the report
-            ' is written only without a command line).
-            Assert.Contains("Прочность сечения обеспечена M <= Rs*As*(h0-0.5*X)=680876", r)
+            ' Three 18 mm bars of A400 carry M and open a crack of 0.24 mm of 0.3 (ribbed bars, φ1 = 0.5;
+            ' the crack part of the report is written only without a command line).
+            Assert.Contains("Прочность сечения обеспечена M <= Rs*As*(h0-0.5*X)=580615", r)
             Assert.Contains("Расчет на поперечную силу", r)
-            Assert.Equal("Acrc:0.92 (продолж)", Read(f, Function() f.Text23.Text))
+            Assert.Equal("Acrc:0.80 (продолж)", Read(f, Function() f.Text23.Text))
+            ' Smooth A240 bars (Rs = 2150 kg/cm2, φ1 = 0.8): three 22 mm bars, a crack of 0.21 mm.
+            f.Invoke(Sub()
+                         f.Combo2.Text = "2150 (A240)"
+                         f.cmdrasch(1).PerformClick()
+                     End Sub)
+            Assert.Equal("Acrc:0.69 (продолж)", Read(f, Function() f.Text23.Text))
         Finally
             Close(f)
         End Try
@@ -131,9 +136,9 @@ Public Class SectionTests
                          f.cmdrasch(1).PerformClick()
                      End Sub)
             ' N = 20 t at e0 = 25 cm: four 14 mm bars a face; e/h0 = 1.38 and As*As1/(b h0) = 0.19
-            ' give Фcrc = 0.52 from the table and Gsl = 2031 kg/cm2, a crack of 0.18 mm of 0.3.
+            ' give Фcrc = 0.52 from the table and Gsl = 2031 kg/cm2, a crack of 0.11 mm of 0.3.
             Assert.EndsWith(":0.88", Read(f, Function() f.Text8(4).Text))
-            Assert.Equal("Acrc:0.61 (продолж)", Read(f, Function() f.Text23.Text))
+            Assert.Equal("Acrc:0.38 (продолж)", Read(f, Function() f.Text23.Text))
         Finally
             Close(f)
         End Try
@@ -152,9 +157,10 @@ Public Class SectionTests
                          f.mn_progib(0).PerformClick()
                          f.rasch_prolet.PerformClick()
                      End Sub)
-            ' A simple beam of 6 m under 1 t/m (M = 4.5 tm) on 0.3 x 0.2 m: f = 5/48 L^2 (1/r), with the
-            ' curvature of the cracked section, is 36.7 mm, above L/200 = 30 mm.
-            Assert.Equal("36.7 мм", Read(f, Function() f.Text25.Text))
+            ' A simple beam of 6 m under 1 t/m (M = 4.5 tm) on 0.3 x 0.2 m takes four 14 mm bars, whose
+            ' crack is within 0.3 mm: f = 5/48 L^2 (1/r), with the curvature of the cracked section, is
+            ' 45.1 mm, above L/200 = 30 mm.
+            Assert.Equal("45.1 мм", Read(f, Function() f.Text25.Text))
             Assert.Equal(System.Drawing.Color.Red, Read(f, Function() f.Text25.BackColor))
         Finally
             Close(f)

@@ -988,7 +988,8 @@ Partial Class balka
         Me._Label3_15.Size = New System.Drawing.Size(48, 16)
         Me._Label3_15.Text = "Rs:"
         Me.Label3.SetIndex(Me._Label3_15, CType(15, Short))
-        Me.Combo2.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "2150 (A240)", "2750 (A300)", "3550 (A400)", "4450 (A500)", "4250 (B500)", "5300 (A600)", "7100 (A800)", "8450 (A1000)"})
+        'The steel lists keep one order: the crack width takes the smooth bars (A-I, A240) at 0 and 5
+        Me.Combo2.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "3550 (A400)", "2750 (A300)", "2150 (A240)", "4450 (A500)", "4250 (B500)", "5300 (A600)", "7100 (A800)", "8450 (A1000)"})
         Me.Combo2.Location = New System.Drawing.Point(456, 14)
         Me.Combo2.Name = "Combo2"
         Me.Combo2.Size = New System.Drawing.Size(124, 21)
@@ -998,7 +999,7 @@ Partial Class balka
         Me._Label3_27.Size = New System.Drawing.Size(48, 16)
         Me._Label3_27.Text = "Rsc:"
         Me.Label3.SetIndex(Me._Label3_27, CType(27, Short))
-        Me.Combo3.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "2150 (A240)", "2750 (A300)", "3550 (A400)", "4450 (A500)", "4250 (B500)"})
+        Me.Combo3.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "3550 (A400)", "2750 (A300)", "2150 (A240)", "4450 (A500)", "4250 (B500)"})
         Me.Combo3.Location = New System.Drawing.Point(456, 36)
         Me.Combo3.Name = "Combo3"
         Me.Combo3.Size = New System.Drawing.Size(124, 21)
@@ -1018,7 +1019,7 @@ Partial Class balka
         Me._Label3_31.Size = New System.Drawing.Size(48, 16)
         Me._Label3_31.Text = "Rs,ser:"
         Me.Label3.SetIndex(Me._Label3_31, CType(31, Short))
-        Me.Combo5.Items.AddRange(New Object() {"2400 (A-I)", "4000 (A-III6-8)", "4000 (A-III10-40)", "2450 (A240)", "3050 (A300)", "4100 (A400)", "5100 (A500)", "5100 (B500)", "6100 (A600)", "8150 (A800)", "10200 (A1000)"})
+        Me.Combo5.Items.AddRange(New Object() {"2400 (A-I)", "4000 (A-III6-8)", "4000 (A-III10-40)", "4100 (A400)", "3050 (A300)", "2450 (A240)", "5100 (A500)", "5100 (B500)", "6100 (A600)", "8150 (A800)", "10200 (A1000)"})
         Me.Combo5.Location = New System.Drawing.Point(456, 80)
         Me.Combo5.Name = "Combo5"
         Me.Combo5.Size = New System.Drawing.Size(124, 21)
