@@ -41,6 +41,14 @@ Public Class BalkaTests
             Dim counts As String() = Read(f, Function() f.Text3.Text).Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal(3, CInt(counts(8)))
             Assert.EndsWith(":0.86", Read(f, Function() f.Text8(0).Text))
+            ' A shear at h0 from the support (Text1(26)) of 25 t is more than the concrete strip between
+            ' inclined cracks carries, 0.3 Rb b h0 = 0.3*148*20*26 = 23088 kg (formula 8.55).
+            f.Invoke(Sub()
+                         f.Text1(16).Text = "27000" : f.Text1(26).Text = "25000"
+                         f.cmdrasch(1).PerformClick()
+                     End Sub)
+            Assert.Equal("Qа:1.08", Read(f, Function() f.Text8(2).Text))
+            Assert.Equal(System.Drawing.Color.Red, Read(f, Function() f.Text8(2).BackColor))
         Finally
             Close(f)
         End Try

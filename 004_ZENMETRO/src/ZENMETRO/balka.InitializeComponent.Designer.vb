@@ -1193,7 +1193,7 @@ Partial Class balka
         Me._Label3_4.Location = New System.Drawing.Point(126, 39)
         Me._Label3_4.Name = "_Label3_4"
         Me._Label3_4.Size = New System.Drawing.Size(62, 16)
-        Me._Label3_4.Text = "Qmax (кг):"
+        Me._Label3_4.Text = "Qh0 (кг):"
         Me.Label3.SetIndex(Me._Label3_4, CType(4, Short))
         Me._Text1_26.Location = New System.Drawing.Point(188, 36)
         Me._Text1_26.Name = "_Text1_26"
