@@ -41,6 +41,9 @@ Public Class SchemeTests
         Dim f As balka = Start()
         Try
             f.Invoke(Sub()
+                         ' a = 6 cm to the bottom bars, as the user's entry leaves it in every span (st14(37)).
+                         f.Text1(20).Text = "6"
+                         For i As Integer = 6 To 12 : st14(37, i) = "6" : Next
                          TwoSpanBeam(f)
                          SetLicensedState(f)
                          f.rasch_prolet.PerformClick()
@@ -52,6 +55,12 @@ Public Class SchemeTests
                 Assert.EndsWith(":0.94", m)
             Next
             Assert.EndsWith(":0.94", Read(f, Function() f.Text8(0).Text))
+            ' Q at h0 from the end support of span 1: 2.25 - 0.24 = 2.01 t to the bottom bars (qrmaxv1)
+            ' and 2.25 - 0.26 = 1.99 t to the top bars (qrmaxn1); span 2, designed last, checks its strip
+            ' for 3.75 - 0.24 = 3.51 t from the middle support.
+            Assert.Equal(2.01, qrmaxi(7, 5), 2)
+            Assert.Equal(1.99, qrmaxi(7, 6), 2)
+            Assert.Contains("не менее h0 от опоры, кг -  3510", Read(f, Function() f.Text5.Text))
         Finally
             Close(f)
         End Try

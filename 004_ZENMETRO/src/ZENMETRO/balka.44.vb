@@ -183,7 +183,7 @@ CalcAllSpans:
             qrmax1 = qrmaxi(e, 1)
             qrmax2 = qrmaxi(e, 2)
             qrmaxv1 = Module1.qrmaxi(e, 5)
-            qrmaxn1 = Module1.qrmaxi(e, 5)
+            qrmaxn1 = Module1.qrmaxi(e, 6)
             qrmaxv2 = Module1.qrmaxi(e, 7)
             qrmaxn2 = Module1.qrmaxi(e, 8)
             qrmaxvh1 = Module1.qrmaxi(e, 9)
@@ -414,7 +414,7 @@ NextSpan:
     ''' </summary>
     Private Sub zapohh()
         Module1.qrmaxi(itrpro, 5) = qrmaxv1
-        Module1.qrmaxi(itrpro, 5) = qrmaxn1
+        Module1.qrmaxi(itrpro, 6) = qrmaxn1
         Module1.qrmaxi(itrpro, 7) = qrmaxv2
         Module1.qrmaxi(itrpro, 8) = qrmaxn2
         Module1.qrmaxi(itrpro, 9) = qrmaxvh1
