@@ -27,7 +27,7 @@ Public Class Fm4Tests
     End Function
 
     <Fact>
-    Public Sub MomentsFromTheTablesForTwoSchemes()
+    Public Sub MomentsFromTheTablesForThreeSchemes()
         Dim f As balka = Start()
         Dim m As Fm4 = Nothing
         Try
@@ -47,6 +47,14 @@ Public Class Fm4Tests
             Assert.False(Read(m, Function() m.__Tb1_0_Button2.Checked))
             Assert.Equal("0 40320 240720 240720 2880 127200 6000 2400", Moments(m))
             Assert.Equal("20160", Read(m, Function() m.text3_16.Text))
+            ' Last, the left edge fixed again, the top one free, a uniform 1.2 t/m2 on Lx = 4700, Ly = 4000:
+            ' Ly/Lx = 0.851 lies between the table's 0.8 and 0.9, MYпр = (0.0076 + 0.51 (0.0087 - 0.0076))
+            ' q Lx^2 = 21635, less than the 22800 of Lx = 5000.
+            m.Invoke(Sub()
+                         m.__Tb1_0_Button2.PerformClick() : m.__Tb1_1_Button3.PerformClick()
+                         m.Text3(10).Text = "0" : m.Text3(9).Text = "1.2" : m.Text3(6).Text = "4700"
+                     End Sub)
+            Assert.Equal("163012 163012 0 149021 111886 21635 4700 1776", Moments(m))
         Finally
             ' Fm4 first: balka stays disabled while Fm4 is open.
             If m IsNot Nothing Then Close(m)
