@@ -226,6 +226,8 @@ Public Class SectionTests
     Public Sub KeyMenuOpensTheKeyEntryAndTheDemoStays()
         Dim f As balka = Start()
         Try
+            ' At the forces mode's width the menus wrap onto a second row, where "Ключ" has its place.
+            Assert.Equal(ToolStripItemPlacement.Main, Read(f, Function() f.kl.Placement))
             f.Invoke(Sub() f.kl.PerformClick())
             Assert.True(Read(f, Function() f._Frame6_2.Visible))
             Assert.Equal("Ключ (код " & s11sys & ")", Read(f, Function() f._Frame6_2.Text))

@@ -548,6 +548,8 @@ Partial Class balka
         '
         'MainMenu1
         '
+        'Where the menus are wider than the form, as under Mono's font, they wrap onto a second row
+        Me.MainMenu1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnufile, Me.mnbe, Me.frgr, Me.dop, Me.poper, Me.mntre, Me.mn_progib1, Me.dsf, Me.mnuplt, Me.mnuspravka1, Me.kl})
         Me.mnufile.Text = "Файл"
         Me.mnufile.Visible = False
@@ -2388,6 +2390,7 @@ Partial Class balka
         Me.Controls.Add(Me.SB1)
         Me.Font = New System.Drawing.Font("Arial", 8.25!)
         Me.MainMenuStrip = Me.MainMenu1
+        Me.MainMenu1.BringToFront()
         Me.Name = "balka"
         Me.Text = "ZENMETRO - Балка"
         Me.ResumeLayout(False)
