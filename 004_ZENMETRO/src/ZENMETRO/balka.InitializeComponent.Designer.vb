@@ -548,6 +548,8 @@ Partial Class balka
         '
         'MainMenu1
         '
+        'Where the menus are wider than the form, as under Mono's font, they wrap onto a second row
+        Me.MainMenu1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnufile, Me.mnbe, Me.frgr, Me.dop, Me.poper, Me.mntre, Me.mn_progib1, Me.dsf, Me.mnuplt, Me.mnuspravka1, Me.kl})
         Me.mnufile.Text = "Файл"
         Me.mnufile.Visible = False
@@ -988,7 +990,8 @@ Partial Class balka
         Me._Label3_15.Size = New System.Drawing.Size(48, 16)
         Me._Label3_15.Text = "Rs:"
         Me.Label3.SetIndex(Me._Label3_15, CType(15, Short))
-        Me.Combo2.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "2150 (A240)", "2750 (A300)", "3550 (A400)", "4450 (A500)", "4250 (B500)", "5300 (A600)", "7100 (A800)", "8450 (A1000)"})
+        'The steel lists keep one order: the crack width takes the smooth bars (A-I, A240) at 0 and 5
+        Me.Combo2.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "3550 (A400)", "2750 (A300)", "2150 (A240)", "4450 (A500)", "4250 (B500)", "5300 (A600)", "7100 (A800)", "8450 (A1000)"})
         Me.Combo2.Location = New System.Drawing.Point(456, 14)
         Me.Combo2.Name = "Combo2"
         Me.Combo2.Size = New System.Drawing.Size(124, 21)
@@ -998,7 +1001,7 @@ Partial Class balka
         Me._Label3_27.Size = New System.Drawing.Size(48, 16)
         Me._Label3_27.Text = "Rsc:"
         Me.Label3.SetIndex(Me._Label3_27, CType(27, Short))
-        Me.Combo3.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "2150 (A240)", "2750 (A300)", "3550 (A400)", "4450 (A500)", "4250 (B500)"})
+        Me.Combo3.Items.AddRange(New Object() {"2250 (A-I)", "3550 (A-III6-8)", "3650 (A-III10-40)", "3550 (A400)", "2750 (A300)", "2150 (A240)", "4450 (A500)", "4250 (B500)"})
         Me.Combo3.Location = New System.Drawing.Point(456, 36)
         Me.Combo3.Name = "Combo3"
         Me.Combo3.Size = New System.Drawing.Size(124, 21)
@@ -1018,7 +1021,7 @@ Partial Class balka
         Me._Label3_31.Size = New System.Drawing.Size(48, 16)
         Me._Label3_31.Text = "Rs,ser:"
         Me.Label3.SetIndex(Me._Label3_31, CType(31, Short))
-        Me.Combo5.Items.AddRange(New Object() {"2400 (A-I)", "4000 (A-III6-8)", "4000 (A-III10-40)", "2450 (A240)", "3050 (A300)", "4100 (A400)", "5100 (A500)", "5100 (B500)", "6100 (A600)", "8150 (A800)", "10200 (A1000)"})
+        Me.Combo5.Items.AddRange(New Object() {"2400 (A-I)", "4000 (A-III6-8)", "4000 (A-III10-40)", "4100 (A400)", "3050 (A300)", "2450 (A240)", "5100 (A500)", "5100 (B500)", "6100 (A600)", "8150 (A800)", "10200 (A1000)"})
         Me.Combo5.Location = New System.Drawing.Point(456, 80)
         Me.Combo5.Name = "Combo5"
         Me.Combo5.Size = New System.Drawing.Size(124, 21)
@@ -1192,7 +1195,7 @@ Partial Class balka
         Me._Label3_4.Location = New System.Drawing.Point(126, 39)
         Me._Label3_4.Name = "_Label3_4"
         Me._Label3_4.Size = New System.Drawing.Size(62, 16)
-        Me._Label3_4.Text = "Qmax (кг):"
+        Me._Label3_4.Text = "Qh0 (кг):"
         Me.Label3.SetIndex(Me._Label3_4, CType(4, Short))
         Me._Text1_26.Location = New System.Drawing.Point(188, 36)
         Me._Text1_26.Name = "_Text1_26"
@@ -2387,6 +2390,7 @@ Partial Class balka
         Me.Controls.Add(Me.SB1)
         Me.Font = New System.Drawing.Font("Arial", 8.25!)
         Me.MainMenuStrip = Me.MainMenu1
+        Me.MainMenu1.BringToFront()
         Me.Name = "balka"
         Me.Text = "ZENMETRO - Балка"
         Me.ResumeLayout(False)
