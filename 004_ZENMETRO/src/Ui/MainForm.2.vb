@@ -2278,18 +2278,25 @@ l96:
         If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> 46 And KeyAscii <> 45 Then Exit Sub
         If r = FlexGridOne.Rows - 1 Then
             FlexGridOne.Rows = r + 2
-            FlexGridOne.Col = 0
-            FlexGridOne.Text = Str(r)
-            FlexGridOne.Col = 5
-            FlexGridOne.Text = VB6.Format(Val(balka.Combo2.Text), "0")
-            FlexGridOne.Col = 6
-            FlexGridOne.Text = VB6.Format(Val(balka.Combo3.Text), "0")
-            FlexGridOne.Col = 7
-            FlexGridOne.Text = "0.025"
+            NewBarRow(r)
             FlexGridOne.Col = c
             FlexGridOne.Text = ""
         End If
         FlexGridOne.Text = FlexGridOne.Text & Chr(KeyAscii)
+    End Sub
+
+    ' Row r of the grid becomes a bar as obrovik_sv writes one: its number, balka's Rs and Rsc, and
+    ' Es,ult 0.025. Its X, Y and d are the caller's.
+    Friend Sub NewBarRow(ByVal r As Integer)
+        FlexGridOne.Row = r
+        FlexGridOne.Col = 0
+        FlexGridOne.Text = Str(r)
+        FlexGridOne.Col = 5
+        FlexGridOne.Text = VB6.Format(Val(balka.Combo2.Text), "0")
+        FlexGridOne.Col = 6
+        FlexGridOne.Text = VB6.Format(Val(balka.Combo3.Text), "0")
+        FlexGridOne.Col = 7
+        FlexGridOne.Text = "0.025"
     End Sub
 
     ' balka's handshake (obrovik_sv): balka writes "s1" or "s" here and waits until the text changes.

@@ -50,21 +50,13 @@ Partial Friend Class balka
 			Ui.MainForm.FlexGridOne.Rows = i_bur_kol_obrovik + 2
 			For i = 1 To i_bur_kol_obrovik
 				i3 = 2 * System.Math.PI * i / i_bur_kol_obrovik
-				Ui.MainForm.FlexGridOne.Row = i
-				Ui.MainForm.FlexGridOne.Col = 0
-				Ui.MainForm.FlexGridOne.Text = Str(i)
+				Ui.MainForm.NewBarRow(i)
 				Ui.MainForm.FlexGridOne.Col = 1
 				Ui.MainForm.FlexGridOne.Text = VB6.Format(ikrn * System.Math.Cos(i3), "0")
 				Ui.MainForm.FlexGridOne.Col = 2
 				Ui.MainForm.FlexGridOne.Text = VB6.Format(ikrn * System.Math.Sin(i3), "0")
 				Ui.MainForm.FlexGridOne.Col = 3
 				Ui.MainForm.FlexGridOne.Text = VB6.Format(i_bur_diam_obrovik, "0")
-				Ui.MainForm.FlexGridOne.Col = 5
-				Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Combo2.Text), "0")
-				Ui.MainForm.FlexGridOne.Col = 6
-				Ui.MainForm.FlexGridOne.Text = VB6.Format(Val(Combo3.Text), "0")
-				Ui.MainForm.FlexGridOne.Col = 7
-				Ui.MainForm.FlexGridOne.Text = "0.025"
 			Next i
 			Ui.MainForm.Text10.Text = "s1"
 			' This is the same handshake with the marker "s1".
