@@ -490,14 +490,7 @@ namespace Osadka
 
             // sys5 collects every key pressed, including control keys such as Backspace.
             sys5 = sys5 + Strings.Chr(KeyAscii);
-            if (Operators.CompareString(sys5, sys5, false) == 0)
-            {
-                sys6 = sys5;
-            }
-            else
-            {
-                sys6 = sys5;
-            }
+            sys6 = sys5;
             eventArgs.KeyChar = Strings.Chr(KeyAscii);
             if (KeyAscii == 0)
             {
