@@ -173,7 +173,8 @@ namespace Osadka.Tests
             }
             Assert.True(f.Frame1.Enabled && f.Frame5.Enabled);
             Assert.True(f.mnufile.Available && f.owehoiqw.Available);
-            Assert.Equal("Ключ", f.kl.Text);
+            Assert.Equal(new[] { "Файл", "Влияющие фундаменты", "Справка", "Ключ" },
+                f.MainMenu1.Items.Cast<ToolStripItem>().Where(i => i.Available && !string.IsNullOrEmpty(i.Text)).Select(i => i.Text));
         }
     }
 }

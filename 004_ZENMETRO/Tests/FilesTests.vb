@@ -75,21 +75,26 @@ Public Class FilesTests
     <Fact>
     Public Sub SvayaRunChecksThePedestalByTheDeformationModel()
         Dim face = Function(s As String) """" & s & """,""1"",""1.2"",""5"",""0"",""0"",""3550 (A400)"",""148"",""10.7"",""1"",""0"",""200"","
-        File.WriteAllText(IO.Path.Combine(Folder, "1.rms"), """0"",""0"",""0"",""0"",""0"",""0"",1,0,0,0,0,""0"",1,""0"",""6"",""0"",""50000"",""1"",#FALSE#," &
+        Dim rms = Function(m As String) """0"",""0"",""0"",""0"",""0"",""0"",1,0,0,0,0,""0"",1,""0"",""6"",""0"",""50000"",""1"",#FALSE#," &
                           """188"",""15.8"",""306000"",""4100 (A400)"",0,0,-1,0,""0.4"",""0.3"",""1.15"",""0"",""2850 (A400)"",1,""0""," &
-                          """0.6"",""0.4"",""2"",""5"",""1000000"",""1"",""1000"",""3550 (A400)"",-1,""148"",""10.7"",""0"",""0"",""0"",""200""," &
-                          """0.4"",""0.6"",""2"",""5"",""1000000"",""1"",""1000"",""148"",""10.7"",""0"",""0"",""0"",""0""," &
-                          face("plus") & face("minus") & face("plus") & face("minus"))
-        File.Delete(IO.Path.Combine(Folder, "1.rmo"))
+                          """0.6"",""0.4"",""2"",""5"",""" & m & """,""1"",""1000"",""3550 (A400)"",-1,""148"",""10.7"",""0"",""0"",""0"",""200""," &
+                          """0.4"",""0.6"",""2"",""5"",""" & m & """,""1"",""1000"",""148"",""10.7"",""0"",""0"",""0"",""0""," &
+                          face("plus") & face("minus") & face("plus") & face("minus")
+        File.WriteAllText(IO.Path.Combine(Folder, "svaya1.rms"), rms("1000000"))
+        File.WriteAllText(IO.Path.Combine(Folder, "svaya2.rms"), rms("0"))
+        File.Delete(IO.Path.Combine(Folder, "svaya1.rmo"))
+        File.Delete(IO.Path.Combine(Folder, "svaya2.rmo"))
         File.Delete(IO.Path.Combine(Folder, "ndmax_sys$$$.rtf"))
         Run(New ProcessStartInfo("mono", """" & IO.Path.Combine(Folder, "ZENMETRO.Tests.exe") & """ svaya") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim rmo As String() = File.ReadAllLines(IO.Path.Combine(Folder, "1.rmo"))
+        Dim rmo As String() = File.ReadAllLines(IO.Path.Combine(Folder, "svaya1.rmo"))
         Assert.Equal({"#FALSE#,#FALSE#,#FALSE#", "#TRUE#,#TRUE#,#FALSE#"}, rmo.Where(Function(l) l.StartsWith("#")))
         Assert.Equal({"12,2", "12,3"}, rmo.Where(Function(l) l.StartsWith("12,")))
         ' Mono's RichTextBox writes the report's Cyrillic letters as codes; its figures stand as they are.
         Dim report As String = File.ReadAllText(IO.Path.Combine(Folder, "ndmax_sys$$$.rtf"))
         Assert.Contains("Mx = 10.0", report)
         Assert.Matches("K\(.+?\) = 0\.951", report)
+        ' The same pedestal with no moment, sent next to the same process, is checked by no model.
+        Assert.Equal({"#FALSE#,#FALSE#,#FALSE#", "#FALSE#,#FALSE#,#FALSE#"}, File.ReadAllLines(IO.Path.Combine(Folder, "svaya2.rmo")).Where(Function(l) l.StartsWith("#")))
     End Sub
 
     ' The companion writes "2_" and its fields into the hidden mailbox (Form5.TextBox1); the import runs
@@ -105,7 +110,8 @@ Public Class FilesTests
 
     ' The program run by MailboxImportFillsTheScheme (and, with the command line "svaya", by
     ' SvayaRunChecksThePedestalByTheDeformationModel): the state a passed licence check leaves (Timer10
-    ' writes "ok" then), the companion's message, every question answered Yes or OK.
+    ' writes "ok" then), the companion's message, every question answered Yes or OK. With "svaya" it sends
+    ' one message for each svaya*.rms in turn, as the companion does: copied to 1.rms, its 1.rmo kept beside it.
     Public Shared Sub Main()
         If Environment.GetEnvironmentVariable("ZENMETRO_TESTS_RUN") = "fire" Then SectionTests.Fire() : Return
         Dim f As balka = Start()
@@ -115,11 +121,15 @@ Public Class FilesTests
                      Dim answer As New Timer With {.Interval = 200}
                      AddHandler answer.Tick, Sub() AnswerBoxes()
                      answer.Start()
-                     Global.My.MyProject.Forms.Form5.TextBox1.Text = If(Command() = "svaya", "rms", "2_1|6000|500|0|300|0|1000/0.5|")
                  End Sub)
-        For i As Integer = 1 To 600
-            If Read(f, Function() Global.My.MyProject.Forms.Form5.TextBox1.Text) = "123" Then Exit For
-            Threading.Thread.Sleep(100)
+        For Each rms As String In If(Command() = "svaya", Directory.GetFiles(Folder, "svaya*.rms").OrderBy(Function(x) x).ToArray(), {""})
+            If rms <> "" Then File.Copy(rms, IO.Path.Combine(Folder, "1.rms"), True)
+            f.Invoke(Sub() Global.My.MyProject.Forms.Form5.TextBox1.Text = If(rms <> "", "rms", "2_1|6000|500|0|300|0|1000/0.5|"))
+            For i As Integer = 1 To 600
+                If Read(f, Function() Global.My.MyProject.Forms.Form5.TextBox1.Text) = "123" Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            If rms <> "" Then File.Copy(IO.Path.Combine(Folder, "1.rmo"), IO.Path.ChangeExtension(rms, ".rmo"), True)
         Next
         Console.WriteLine(Read(f, Function() String.Join(" ", "scheme", f.Text1(0).Text, f.Text1(1).Text, f.Text1(2).Text, st12(2, 7), f.Text10.Text, f.Text100.Text)))
         Environment.Exit(0)

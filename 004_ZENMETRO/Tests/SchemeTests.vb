@@ -61,6 +61,17 @@ Public Class SchemeTests
             Assert.Equal(2.01, qrmaxi(7, 5), 2)
             Assert.Equal(1.99, qrmaxi(7, 6), 2)
             Assert.Contains("не менее h0 от опоры, кг -  3510", Read(f, Function() f.Text5.Text))
+            ' One span of 3 m under 20 t/m, h 0.5 m, b 0.4 m, a 3 and a' 7 cm: the shear at h - a' = 0.43 m
+            ' from the right support (qrmaxn2), 30 - 20 * 0.43 = 21.4 t, is above the 20.6 t at h - a, and the
+            ' section is checked for it.
+            f.Invoke(Sub()
+                         st12(2, 7) = "3"
+                         f.Combo6.SelectedIndex = 0
+                         f.Text1(0).Text = "0.5" : f.Text1(1).Text = "0.4" : f.Text1(20).Text = "3" : f.Text1(25).Text = "7"
+                         f.Text10.Text = "20"
+                         f.rasch_prolet.PerformClick()
+                     End Sub)
+            Assert.Contains("не менее h0 от опоры, кг -  21400", Read(f, Function() f.Text5.Text))
         Finally
             Close(f)
         End Try

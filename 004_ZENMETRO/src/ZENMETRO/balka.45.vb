@@ -131,11 +131,11 @@ Partial Friend Class balka
 			Text1.Item(26).Text = VB6.Format(System.Math.Abs(qrmaxv2) * 1000, "0")
 			qhh1 = Val(Text1.Item(0).Text) - Val(Text1.Item(25).Text) / 100
 		End If
-		If System.Math.Abs(qrmaxn1) >= Val(Text1.Item(26).Text) And qrmaxn1 <= 0 Then
+		If System.Math.Abs(qrmaxn1) * 1000 >= Val(Text1.Item(26).Text) And qrmaxn1 <= 0 Then
 			Text1.Item(26).Text = VB6.Format(System.Math.Abs(qrmaxn1) * 1000, "0")
 			qhh1 = Val(Text1.Item(0).Text) - Val(Text1.Item(20).Text) / 100
 		End If
-		If System.Math.Abs(qrmaxn2) >= Val(Text1.Item(26).Text) Then
+		If System.Math.Abs(qrmaxn2) * 1000 >= Val(Text1.Item(26).Text) Then
 			Text1.Item(26).Text = VB6.Format(System.Math.Abs(qrmaxn2) * 1000, "0")
 			qhh1 = Val(Text1.Item(0).Text) - Val(Text1.Item(25).Text) / 100
 		End If

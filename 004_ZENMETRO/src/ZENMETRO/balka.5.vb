@@ -31,6 +31,7 @@ Partial Friend Class balka
 		Dim shag_1 As Double
 
 		kcom = 0
+		b_rezult_obrovik = False
 		b_rezult_obrovik1 = False
 		b_rezult_obrovik2 = False
 		qsfactqsw1 = -1
