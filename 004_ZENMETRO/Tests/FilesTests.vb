@@ -72,16 +72,18 @@ Public Class FilesTests
     ' Mx and 3 across My; the second direction checks the section with both by the deformation model: bars
     ' at (+-250, +-150) and (0, +-150) mm, N 50 t, Mx = My = 10 t*m, K(M) = 0.951. Its record gets
     ' b_rezult_obrovik and, with N >= 0, b_rezult_obrovik1 and ndmax_sys$$$.rtf; the first gets none.
+    ' The second message calculates its top slab face for Mx instead (h 1.2 m, b 1 m, Q 150 t, Q/q 10 m):
+    ' C is chosen as 2.4*h0, and the concrete alone does not carry Q.
     <Fact>
     Public Sub SvayaRunChecksThePedestalByTheDeformationModel()
-        Dim face = Function(s As String) """" & s & """,""1"",""1.2"",""5"",""0"",""0"",""3550 (A400)"",""148"",""10.7"",""1"",""0"",""200"","
-        Dim rms = Function(m As String) """0"",""0"",""0"",""0"",""0"",""0"",1,0,0,0,0,""0"",1,""0"",""6"",""0"",""50000"",""1"",#FALSE#," &
+        Dim face = Function(s As String, q As String, l As String) """" & s & """,""1"",""1.2"",""5"",""" & q & """,""" & l & """,""3550 (A400)"",""148"",""10.7"",""1"",""0"",""200"","
+        Dim rms = Function(m As String, top As String) """0"",""0"",""0"",""0"",""0"",""0"",1,0,0,0,0,""0"",1,""0"",""6"",""0"",""50000"",""1"",#FALSE#," &
                           """188"",""15.8"",""306000"",""4100 (A400)"",0,0,-1,0,""0.4"",""0.3"",""1.15"",""0"",""2850 (A400)"",1,""0""," &
                           """0.6"",""0.4"",""2"",""5"",""" & m & """,""1"",""1000"",""3550 (A400)"",-1,""148"",""10.7"",""0"",""0"",""0"",""200""," &
                           """0.4"",""0.6"",""2"",""5"",""" & m & """,""1"",""1000"",""148"",""10.7"",""0"",""0"",""0"",""0""," &
-                          face("plus") & face("minus") & face("plus") & face("minus")
-        File.WriteAllText(IO.Path.Combine(Folder, "svaya1.rms"), rms("1000000"))
-        File.WriteAllText(IO.Path.Combine(Folder, "svaya2.rms"), rms("0"))
+                          top & face("minus", "0", "0") & face("plus", "0", "0") & face("minus", "0", "0")
+        File.WriteAllText(IO.Path.Combine(Folder, "svaya1.rms"), rms("1000000", face("plus", "0", "0")))
+        File.WriteAllText(IO.Path.Combine(Folder, "svaya2.rms"), rms("0", face("1000000", "150000", "10")))
         File.Delete(IO.Path.Combine(Folder, "svaya1.rmo"))
         File.Delete(IO.Path.Combine(Folder, "svaya2.rmo"))
         File.Delete(IO.Path.Combine(Folder, "ndmax_sys$$$.rtf"))
@@ -95,6 +97,7 @@ Public Class FilesTests
         Assert.Matches("K\(.+?\) = 0\.951", report)
         ' The same pedestal with no moment, sent next to the same process, is checked by no model.
         Assert.Equal({"#FALSE#,#FALSE#,#FALSE#", "#FALSE#,#FALSE#,#FALSE#"}, File.ReadAllLines(IO.Path.Combine(Folder, "svaya2.rmo")).Where(Function(l) l.StartsWith("#")))
+        Assert.Contains("Qmax > 1.5*Rbt*b*h0*h0/C+C*q = 113275.0кг", File.ReadAllText(IO.Path.Combine(Folder, "svaya2.rmo")))
     End Sub
 
     ' The companion writes "2_" and its fields into the hidden mailbox (Form5.TextBox1); the import runs

@@ -263,10 +263,10 @@ qqq1:
                 If kot = 1 Then
                     Form3.R1.Text = Form3.R1.Text + "Условие выполняется" + Chr(13) + Chr(10)
                 End If
-                ' And binds tighter than Or, so kfw = 9960 forces C = 2.4*h0 even when Combo1(1)
-                ' is visible. Text1(2) is in metres: x100 gives cm, and the report shows mm, hence
+                ' C is 2.4*h0 when the span is at least that long, when Combo1(1) is shown, or when
+                ' kfw is 9960. Text1(2) is in metres: x100 gives cm, and the report shows mm, hence
                 ' x10 and x1000.
-                If Val(Text1(2).Text) * 100 >= 2.4 * qh0 And Combo1(1).Visible = False Or kfw = 9960 Then
+                If Val(Text1(2).Text) * 100 >= 2.4 * qh0 Or Combo1(1).Visible = True Or kfw = 9960 Then
                     If kot = 1 Then
                         Form3.R1.Text = Form3.R1.Text + "Принимаем С = 2.4*h0 = " + VB6.Format(2.4 * qh0 * 10, "0") + "мм" + Chr(13) + Chr(10)
                     End If
@@ -368,7 +368,7 @@ qqq1:
                     If kot = 1 Then
                         Form3.R1.Text = Form3.R1.Text + "Условие выполняется" + Chr(13) + Chr(10)
                     End If
-                    If Val(Text1(2).Text) * 100 >= 3 * qh0 And Combo1(1).Visible = False Or kfw = 9960 Then
+                    If Val(Text1(2).Text) * 100 >= 3 * qh0 Or Combo1(1).Visible = True Or kfw = 9960 Then
                         If kot = 1 Then
                             Form3.R1.Text = Form3.R1.Text + "Принимаем С = 3*h0 = " + VB6.Format(3 * qh0 * 10, "0") + "мм" + Chr(13) + Chr(10)
                         End If

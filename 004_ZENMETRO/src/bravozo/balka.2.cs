@@ -381,8 +381,9 @@ namespace bravozo
                     }
 
                     // Text1[2] is the span in metres, and *100 gives cm. C is 2.4*h0 when the span
-                    // is at least that long, or when kfw is 9960. Otherwise C is half the span.
-                    if (Conversion.Val(Text1[2].Text) * 100 >= 2.4 * qh0 & Combo1[1].Visible == false | kfw == 9960)
+                    // is at least that long, when Combo1[1] is shown, or when kfw is 9960.
+                    // Otherwise C is half the span.
+                    if (Conversion.Val(Text1[2].Text) * 100 >= 2.4 * qh0 | Combo1[1].Visible | kfw == 9960)
                     {
                         if (kot == 1)
                         {
@@ -531,9 +532,9 @@ namespace bravozo
                         My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Условие выполняется\r\n";
                     }
 
-                    // Span in metres times 100 is compared with 3*h0 in cm. kfw = 9960 forces C =
-                    // 3*h0 whatever the span.
-                    if (Conversion.Val(Text1[2].Text) * 100 >= 3 * qh0 & Combo1[1].Visible == false | kfw == 9960)
+                    // Span in metres times 100 is compared with 3*h0 in cm. kfw = 9960 or a shown
+                    // Combo1[1] forces C = 3*h0 whatever the span.
+                    if (Conversion.Val(Text1[2].Text) * 100 >= 3 * qh0 | Combo1[1].Visible | kfw == 9960)
                     {
                         if (kot == 1)
                         {
