@@ -78,8 +78,7 @@ namespace bravozo
 				qrx3 = Math.Sqrt(Math.Pow(0.5 * mf * ratio * qh0, 2.0) + mf * ratio * Conversion.Val(hthy[4].Text) * Math.Pow(qh0, 2.0)) - 0.5 * mf * ratio * qh0;
 				if (kot == 1)
 				{
-					RichTextBox r = My.MyProject.Forms.Form3.R1;
-					r.Text = My.MyProject.Forms.Form3.R1.Text + "Eb2 = Rb/" + Strings.Format(Conversion.Val(hthy[2].Text), "0.0000") + " = " + Strings.Format(eb2, "0") + "кг/см2" + s13;
+					My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Eb2 = Rb/" + Strings.Format(Conversion.Val(hthy[2].Text), "0.0000") + " = " + Strings.Format(eb2, "0") + "кг/см2" + s13;
 				}
 				if (kot == 1)
 				{
@@ -95,16 +94,13 @@ namespace bravozo
 				}
 				if (kot == 1)
 				{
-					RichTextBox r2 = My.MyProject.Forms.Form3.R1;
-					r2.Text = My.MyProject.Forms.Form3.R1.Text + "Х = корень((0.5*mf*a2*h0*h0)^2+mf*a2*" + Strings.Format(Conversion.Val(hthy[4].Text), "0.0000") + "*h0*h0)-0.5*mf*a2*h0" + s13;
+					My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Х = корень((0.5*mf*a2*h0*h0)^2+mf*a2*" + Strings.Format(Conversion.Val(hthy[4].Text), "0.0000") + "*h0*h0)-0.5*mf*a2*h0" + s13;
 				}
 				if (kot == 1)
 				{
-					RichTextBox r3 = My.MyProject.Forms.Form3.R1;
-					r3.Text = My.MyProject.Forms.Form3.R1.Text + "Высота сжатой зоны сечения для расчета Mult, Х = " + Strings.Format(qrx3, "0.0####") + "см" + s13;
+					My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Высота сжатой зоны сечения для расчета Mult, Х = " + Strings.Format(qrx3, "0.0####") + "см" + s13;
 				}
-				TextBox text = Text5;
-				text.Text = Text5.Text + "Высота сжатой зоны сечения для расчета Mult, Х = " + Strings.Format(qrx3, "0.0####") + "см" + s13;
+				Text5.Text = Text5.Text + "Высота сжатой зоны сечения для расчета Mult, Х = " + Strings.Format(qrx3, "0.0####") + "см" + s13;
 			}
 		}
 
