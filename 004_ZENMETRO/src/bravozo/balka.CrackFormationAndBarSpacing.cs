@@ -87,7 +87,7 @@ namespace bravozo
 				bool checked2 = this._Toolbar4_Button2.Checked;
 				if (checked2)
 				{
-					this.qired = (double)this.jb * Math.Pow((double)this.jh1, 3.0) / 12.0 + this.qb * Math.Pow((double)this.jh0, 3.0) / 12.0 + (double)this.jb_ * Math.Pow((double)this.jhf, 3.0) / 12.0 + (double)(this.jb * this.jh1) * Math.Pow(this.qyt - (double)(this.jh1 / 2f), 2.0) + this.qb * (double)this.jh0 * Math.Pow(Math.Abs(this.qyt - (double)this.jh1 - (double)(this.jh0 / 2f)), 2.0) + (double)(this.jb_ * this.jhf) * Math.Pow(this.qh - this.qyt - (double)(this.jhf / 2f), 2.0) + num;
+					this.qired = this.jb * Math.Pow(this.jh1, 3.0) / 12.0 + this.qb * Math.Pow(this.jh0, 3.0) / 12.0 + this.jb_ * Math.Pow(this.jhf, 3.0) / 12.0 + (this.jb * this.jh1) * Math.Pow(this.qyt - (this.jh1 / 2f), 2.0) + this.qb * this.jh0 * Math.Pow(Math.Abs(this.qyt - this.jh1 - (this.jh0 / 2f)), 2.0) + (this.jb_ * this.jhf) * Math.Pow(this.qh - this.qyt - (this.jhf / 2f), 2.0) + num;
 					if (this.kot == 1 & Module1.ktra == 0)
 					{
 						My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Ired = b1*h1^3/12+b*h0^3/12+bf*hf^3/12+b1*h1*(Yt-h1/2)^2+b*h0*|Yt-h1-h0/2|^2+bf*hf*(h-Yt-hf/2)^2+A*As*(Yt-а)^2+A*As'*(h-Yt-a')^2 = " + Strings.Format(this.qired, "0.0##") + "см4\r\n";
@@ -100,7 +100,7 @@ namespace bravozo
 				bool checked3 = this._Toolbar4_Button3.Checked;
 				if (checked3)
 				{
-					this.qired = this.qb * Math.Pow((double)this.jh0, 3.0) / 12.0 + (double)this.jb_ * Math.Pow((double)this.jhf, 3.0) / 12.0 + this.qb * (double)this.jh0 * Math.Pow(Math.Abs(this.qyt - (double)(this.jh0 / 2f)), 2.0) + (double)(this.jb_ * this.jhf) * Math.Pow(this.qh - this.qyt - (double)(this.jhf / 2f), 2.0) + num;
+					this.qired = this.qb * Math.Pow(this.jh0, 3.0) / 12.0 + this.jb_ * Math.Pow(this.jhf, 3.0) / 12.0 + this.qb * this.jh0 * Math.Pow(Math.Abs(this.qyt - (this.jh0 / 2f)), 2.0) + (this.jb_ * this.jhf) * Math.Pow(this.qh - this.qyt - (this.jhf / 2f), 2.0) + num;
 					if (this.kot == 1 & Module1.ktra == 0)
 					{
 						My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Ired = b*h0^3/12+bf*hf^3/12+b*h0*|Yt-h0/2|^2+bf*hf*(h-Yt-hf/2)^2+A*As*(Yt-а)^2+A*As'*(h-Yt-a')^2 = " + Strings.Format(this.qired, "0.0##") + "см4\r\n";
@@ -113,7 +113,7 @@ namespace bravozo
 				bool checked4 = this._Toolbar4_Button4.Checked;
 				if (checked4)
 				{
-					this.qired = (double)this.jb * Math.Pow(this.qh - (double)this.jh0, 3.0) / 12.0 + this.qb * Math.Pow((double)this.jh0, 3.0) / 12.0 + (double)this.jb * (this.qh - (double)this.jh0) * Math.Pow(this.qyt - (this.qh - (double)this.jh0) / 2.0, 2.0) + this.qb * (double)this.jh0 * Math.Pow(Math.Abs(this.qyt - (this.qh - (double)this.jh0) - (double)(this.jh0 / 2f)), 2.0) + num;
+					this.qired = this.jb * Math.Pow(this.qh - this.jh0, 3.0) / 12.0 + this.qb * Math.Pow(this.jh0, 3.0) / 12.0 + this.jb * (this.qh - this.jh0) * Math.Pow(this.qyt - (this.qh - this.jh0) / 2.0, 2.0) + this.qb * this.jh0 * Math.Pow(Math.Abs(this.qyt - (this.qh - this.jh0) - (this.jh0 / 2f)), 2.0) + num;
 					if (this.kot == 1 & Module1.ktra == 0)
 					{
 						My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Ired = b1*(h-h0)^3/12+b*h0^3/12+b1*(h-h0)*(Yt-(h-h0)/2)^2+b*h0*|Yt-(h-h0)-h0/2|^2+A*As*(Yt-а)^2+A*As'*(h-Yt-a')^2 = " + Strings.Format(this.qired, "0.0##") + "см4\r\n";
@@ -143,7 +143,7 @@ namespace bravozo
 			this.Text5.Text = this.Text5.Text + "Ml = " + Strings.Format((this.qm - this.qrmmaxcrc3) / Conversion.Val(this.kprklkf1.Text), "0.0##") + "кг*см\r\n";
 			if (this.kot == 1 && (this.kwall1 == 1 || (Strings.Left(Interaction.Command(), 5) == "svaya" && Module1.kcom < 3)))
 			{
-				My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Значение вертикальной силы от действия нормативных продолжительных и постоянных нагрузок Nl = " + Strings.Format(this.qdsvn * (double)this.qkdsvn / Conversion.Val(this.kprklkf1.Text), "0.0##") + "кг\r\n";
+				My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Значение вертикальной силы от действия нормативных продолжительных и постоянных нагрузок Nl = " + Strings.Format(this.qdsvn * this.qkdsvn / Conversion.Val(this.kprklkf1.Text), "0.0##") + "кг\r\n";
 				My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Значение вертикальной силы от действия всех нормативных нагрузок Nn = " + Strings.Format(this.qdsvn / Conversion.Val(this.kprklkf1.Text), "0.0##") + "кг\r\n\r\n";
 			}
 		}
