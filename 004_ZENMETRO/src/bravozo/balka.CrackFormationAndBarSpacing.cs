@@ -71,8 +71,7 @@ namespace bravozo
 					My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Момент инерции приведенного сечения относительно его центра тяжести (формула 6.50 СП 295.1325800.2017):\r\n";
 				}
 				double num = this.qalf * this.qasprn1 * Math.Pow(this.qyt - Conversion.Val(text), 2.0) + this.qalf * this.qasprv1 * Math.Pow(Conversion.Val(this.Text1[0].Text) * 100.0 - this.qyt - Conversion.Val(text2), 2.0);
-				bool @checked = this._Toolbar4_Button1.Checked;
-				if (@checked)
+				if (this._Toolbar4_Button1.Checked)
 				{
 					this.qired = (Conversion.Val(this.Text1[1].Text) * 100.0 * Math.Pow(Conversion.Val(this.Text1[0].Text), 3.0)) * 1000000.0 / 12.0 + num;
 					if (this.kot == 1 & Module1.ktra == 0)
@@ -84,8 +83,7 @@ namespace bravozo
 						My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Ired = b*h*h*h/12+A*As*(Yt-а)^2 =" + Strings.Format(this.qired, "0.0##") + "см4\r\n";
 					}
 				}
-				bool checked2 = this._Toolbar4_Button2.Checked;
-				if (checked2)
+				if (this._Toolbar4_Button2.Checked)
 				{
 					this.qired = this.jb * Math.Pow(this.jh1, 3.0) / 12.0 + this.qb * Math.Pow(this.jh0, 3.0) / 12.0 + this.jb_ * Math.Pow(this.jhf, 3.0) / 12.0 + (this.jb * this.jh1) * Math.Pow(this.qyt - (this.jh1 / 2f), 2.0) + this.qb * this.jh0 * Math.Pow(Math.Abs(this.qyt - this.jh1 - (this.jh0 / 2f)), 2.0) + (this.jb_ * this.jhf) * Math.Pow(this.qh - this.qyt - (this.jhf / 2f), 2.0) + num;
 					if (this.kot == 1 & Module1.ktra == 0)
@@ -97,8 +95,7 @@ namespace bravozo
 						My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Ired = b1*h1^3/12+b*h0^3/12+bf*hf^3/12+b1*h1*(Yt-h1/2)^2+b*h0*|Yt-h1-h0/2|^2+bf*hf*(h-Yt-hf/2)^2+A*As*(Yt-а)^2 = " + Strings.Format(this.qired, "0.0##") + "см4\r\n";
 					}
 				}
-				bool checked3 = this._Toolbar4_Button3.Checked;
-				if (checked3)
+				if (this._Toolbar4_Button3.Checked)
 				{
 					this.qired = this.qb * Math.Pow(this.jh0, 3.0) / 12.0 + this.jb_ * Math.Pow(this.jhf, 3.0) / 12.0 + this.qb * this.jh0 * Math.Pow(Math.Abs(this.qyt - (this.jh0 / 2f)), 2.0) + (this.jb_ * this.jhf) * Math.Pow(this.qh - this.qyt - (this.jhf / 2f), 2.0) + num;
 					if (this.kot == 1 & Module1.ktra == 0)
@@ -110,8 +107,7 @@ namespace bravozo
 						My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "Ired = b*h0^3/12+bf*hf^3/12+b*h0*|Yt-h0/2|^2+bf*hf*(h-Yt-hf/2)^2+A*As*(Yt-а)^2 = " + Strings.Format(this.qired, "0.0##") + "см4\r\n";
 					}
 				}
-				bool checked4 = this._Toolbar4_Button4.Checked;
-				if (checked4)
+				if (this._Toolbar4_Button4.Checked)
 				{
 					this.qired = this.jb * Math.Pow(this.qh - this.jh0, 3.0) / 12.0 + this.qb * Math.Pow(this.jh0, 3.0) / 12.0 + this.jb * (this.qh - this.jh0) * Math.Pow(this.qyt - (this.qh - this.jh0) / 2.0, 2.0) + this.qb * this.jh0 * Math.Pow(Math.Abs(this.qyt - (this.qh - this.jh0) - (this.jh0 / 2f)), 2.0) + num;
 					if (this.kot == 1 & Module1.ktra == 0)
