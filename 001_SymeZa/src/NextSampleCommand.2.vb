@@ -402,6 +402,7 @@ ed:
             revitLevels2 = collector2.OfClass(GetType(Autodesk.Revit.DB.Structure.RebarBarType)).ToElements()
 
             FileOpen(1, sf, OpenMode.Input)
+            Try
             Input(1, six)
             Input(1, six_)
             Input(1, sixs)
@@ -1339,6 +1340,12 @@ yyyy:
                 ' DoEvents between steps keeps the form and its cancel control responsive.
                 System.Windows.Forms.Application.DoEvents()
             Next
+            Catch
+                FileClose(1)
+                dllForm.Close()
+                Kill(sf)
+                Throw
+            End Try
         End If
 nolev:
 55:
