@@ -209,6 +209,7 @@ Partial Public Class NextSampleCommand
                     If id = 7 Then
                         MsgBox("Процесс импорта остановлен.", MsgBoxStyle.Question, "Revit: импорт из ZENMETRO")
                         skod = "end"
+                        famdoc.Close()
                         Exit Sub
                     Else
                         fsmbl = TryCast(elem_list2.Item(j), FamilySymbol)
@@ -475,6 +476,7 @@ Partial Public Class NextSampleCommand
             k = 0
 568:
             Input(1, skod)
+            If skod = "end" Or istatus = -1 Or skod = "next" Then GoTo 1000
             Input(1, skod1)
 
 34:
@@ -540,6 +542,7 @@ Partial Public Class NextSampleCommand
                 End If
 
                 Input(1, skod)
+                If skod = "end" Or istatus = -1 Or skod = "next" Then GoTo 1000
                 Input(1, skod1)
                 If skod1 = "5" Then GoTo 34
             End If
