@@ -103,7 +103,7 @@ Partial Public Class NextSampleCommand
                                 ' divided by 3.28084 to give kg per foot. For 10 mm, 0.617 becomes
                                 ' about 0.188.
                                 rdm = rdm / 3.28084
-                                rebars(0).Document.GetElement(rebars(0).GetTypeId()).LookupParameter("Арм.МассаПогМетра").Set(rdm)
+                                If rdm > 0 Then rebars(0).Document.GetElement(rebars(0).GetTypeId()).LookupParameter("Арм.МассаПогМетра").Set(rdm)
                             End If
 
                             ' Each class writes its own fixed code. A name that matches none of
@@ -467,7 +467,7 @@ Partial Public Class NextSampleCommand
             Dim origin As XYZ = New XYZ(dxgipro, dygipro, 0)
             ' The instance is placed at z = 0 on level1, at the same dxgipro, dygipro offset that
             ' is added to every bar position.
-            instance = document.Create.NewFamilyInstance(origin, symbol, level1, [Structure].StructuralType.UnknownFraming)
+            instance = document.Create.NewFamilyInstance(origin, symbol, level1, [Structure].StructuralType.Footing)
         End If
         Return instance
     End Function

@@ -4,6 +4,7 @@ Namespace Autodesk.Revit.DB.Structure
 
     Public Enum StructuralType
         NonStructural = 0
+        Footing = 4
         UnknownFraming = 5
     End Enum
 
