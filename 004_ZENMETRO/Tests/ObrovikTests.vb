@@ -147,6 +147,13 @@ Public Class ObrovikTests
             Assert.Equal("Коэффициент использования N: 0.143", kn)
             Assert.False(Read(f, Function() m._Toolbar1_Button1.Checked))
             Assert.StartsWith("Коэффициент использования M: ", Read(f, Function() m.Text6.Text))
+            ' The ring is symmetric: the negative moment gives the same K(M) as the positive one.
+            Dim km As String = Read(f, Function() m.Text6.Text)
+            Assert.Equal(km, Read(f, Function()
+                                         m.Text1.Text = "-3"
+                                         m.Command1.PerformClick()
+                                         Return m.Text6.Text
+                                     End Function))
         Finally
             Close(f)
         End Try

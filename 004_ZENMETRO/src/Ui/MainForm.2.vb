@@ -87,7 +87,7 @@ Partial Class MainForm
             Next kn
             ' kn still equals 1 only when the loop body never ran, i.e. the grid has no bar rows.
             ' The Es,ult checks are then skipped.
-            If kn = 1 Then GoTo 4353
+            If kn = 1 Then GoTo 43531
             ' esult is the tensile strain cap applied later to the farthest bar in the two-signed
             ' case. It must lie in (0, 0.033].
             If Val(ys1) > 0.033 Then
@@ -407,7 +407,7 @@ Partial Class MainForm
             End If
         End If
         If formb = 3 Then
-            If dpl > i11 / 3 Or dpl > ds1 / 3 Or dpl > ds2 / 3 Or dpl > ds3 / 3 Or dpl > d3 Or dpl > (i3 - d3 - d2) / 3 Or dpl > d2 / 3 Then GoTo 234
+            If dpl > i11 / 3 Or dpl > ds1 / 3 Or dpl > ds2 / 3 Or dpl > ds3 / 3 Or dpl > d3 / 3 Or dpl > (i3 - d3 - d2) / 3 Or dpl > d2 / 3 Then GoTo 234
             If dpl = 0 Then
                 dpl = i11 / 5
                 If CLng(ds1 / 5) < dpl Then dpl = ds1 / 5
@@ -893,6 +893,7 @@ Partial Class MainForm
                                     _borderPen.Color = System.Drawing.ColorTranslator.FromOle(RGB(255, CInt(sgn_1), 0))
                                     G1.FillRectangle(brush1, xx + i1 * kss, yy + i2 * kss, (dd - i1) * kss, (kn - i2) * kss)
                                     G1.DrawRectangle(_borderPen, xx + i1 * kss, yy + i2 * kss, (dd - i1) * kss, (kn - i2) * kss)
+                                    brush1.Dispose()
                                 Else
                                     _borderPen.Width = 2
                                     _borderPen.Color = System.Drawing.ColorTranslator.FromOle(RGB(255, CInt(sgn_1), 0))
@@ -1365,6 +1366,7 @@ Partial Class MainForm
                                     Dim brush3 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(255, CShort(255 - 255 * s3 / 0.0035), 0))
                                     G1.FillRectangle(brush3, xx + i1 * kss, yy + i2 * kss, (dd - i1) * kss, (kn - i2) * kss)
                                     G1.DrawRectangle(_borderPen, xx + i1 * kss, yy + i2 * kss, (dd - i1) * kss, (kn - i2) * kss)
+                                    brush3.Dispose()
                                 End If
                                 If s3 < 0 And s3 > -0.025 Then
                                     ' Tension colour: the red channel goes from 255 at zero strain
@@ -1374,6 +1376,7 @@ Partial Class MainForm
                                     Dim brush4 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(CShort(255 - 255 * Math.Abs(s3) / 0.025), 255, 0))
                                     G1.FillRectangle(brush4, xx + i1 * kss, yy + i2 * kss, (dd - i1) * kss, (kn - i2) * kss)
                                     G1.DrawRectangle(_borderPen, xx + i1 * kss, yy + i2 * kss, (dd - i1) * kss, (kn - i2) * kss)
+                                    brush4.Dispose()
                                 End If
                             Else
                                 _borderPen.Width = 2
@@ -1906,13 +1909,13 @@ L2p1:
             ' With a single moment whose eccentricity is within 0.9 of the half-dimension, the
             ' check is skipped. ybb (My/N) is compared with h and xhh (Mx/N) with b.
             If dk1 = 0 Or dk2 = 0 Then
-                If dk1 = 0 And ybb < i3 / 1000 / 2 * 0.9 Then
+                If dk1 = 0 And Math.Abs(ybb) < i3 / 1000 / 2 * 0.9 Then
                     If OptionCheckThree.CheckState = CheckState.Checked Then
                         sss1 = sss1 & "При ex = 0 и ey <= 0.9*h/2 проверка по главным напряжениям не требуется" & vbCrLf
                     End If
                     GoTo 436
                 End If
-                If dk2 = 0 And xhh < i11 / 1000 / 2 * 0.9 Then
+                If dk2 = 0 And Math.Abs(xhh) < i11 / 1000 / 2 * 0.9 Then
                     If OptionCheckThree.CheckState = CheckState.Checked Then
                         sss1 = sss1 & "При ey = 0 и ex <= 0.9*b/2 проверка по главным напряжениям не требуется" & vbCrLf
                     End If
