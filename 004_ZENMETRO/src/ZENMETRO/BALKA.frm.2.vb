@@ -211,6 +211,8 @@ Partial Class balka
             Call redss()
 
             'вставка из буфера рисунка
+            On Error GoTo L1
+
             My.Computer.Clipboard.Clear()
             My.Computer.Clipboard.SetImage(Fm4.P1.Image)
             Dim tsm As Integer
