@@ -246,6 +246,8 @@ Label7:
         Next i
 Label8:
         ' The bitmap is finished before it is assigned, so P1 never shows a partly drawn sketch.
+        Draw.Dispose()
+        myfont.Dispose()
         P1.Image = MyBitmap
     End Sub
 	
