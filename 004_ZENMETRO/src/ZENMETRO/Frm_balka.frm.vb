@@ -269,7 +269,7 @@ m200:
 
             ' Unlike the point-load and torque grids, a zero start is accepted here whether or not
             ' Option7(6) is checked.
-            If Val(ss) < 0 And Option7(6).Checked = True Then
+            If Val(ss) < 0 Then
                 Call MsgBox("Привязка должна иметь положительное или нулевое значение!", MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Неверное значение")
                 GoTo m200
             End If
@@ -322,7 +322,7 @@ m300:
                 ' The start plus the length may not pass the span. If it does, the length is cut
                 ' to reach the span end and the loop normalizes it again. Example: span 6, start
                 ' 4.5, length 2 -> length 1.5.
-                If Val(val1) + Val(ss) <= Val(Text1(2).Text) Then
+                If Math.Round(Val(val1) + Val(ss), 3, MidpointRounding.AwayFromZero) <= Math.Round(Val(Text1(2).Text), 3, MidpointRounding.AwayFromZero) Then
                     Exit Do
                 Else
                     ss = VB6.Format(Val(Text1(2).Text) - Val(val1), "0.0##")
