@@ -986,9 +986,9 @@ Partial Class balka
         End If
 
 234:
-        ' The report is appended to Form3.R1.Text, which is never cleared here. The Exit Sub at
-        ' 958, 962 and 971 also skip the Text29 update at 979, so Text29 keeps its previous text.
-        ' With kot other than 1 the same cases reach 979 and show R0/0 or, for qa0 >= qar,
+        ' The report is appended to Form3.R1.Text, which is never cleared here. The GoTo 236
+        ' below skip the rest of the report but still reach the Text29 update at 236.
+        ' In every case these inputs show R0/0 or, for qa0 >= qar,
         ' R{balkari}/0.
         If kot = 1 Then ' вывод расчета на экран
             Form3.R1.Text = Form3.R1.Text & vbCrLf & vbCrLf & "***Расчет огнестойкости плиты перекрытия***" & vbCrLf
@@ -1012,22 +1012,22 @@ Partial Class balka
                        "при которой наступает предел огнестойкости R по потере несущей способности:" & s13
             If chet = 0 Then
                 Form3.R1.Text = Form3.R1.Text & "Не определен класс арматуры !" & s13
-                Exit Sub
+                GoTo 236
             End If
             If chet = -1 Then
                 Form3.R1.Text = Form3.R1.Text & "Значение коэффициента Yct,cr вне интервала таблицы !" & s13
-                Exit Sub
+                GoTo 236
             End If
             Form3.R1.Text = Form3.R1.Text & "ts,cr = " & VB6.Format(tempr, "0") & " (градусы)" & vbCrLf
             Form3.R1.Text = Form3.R1.Text & "По рис.2А приложения 'А' предел огнестойкости по потере несущей способности " & VB6.Format(balkari, "0") & "мин" & vbCrLf
             Form3.R1.Text = Form3.R1.Text & vbCrLf
             Form3.R1.Text = Form3.R1.Text & vbCrLf & "[Расчет согласно требований СТО 36554501-006-2006 при одностороннем воздействии огня со стороны сжатой грани сечения плиты]" & vbCrLf & vbCrLf
             Form3.R1.Text = Form3.R1.Text & "Расчет выполняем как для бетона с селикатным заполнителем " & vbCrLf
-            ' Matches the balka = 0 rule for qa0 >= qar at 841. Exiting here skips the display at
-            ' 979.
+            ' Matches the balka = 0 rule for qa0 >= qar above. Jumping here skips the rest of the
+            ' report but not the display at 236.
             If qa0 >= qar Then
                 Form3.R1.Text = Form3.R1.Text & "По расчету требуется установка сжатой арматуры - примаем предел огнестойкости 0 минут !" & s13
-                Exit Sub
+                GoTo 236
             End If
             Form3.R1.Text = Form3.R1.Text & "Значение длительной части нормативного момента Мн = " _
                        & VB6.Format((Val(Text1.Item(17).Text) / Val(kprklkf1.Text)) * Val(Text1.Item(28).Text), "0") & "кг*см" & vbCrLf
@@ -1035,6 +1035,7 @@ Partial Class balka
             Form3.R1.Text = Form3.R1.Text & "При этом по рис.2А приложения 'А' предел огнестойкости по потере несущей способности " & VB6.Format(balka, "0") & "мин" & vbCrLf
         End If
 
+236:
         ' iogne = 1 shows both values and iogne = 2 shows balkari with "--". Any other iogne
         ' leaves Text29 unchanged. Format "0" rounds to whole minutes.
         If iogne = 1 Then
