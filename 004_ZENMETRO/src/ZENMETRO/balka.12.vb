@@ -26,8 +26,8 @@ Partial Friend Class balka
         If rszo.Checked = False Or qrkv > 0 And qrkn > 0 Then qrx = 0
         ' Both colours go through ToOle so only their RGB values are compared. Color equality also
         ' compares the named-colour state and can miss a red set another way.
-        If System.Drawing.ColorTranslator.ToOle(Text5.BackColor) = System.Drawing.ColorTranslator.ToOle(Color.Red) Then Exit Sub
-        If kchzs = 1 Then Exit Sub
+        If System.Drawing.ColorTranslator.ToOle(Text5.BackColor) = System.Drawing.ColorTranslator.ToOle(Color.Red) Then dalbawnKKK.Dispose() : ob.Dispose() : Exit Sub
+        If kchzs = 1 Then dalbawnKKK.Dispose() : ob.Dispose() : Exit Sub
         ' demo is a sign flip for vertical offsets. With 1 the qrkn row sits near the bottom face
         ' and the qrkv row near the top; -1 mirrors both.
         demo = 1
@@ -72,6 +72,8 @@ Partial Friend Class balka
                     .DrawString(VB6.Format(Val(Text1(1).Text), "0.00") + "м", dalbawnKKK, Brushes.Black, CInt(P1.Width / 2 - 250), CInt(P1.Height / 2 - fi9ol * Dili / 2 + 50))
                     .DrawString(VB6.Format(Val(Text1(0).Text), "0.00") + "м", dalbawnKKK, Brushes.Black, CInt(P1.Width / 2 - ok * Dili / 2 + 50), CInt(P1.Height / 2 - 100))
                     P1.Image = img1
+                    dalbawnKKK.Dispose()
+                    ob.Dispose()
                     Exit Sub
                 End If
             End With
@@ -234,7 +236,7 @@ Partial Friend Class balka
                 End If
             End If
 met_nr:
-            ' A single bar sits on the centre line. It is drawn only when demo is 1.
+            ' A single bar sits on the centre line.
             If qrkn = 1 Then
 
                 If ktra = 0 Then
@@ -243,10 +245,8 @@ met_nr:
                     pen1.Color = Color.Blue
                     ob.Color = Color.Blue
                 End If
-                If demo = 1 Then 'snizu
-                    Graf1.FillEllipse(ob, CInt(P1.Width / 2 - qrdn / 2 * Dili), CInt(P1.Height / 2 + (fi9ol / 2 - Zz) * Dili * demo - qrdn / 2 * Dili), CInt(qrdn * Dili), CInt(qrdn * Dili))
-                    Graf1.DrawEllipse(pen1, CInt(P1.Width / 2 - qrdn / 2 * Dili), CInt(P1.Height / 2 + (fi9ol / 2 - Zz) * Dili * demo - qrdn / 2 * Dili), CInt(qrdn * Dili), CInt(qrdn * Dili))
-                End If
+                Graf1.FillEllipse(ob, CInt(P1.Width / 2 - qrdn / 2 * Dili), CInt(P1.Height / 2 + (fi9ol / 2 - Zz) * Dili * demo - qrdn / 2 * Dili), CInt(qrdn * Dili), CInt(qrdn * Dili))
+                Graf1.DrawEllipse(pen1, CInt(P1.Width / 2 - qrdn / 2 * Dili), CInt(P1.Height / 2 + (fi9ol / 2 - Zz) * Dili * demo - qrdn / 2 * Dili), CInt(qrdn * Dili), CInt(qrdn * Dili))
                 pen1.Color = Color.Black
 
                 ' Stirrup legs run vertically between the two rows. They are drawn only when both
@@ -362,7 +362,7 @@ met_nr:
                 If ((qrkn = qrkv Or (krzv = 1)) And ok > 0 And ivn = 0) Then
                     'hom
                     For ipoz = 1 To (qrkn - 1) / 2
-                        Graf1.DrawLine(pen1, CInt(P1.Width / 2 - VisPriK * ipoz * Dili + qrdn / 2 * Dili), CInt(P1.Height / 2 + demo * ((fi9ol / 2 - Zz) * Dili + qrdn / 2 * Dili)), CInt(P1.Width / 2 - Pog * ipoz * Dili + qrdn / 2 * Dili), CInt(P1.Height / 2 - demo * ((fi9ol / 2 - Hig) * Dili + qrdv / 2 * Dili)))
+                        Graf1.DrawLine(pen1, CInt(P1.Width / 2 - VisPriK * ipoz * Dili + qrdn / 2 * Dili), CInt(P1.Height / 2 + demo * ((fi9ol / 2 - Zz) * Dili + qrdn / 2 * Dili)), CInt(P1.Width / 2 - Pog * ipoz * Dili + qrdn / 2 * Dili), CInt(P1.Height / 2 - demo * ((fi9ol / 2 - Hig) * Dili - qrdv / 2 * Dili)))
                         ok = ok - 1
                         If ok = 0 Then Exit For
                         Graf1.DrawLine(pen1, CInt(P1.Width / 2 + VisPriK * ipoz * Dili - qrdn / 2 * Dili), CInt(P1.Height / 2 + demo * ((fi9ol / 2 - Zz) * Dili + qrdn / 2 * Dili)), CInt(P1.Width / 2 + Pog * ipoz * Dili - qrdn / 2 * Dili), CInt(P1.Height / 2 - demo * ((fi9ol / 2 - Hig) * Dili - qrdv / 2 * Dili)))
@@ -415,7 +415,7 @@ met_nr:
                                 CInt((fi9ol / 2 - Hig) * Dili + qrdv / 2 * Dili + (fi9ol / 2 - Zz) * Dili + qrdn / 2 * Dili))
                         End If
                         If demo = -1 Then
-                            Graf1.DrawRectangle(pen1, CInt(P1.Width / 2 - (VisPriK / 2 + VisPriK * (ipoz - 1)) * Dili - qrdn / 2 * Dili), CInt(P1.Height / 2 - (fi9ol / 2 - Zz) * Dili + qrdn / 2 * Dili), _
+                            Graf1.DrawRectangle(pen1, CInt(P1.Width / 2 - (VisPriK / 2 + VisPriK * (ipoz - 1)) * Dili - qrdn / 2 * Dili), CInt(P1.Height / 2 - (fi9ol / 2 - Zz) * Dili - qrdn / 2 * Dili), _
                                 CInt((VisPriK / 2 + VisPriK * (ipoz - 1)) * Dili + qrdn / 2 * Dili) * 2, _
                                 CInt((fi9ol / 2 - Hig) * Dili + qrdv / 2 * Dili + (fi9ol / 2 - Zz) * Dili + qrdn / 2 * Dili))
                         End If
@@ -601,6 +601,8 @@ met99:
             P1.Visible = True
             P1.Image = img1
         End If
+        dalbawnKKK.Dispose()
+        ob.Dispose()
 
 
     End Sub
