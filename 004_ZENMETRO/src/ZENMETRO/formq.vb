@@ -72,7 +72,7 @@ Partial Friend Class formq
 		If balka.MS6.Rows > 2 Then
 			Check1.CheckState = System.Windows.Forms.CheckState.Unchecked
 			Check1.Enabled = False
-			Check1.CheckState = System.Windows.Forms.CheckState.Unchecked
+			Check2.CheckState = System.Windows.Forms.CheckState.Unchecked
 			Check2.Enabled = False
 		End If
 		
