@@ -275,8 +275,8 @@ Partial Friend Class balka
 		Dim s2 As String
 		
 		
-		s1 = Str(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width / VB6.TwipsPerPixelX)
-		s2 = Str(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height / VB6.TwipsPerPixelY)
+		s1 = Str(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width)
+		s2 = Str(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height)
 		
 		
 		
