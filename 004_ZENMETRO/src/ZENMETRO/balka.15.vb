@@ -27,6 +27,7 @@ Partial Friend Class balka
 		If j > 0 Then strvalue = Microsoft.VisualBasic.Left(strvalue, j - 1) & "." & Microsoft.VisualBasic.Right(strvalue, Len(strvalue) - j)
 		
 		
+		If Val(strvalue) = 0 Then Exit Sub
 		kur.Text = strvalue & " - Коэффициент условий работы (yb)"
 		' If no class from 1 to 16 is checked, the loop ends with j = 17, so kbet becomes 17.
 		For j = 1 To 16
