@@ -375,7 +375,7 @@ iop7met3:
         qlobb()
         Dim I As Single
         Dim Val1 As Short
-        Dim I1 As Short
+        Dim I1 As Integer
         '++++++++++++++++++++++++++++++++++
         Dim ll As Short
         '++++++++++++++++++++++++++++++++++
@@ -386,9 +386,9 @@ iop7met3:
         mh = F4.P1.ClientRectangle.Height
         ' A zero qlob or step would give an infinite or undefined pixel spacing, so no grid is
         ' drawn.
-        If qlob = 0 Then Exit Sub
+        If qlob = 0 Then grr.Dispose() : Exit Sub
 
-        If Val(shf55) = 0 Then Exit Sub
+        If Val(shf55) = 0 Then grr.Dispose() : Exit Sub
         '+++++++++++++++++++++++++++++++++++++++++++++++++++
         pen1.Width = 1
         pen1.Color = Color.Black
@@ -408,6 +408,7 @@ iop7met3:
         Next
         ' pen1 is shared, so the solid style is put back.
         pen1.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
+        grr.Dispose()
     End Sub
 
     Friend Sub p5_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles p5.Click
