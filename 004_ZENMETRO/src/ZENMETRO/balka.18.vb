@@ -56,6 +56,11 @@ Partial Friend Class balka
 			Kr = Val(krst.Text)
 		End If
 		
+		If shr = 0 Then
+			c = MsgBox("Укажите диаметр арматуры и шаг !", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Расчет эквивалентного армирования")
+			GoTo metka
+		End If
+		
         Text3.Text = ""
         Text4.Text = ""
         Text6.Text = ""
@@ -301,7 +306,10 @@ metka:
             End If
             Dim ch, ch1 As String
             ch = ""
-            If k3 = 0 And k5 = 0 Then GoTo m2
+            If k3 = 0 And k5 = 0 Then
+                Text6.Text = Text6.Text & VB6.Format(0, " 0.000") & vbCrLf
+                GoTo m2
+            End If
             p2 = 0
             ' Achieved percent is k5 * area / (qb * qh) * 100.
             Text6.Text = Text6.Text & VB6.Format(k5 * qd(k6) / qb / qh * 100, " 0.000") & vbCrLf
