@@ -721,6 +721,8 @@ Partial Class balka
 
                 Text5.Text = Text5.Text + "Так как qsw<(Qmax/qh0-3*q)/3.5=" + VB6.Format((qmax / qh0 - 3 * q) / 3.5, "0.0") + "кг/см, то" + vbCrLf
                 Text5.Text = Text5.Text + "Принимаем qsw=(Qmax/qh0-3*q)/3.5=" + VB6.Format((qmax / qh0 - 3 * q) / 3.5, "0.0") + "кг/см, то" + vbCrLf
+                srash7 = (qmax / qh0 - 3 * q) / 3.5
+                qsw1 = srash7
                 If kot = 1 Then Form3.R1.Text = Form3.R1.Text + "Производим повторный пересчет хомутов" + vbCrLf
                 Text5.Text = Text5.Text + "Производим повторный пересчет хомутов" + vbCrLf
 
@@ -1072,15 +1074,15 @@ Partial Class balka
                 ' C is capped by load case: L/2 for krs 0 and 2, 0.625*L for krs 1, and h0 for krs
                 ' above 2 when C exceeds L. Text1(2) is L in metres, times 100 for cm.
                 If qc > Val(Text1(2).Text) * 100 / 2 And (krs = 2 Or krs = 0) Then
-                    If kot = 1 Then Form3.R1.Text = Form3.R1.Text + "Так как С > L/2, принимаем C = L/2 = " + VB6.Format(Text1(2).Text * 100 / 2, "0.0") + "см" + vbCrLf
-                    Text5.Text = Text5.Text + "принимаем C=L/2=" + VB6.Format(Text1(2).Text * 100 / 2, "0.0") + "см" + vbCrLf
-                    qc = Text1(2).Text * 100 / 2
+                    If kot = 1 Then Form3.R1.Text = Form3.R1.Text + "Так как С > L/2, принимаем C = L/2 = " + VB6.Format(Val(Text1(2).Text) * 100 / 2, "0.0") + "см" + vbCrLf
+                    Text5.Text = Text5.Text + "принимаем C=L/2=" + VB6.Format(Val(Text1(2).Text) * 100 / 2, "0.0") + "см" + vbCrLf
+                    qc = Val(Text1(2).Text) * 100 / 2
                 End If
 
                 If qc > Val(Text1(2).Text) * 100 * 0.625 And krs = 1 Then
-                    If kot = 1 Then Form3.R1.Text = Form3.R1.Text + "Так как С > L*0.625, принимаем C = L*0.625 = " + VB6.Format(Text1(2).Text * 100 * 0.625, "0.0") + "см" + vbCrLf
-                    Text5.Text = Text5.Text + "принимаем C=L*0.625=" + VB6.Format(Text1(2).Text * 100 * 0.625, "0.0") + "см" + vbCrLf
-                    qc = Text1(2).Text * 100 * 0.625
+                    If kot = 1 Then Form3.R1.Text = Form3.R1.Text + "Так как С > L*0.625, принимаем C = L*0.625 = " + VB6.Format(Val(Text1(2).Text) * 100 * 0.625, "0.0") + "см" + vbCrLf
+                    Text5.Text = Text5.Text + "принимаем C=L*0.625=" + VB6.Format(Val(Text1(2).Text) * 100 * 0.625, "0.0") + "см" + vbCrLf
+                    qc = Val(Text1(2).Text) * 100 * 0.625
                 End If
 
                 If qc > Val(Text1(2).Text) * 100 And krs > 2 Then
