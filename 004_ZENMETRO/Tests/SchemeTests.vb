@@ -31,7 +31,17 @@ Public Class SchemeTests
             Assert.InRange(qrmmaxi(8, 3), 2.5, 2.56)
             Assert.Equal(2.25, qrmaxi(7, 1), 2)
             Assert.Equal(3.75, qrmaxi(8, 1), 2)
+            ' Spans of 4 and 6 m and a 2 m cantilever at the right end, all under 1 t/m: the
+            ' cantilever moment of -2 tm enters the equation of the middle support with the 6 m span
+            ' beside it, 2 M (4 + 6) - 2 * 6 = -(4^3 + 6^3) / 4, so M = -2.9 tm.
+            f.Invoke(Sub()
+                         st12(2, 7) = "4" : st12(2, 12) = "2"
+                         f.Option7(12).Checked = True
+                         f.Text10.Text = "1"
+                     End Sub)
+            Assert.Equal(-2.9, qrmmaxi(7, 1), 2)
         Finally
+            st12(2, 12) = "0"      ' st12 outlives the form: the next tests have no cantilever
             Close(f)
         End Try
     End Sub

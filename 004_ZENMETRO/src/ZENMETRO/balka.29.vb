@@ -561,15 +561,15 @@ Partial Friend Class balka
             If Check2(3).Checked = True Then jm(kod - 7, 8) = jm(kod - 7, 8) - 6 * (sf2 * zapr2 / Val(st12(2, kod - 1)) * jqjx(7) / jqjx(kod - 1))
         End If
 
-        ' The second cantilever moment goes into the last row. The row and the length used move
-        ' back by one when Check2(2) is unchecked.
+        ' The second cantilever moment goes into the last row. The row moves back by one when
+        ' Check2(2) is unchecked.
         If Check2(3).Checked = False And Val(st12(2, 12)) > 0 Then
             If Check2(2).Checked = True Then
-                jm(kod - 7, 7) = jm(kod - 7, 7) + qmz2_all * Val(st12(2, kod - 1))
-                jm(kod - 7, 8) = jm(kod - 7, 8) + qmz2 * Val(st12(2, kod - 1))
+                jm(kod - 7, 7) = jm(kod - 7, 7) + qmz2_all * Val(st12(2, kod - 1)) * jqjx(7) / jqjx(kod - 1)
+                jm(kod - 7, 8) = jm(kod - 7, 8) + qmz2 * Val(st12(2, kod - 1)) * jqjx(7) / jqjx(kod - 1)
             Else
-                jm(kod - 8, 7) = jm(kod - 8, 7) + qmz2_all * Val(st12(2, kod - 2))
-                jm(kod - 8, 8) = jm(kod - 8, 8) + qmz2 * Val(st12(2, kod - 2))
+                jm(kod - 8, 7) = jm(kod - 8, 7) + qmz2_all * Val(st12(2, kod - 1)) * jqjx(7) / jqjx(kod - 1)
+                jm(kod - 8, 8) = jm(kod - 8, 8) + qmz2 * Val(st12(2, kod - 1)) * jqjx(7) / jqjx(kod - 1)
             End If
         End If
 
