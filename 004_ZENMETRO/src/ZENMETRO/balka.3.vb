@@ -89,7 +89,7 @@ Partial Friend Class balka
             cmdrasch_Click(cmdrasch.Item(1), New System.EventArgs())
         End If
         ' From here on, any runtime error, not only a failed report open, shows the same message
-        ' and continues with the statement after the one that failed. Errors while reading the
+        ' and ends the run. Errors while reading the
         ' header and S1 fields above are not caught by this handler.
         On Error GoTo 6
 4845:   FileOpen(6, shomedir & "1.rmo", OpenMode.Output)
@@ -232,10 +232,9 @@ Partial Friend Class balka
         smesh = dlina
         Input(5, dlina) : Text1(5).Text = dlina
         Input(5, dlina) : Text1(6).Text = dlina
-        ' Here Text1(0) goes into dlina1, so the formula below uses the Text1(6) value still held
-        ' in dlina.
+        ' Here Text1(0) goes into dlina1, so the formula below uses dlina1.
         Input(5, dlina1) : Text1(0).Text = dlina1
-        Text1(27).Text = VB6.Format(((Val(dlina) * 100 - Val(smesh)) * 3), "0") + "/" + tz  'марка бетона
+        Text1(27).Text = VB6.Format(((Val(dlina1) * 100 - Val(smesh)) * 3), "0") + "/" + tz  'марка бетона
         Input(5, dlina) : Text1(1).Text = dlina
         ssoob = "Сетка S5"
         Input(5, dlina) : pra.Text = CStr(dlina & " Процент армирования (0-не учитывать)")
@@ -277,7 +276,7 @@ Partial Friend Class balka
         Input(5, dlina) : Text1(5).Text = dlina
         Input(5, dlina) : Text1(6).Text = dlina
         Input(5, dlina1) : Text1(0).Text = dlina1
-        Text1(27).Text = VB6.Format(((Val(dlina) * 100 - Val(smesh)) * 3), "0") + "/" + tz  'марка бетона
+        Text1(27).Text = VB6.Format(((Val(dlina1) * 100 - Val(smesh)) * 3), "0") + "/" + tz  'марка бетона
         Input(5, dlina) : Text1(1).Text = dlina
         ssoob = "Сетка S6"
         Input(5, dlina) : pra.Text = CStr(dlina & " Процент армирования (0-не учитывать)")
@@ -309,8 +308,8 @@ Partial Friend Class balka
 5:      End
 
 6:      otv = MsgBox("Не могу удалить предыдущий отчет", MsgBoxStyle.Critical, "Расчет армирования ростверка")
-        ' The run continues after the message instead of stopping.
-        Resume Next
+        ' The run ends after the message.
+        Resume 5
     End Sub
 
 
