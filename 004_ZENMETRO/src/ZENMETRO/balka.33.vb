@@ -7,7 +7,7 @@ Partial Friend Class balka
     Private Sub rism()
         Dim q9 As Font = New Font("Times New Roman", 7)
 
-        If ist28 = 1 Then Exit Sub
+        If ist28 = 1 Then GoTo 999
         sqrtqf = ""
         Call qlobb()
         If kzagru = 1 Or qlob = 0 Then GoTo 999
@@ -634,7 +634,7 @@ Partial Friend Class balka
                     If kraspr = 0 And qmtrans_tm = 0 And ((Ch3.Checked = True And Ch4.Checked = True) Or irisq = 2) Then
                         z = qpril / 2
                         MS3.Col = 0
-                        MS3.Row = b
+                        MS3.Row = b + MS1.Rows - 2 + MS5.Rows - 2
                         MS3.Text = "P[q]" + Str(b)
                         MS3.Col = 1
                         If z <= pri1 Then
@@ -668,7 +668,7 @@ Partial Friend Class balka
                     If n = 0 And qmtrans_tm = 0 And Ch3.Checked = True And Ch4.Checked = False And irisq <> 2 Then
                         z = qpril / 2
                         Form4.MS4.Col = 0
-                        Form4.MS4.Row = b
+                        Form4.MS4.Row = b + MS1.Rows - 2 + MS5.Rows - 2
                         Form4.MS4.Text = "P[q]" + Str(b)
                         Form4.MS4.Col = 1
                         If z <= pri1 Then
@@ -876,7 +876,7 @@ Partial Friend Class balka
                     If kraspr = 0 And qmtrans_tm = 0 And ((Ch3.Checked = True And Ch4.Checked = True) Or irisq = 2) Then
                         z = 0
                         MS3.Col = 0
-                        MS3.Row = b
+                        MS3.Row = b + MS1.Rows - 2 + MS5.Rows - 2
                         MS3.Text = "P[q]" + Str(b)
                         MS3.Col = 1
                         If itrpro <> 6 Then aa = -(pri1 + pri2 / 2 - z) * qprip * pri2
@@ -898,7 +898,7 @@ Partial Friend Class balka
                     If n = 0 And qmtrans_tm = 0 And Ch3.Checked = True And Ch4.Checked = False And irisq <> 2 Then
                         z = 0
                         Form4.MS4.Col = 0
-                        Form4.MS4.Row = b
+                        Form4.MS4.Row = b + MS1.Rows - 2 + MS5.Rows - 2
                         Form4.MS4.Text = "P[q]" + Str(b)
                         Form4.MS4.Col = 1
                         If itrpro <> 6 Then aa = -(pri1 + pri2 / 2 - z) * qprip * pri2
@@ -948,7 +948,7 @@ Partial Friend Class balka
                         z = 0
                         MS3.Col = 0
                         MS3.Row = b + MS1.Rows - 2
-                        MS3.Text = "P" + Str(b)
+                        MS3.Text = "M" + Str(b)
                         MS3.Col = 1
                         If itrpro <> 6 Then aa = -qprip
                         If itrpro = 6 Then aa = qprip
@@ -967,7 +967,7 @@ Partial Friend Class balka
                         z = 0
                         Form4.MS4.Col = 0
                         Form4.MS4.Row = b + MS1.Rows - 2
-                        Form4.MS4.Text = "P" + Str(b)
+                        Form4.MS4.Text = "M" + Str(b)
                         Form4.MS4.Col = 1
                         If itrpro <> 6 Then aa = -qprip
                         If itrpro = 6 Then aa = qprip
@@ -1095,6 +1095,7 @@ Partial Friend Class balka
                             sb = New SolidBrush(Color.FromArgb(255, 0, 0))
                             sb.Color = System.Drawing.ColorTranslator.FromOle(&HC00000)
                             Graf4.FillEllipse(sb, CInt(x1 - ktid / 2), CInt(y1 - ktid / 2), CInt(ktid), CInt(ktid))
+                            sb.Dispose()
                         End If
                         If isq = 30 Then
                             x1 = CInt(q)
@@ -1682,7 +1683,8 @@ Partial Friend Class balka
         If kpod = 0 And l9 = 6 Then MS6.Visible = True
         p4.Image = img4
 
-999: End Sub
+999:    q9.Dispose()
+    End Sub
 
 End Class
 End Namespace
