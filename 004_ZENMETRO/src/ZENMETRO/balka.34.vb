@@ -442,6 +442,7 @@ Partial Friend Class balka
                         qrtqf = -qprip * (qpril - frr) ^ 3 / qpril / 6 + qrtqf
                     End If
                     If itrpro = 6 Then
+                        frr = qpril
                         qrtqf = -qprip * (frr ^ 2) / 2 * (1 - frr / 3 / qpril) + qrtqf
                     End If
                     qmaxleft = 0
@@ -456,6 +457,7 @@ Partial Friend Class balka
                         qrtqf = -qprip * (qpril - frr) ^ 3 / qpril / 6 + qrtqf
                     End If
                     If itrpro = 6 Then
+                        frr = qpril
                         qrtqf = -qprip * (frr ^ 2) / 2 * (1 - frr / 3 / qpril) + qrtqf
                     End If
                     qmaxleft = 0
@@ -495,6 +497,7 @@ Partial Friend Class balka
                         qrtqf = -qprip * (qpril - frr) ^ 2 / 2 * (1 - (qpril - frr) / 3 / qpril) + qrtqf
                     End If
                     If itrpro = 6 Then
+                        frr = qpril
                         qrtqf = -qprip * (frr ^ 3) / qpril / 6 + qrtqf
                     End If
                     qmaxleft = 0
@@ -509,6 +512,7 @@ Partial Friend Class balka
                         qrtqf = -qprip * (qpril - frr) ^ 2 / 2 * (1 - (qpril - frr) / 3 / qpril) + qrtqf
                     End If
                     If itrpro = 6 Then
+                        frr = qpril
                         qrtqf = -qprip * (frr ^ 3) / qpril / 6 + qrtqf
                     End If
                     qmaxleft = 0
