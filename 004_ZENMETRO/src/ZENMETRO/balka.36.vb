@@ -24,7 +24,7 @@ Partial Friend Class balka
         Dim dv0, dn0, kv0, kn0, shv0, shn0 As Double
         Dim crc3 As Double = qrmmaxcrc3
 
-        ' Any runtime error jumps to q1, which only shows a message.
+        ' Any runtime error jumps to q1, which shows a message and puts back what chmq restores.
         On Error GoTo q1
 
         kpaptr = 0
@@ -784,6 +784,19 @@ chmq:
         Exit Sub
 q1:
         MsgBox("При выполнении вычислений возникла ошибка. Проверьте правильность исходных данных.", MsgBoxStyle.Exclamation, "Ошибка ")
+        krnss = 0
+        shh.Text = str100
+        mnvrprt.Checked = sflag
+        mn_progib(0).Checked = i105
+        dfr.Checked = True
+        efr.Checked = True
+        Image1.Visible = False
+        rasch_prolet.Visible = False
+        cmdrasch.Item(1).Visible = False
+        cmdrasch.Item(0).Visible = False
+        cmd2.Visible = True
+        Command7.Enabled = False
+        ere.Enabled = False
     End Sub
 End Class
 End Namespace
