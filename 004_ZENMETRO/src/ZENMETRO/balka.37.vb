@@ -51,8 +51,8 @@ End If
 
 If jb_ / qb > 3 And jb_ / qb < 8 Then
 If jb / qb <= 4 Then jkit = 1.25
-If jb / qb > 4 And jhf / qh >= 2 Then jkit = 1.25
-If jb / qb > 4 And jhf / qh < 2 Then jkit = 1.2
+If jb / qb > 4 And jhf / qh >= 0.2 Then jkit = 1.25
+If jb / qb > 4 And jhf / qh < 0.2 Then jkit = 1.2
 If jkit = 0 Then jkit = 1.2
 End If
 
