@@ -133,13 +133,13 @@ Partial Class balka
                 ' The compressed zone lies within the flange when X <= hf. Otherwise only hf of
                 ' the flange overhang is counted, at arm X - hf/2.
                 If xh <= jhf Then
-                    qired = Val(Text1(1).Text) * 100 * (xh ^ 3) / 3 + xh * (jb_ - Val(Text1(1).Text) * 100) * xh / 2 + alfaS2 * qasprnf * (hRab - xh) ^ 2 + alfaS1 * qasprvf * (xh - Val(Text1(25).Text)) ^ 2
+                    qired = Val(Text1(1).Text) * 100 * (xh ^ 3) / 3 + (jb_ - Val(Text1(1).Text) * 100) * xh ^ 3 / 3 + alfaS2 * qasprnf * (hRab - xh) ^ 2 + alfaS1 * qasprvf * (xh - Val(Text1(25).Text)) ^ 2
 
-                    If kot = 1 Then sprogib = sprogib & "Ired = b*X*X*X/3+qxf*(bf-b)*(X-X/2)+As2*As*(h0-X)^2+As1*As'*(X-a')^2 = " + VB6.Format(qired, "0.0##") + "см4" & vbCrLf
+                    If kot = 1 Then sprogib = sprogib & "Ired = b*X*X*X/3+(bf-b)*X*X*X/3+As2*As*(h0-X)^2+As1*As'*(X-a')^2 = " + VB6.Format(qired, "0.0##") + "см4" & vbCrLf
                 Else
-                    qired = Val(Text1(1).Text) * 100 * (xh ^ 3) / 3 + jhf * (jb_ - Val(Text1(1).Text) * 100) * (xh - jhf / 2) + alfaS2 * qasprnf * (hRab - xh) ^ 2 + alfaS1 * qasprvf * (xh - Val(Text1(25).Text)) ^ 2
+                    qired = Val(Text1(1).Text) * 100 * (xh ^ 3) / 3 + (jb_ - Val(Text1(1).Text) * 100) * jhf ^ 3 / 12 + jhf * (jb_ - Val(Text1(1).Text) * 100) * (xh - jhf / 2) ^ 2 + alfaS2 * qasprnf * (hRab - xh) ^ 2 + alfaS1 * qasprvf * (xh - Val(Text1(25).Text)) ^ 2
 
-                    If kot = 1 Then sprogib = sprogib & "Ired = b*X*X*X/3+hf*(bf-b)*(X-hf/2)+As2*As*(h0-X)^2+As1*As'*(X-a')^2 = " + VB6.Format(qired, "0.0##") + "см4" & vbCrLf
+                    If kot = 1 Then sprogib = sprogib & "Ired = b*X*X*X/3+(bf-b)*hf^3/12+hf*(bf-b)*(X-hf/2)^2+As2*As*(h0-X)^2+As1*As'*(X-a')^2 = " + VB6.Format(qired, "0.0##") + "см4" & vbCrLf
                 End If
 
             End If
@@ -590,8 +590,8 @@ Partial Class balka
                 ' with the cube and MS4 entries with the square.
                 fiRot = mcons * lcons ^ 3 / 6
                 If Check2(0).Checked = True Then
-                    ' This term uses the span 7 dimensions from st12 whatever ispan is.
-                    fiRot -= 2.75 * Val(st12(0, 7)) * Val(st12(1, 7)) * lcons ^ 4 / 24
+                    ' This term uses the dimensions of span ispan from st12.
+                    fiRot -= 2.75 * Val(st12(0, ispan)) * Val(st12(1, ispan)) * lcons ^ 4 / 24
                 End If
                 qval = Val(st13(0, ispan))
                 fiRot -= qval * lcons ^ 4 / 24
@@ -707,19 +707,16 @@ Partial Class balka
 
 
         End If
-        If imntop = 1 And (Text25.Text <> "---") Then
-            stext = Text25.Text
-            ' Val reads only a period as the decimal separator, so a comma is swapped first. Val
-            ' stops at the trailing unit text.
-            ipos = InStr(1, stext, ",", vbTextCompare)
-            If ipos > 0 Then stext = (Microsoft.VisualBasic.Left(stext, (ipos - 1))) + "." + (Microsoft.VisualBasic.Right(stext, Len(stext) - ipos))
-            ' This keeps the larger deflection across repeated calls. If the stored |value|
-            ' exceeds the new fprog, the report saved at the start is restored. In this mode
-            ' Text25 and the limit check are left untouched.
-            If Abs(Val(stext)) > fprog Then
-                sprogib = sprev
-            End If
-
+        stext = Text25.Text
+        ' Val reads only a period as the decimal separator, so a comma is swapped first. Val
+        ' stops at the trailing unit text.
+        ipos = InStr(1, stext, ",", vbTextCompare)
+        If ipos > 0 Then stext = (Microsoft.VisualBasic.Left(stext, (ipos - 1))) + "." + (Microsoft.VisualBasic.Right(stext, Len(stext) - ipos))
+        ' This keeps the larger deflection across repeated calls. If the stored |value| exceeds
+        ' |fprog|, or the new result would be zeroed, the report saved at the start is restored
+        ' and Text25 keeps its value and colour. Otherwise the new result is shown and checked.
+        If imntop = 1 And (Text25.Text <> "---") And (Abs(Val(stext)) > Abs(fprog) Or (isign = 1 And fprog < 0)) Then
+            sprogib = sprev
         Else
 
             ' Only a negative result under a positive sign rule is zeroed. Its report text is
