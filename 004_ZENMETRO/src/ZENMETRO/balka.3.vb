@@ -162,9 +162,7 @@ Partial Friend Class balka
         Text1(27).Text = VB6.Format(((Val(dlina) * 100 - Val(smesh)) * 3), "0") + "/" + tz  'марка бетона
         Input(5, dlina) : Text1(1).Text = dlina
         ssoob = "Сетка S3"
-        ' This slot sits where the other meshes carry the reinforcement percent. The read keeps
-        ' the following fields aligned, its value is dropped, and pra keeps the S2 text.
-        Input(5, dlina) : shp.Text = "0 Шаг продольной арматуры,мм (0-произвольно)"
+        Input(5, dlina) : pra.Text = CStr(dlina & " Процент армирования (0-не учитывать)")
         Input(5, dlina) : shp.Text = CStr(dlina & " Шаг продольной арматуры,мм (0-произвольно)")
         If Val(sloi) = 0 Then
         Else

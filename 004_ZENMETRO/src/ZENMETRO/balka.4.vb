@@ -14,7 +14,7 @@ Partial Class balka
         Dim i As Short
         Dim wert As Short
 
-        On Error GoTo 5
+        On Error GoTo 6
 
         ktre.Text = 1
         mn_progib(0).Checked = False
@@ -343,7 +343,7 @@ Partial Class balka
         Text1(1).Text = f1
         ssoob = "Сетка S3"
         Input(5, f1)
-        shp.Text = "0 Шаг продольной арматуры,мм (0-произвольно)"
+        pra.Text = f1 & " Процент армирования (0-не учитывать)"
         Input(5, f1)
         shp.Text = f1 & " Шаг продольной арматуры,мм (0-произвольно)"
 
@@ -598,7 +598,7 @@ Partial Class balka
 
 6:
         i = MsgBox("Не могу удалить предыдущий отчет", vbCritical, "Расчет армирования ростверка")
-        Resume Next
+        Resume 5
 
     End Sub
 
