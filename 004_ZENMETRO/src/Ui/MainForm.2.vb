@@ -2011,7 +2011,7 @@ l96:
             ' before the next search.
             For ab = 1 To Len(Form3.R1.Text)
                 aa = InStr(ab, Form3.R1.Text, "[", CompareMethod.Text)
-                zz = InStr(ab, Form3.R1.Text, "]", CompareMethod.Text)
+                zz = InStr(aa + 1, Form3.R1.Text, "]", CompareMethod.Text)
                 If aa = 0 Then Exit For
                 Form3.R1.SelectionStart = aa - 1
                 Form3.R1.SelectionLength = zz - aa + 1

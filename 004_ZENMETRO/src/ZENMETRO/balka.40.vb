@@ -71,7 +71,7 @@ Partial Friend Class balka
 		Next 
 		For jipi = 1 To Len(Form3.R1.Text)
 			jj = InStr(jipi, Form3.R1.Text, "[", CompareMethod.Text)
-			k = InStr(jipi, Form3.R1.Text, "]", CompareMethod.Text)
+			k = InStr(jj + 1, Form3.R1.Text, "]", CompareMethod.Text)
 			If jj = 0 Then Exit For
 			Form3.R1.SelectionStart = jj - 1
 			' The length includes both brackets. Setting jipi to k makes the next search start
@@ -98,7 +98,7 @@ Partial Friend Class balka
             k = InStr(jj + 1, Form3.R1.Text, ">>", CompareMethod.Text)
             If jj = 0 Then Exit For
             Form3.R1.SelectionStart = jj - 1
-            Form3.R1.SelectionLength = k - jj + 3
+            Form3.R1.SelectionLength = k - jj + 2
             Form3.R1.SelectionColor = System.Drawing.ColorTranslator.FromOle(&HC000C0)
             Form3.R1.SelectionFont = Compatibility.VB6.FontChangeBold(Form3.R1.SelectionFont, True)
             jipi = k
@@ -131,9 +131,11 @@ Partial Friend Class balka
 		Text8(1).Refresh()
 		Text8(2).Refresh()
 		Text8(3).Refresh()
+		Text8(4).Refresh()
 		Text23.Refresh()
 		Text24.Refresh()
 		Text25.Refresh()
+		Text29.Refresh()
 	End Sub
 	Private Sub zas()
 		If ergr.Checked Then

@@ -345,7 +345,7 @@ Partial Friend Class formq
 		' covers both brackets, e.g. "[ab]" at 5 gives 4.
 		For ii = 1 To Len(Form3.R1.Text)
 			d = InStr(ii, Form3.R1.Text, "[")
-			iii = InStr(ii, Form3.R1.Text, "]")
+			iii = InStr(d + 1, Form3.R1.Text, "]")
 			If d = 0 Then Exit For
 			Form3.R1.SelectionStart = d - 1
 			Form3.R1.SelectionLength = iii - d + 1
@@ -370,7 +370,7 @@ Partial Friend Class formq
 			iii = InStr(d + 1, Form3.R1.Text, ">>")
 			If d = 0 Then Exit For
 			Form3.R1.SelectionStart = d - 1
-			Form3.R1.SelectionLength = iii - d + 3
+			Form3.R1.SelectionLength = iii - d + 2
 			Form3.R1.SelectionColor = System.Drawing.ColorTranslator.FromOle(&HC000C0)
 			Form3.R1.SelectionFont = VB6.FontChangeBold(Form3.R1.SelectionFont, True)
 			ii = iii
