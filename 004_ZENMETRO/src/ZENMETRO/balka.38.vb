@@ -202,9 +202,8 @@ Namespace ZENMETRO
                 GoTo 23743
             End If
 
-            ' When kfw is 9960 and kkonzs is 1, both tests pass and the second wins, so a is taken
-            ' from Text1(25).
-            If kfw = 9960 Or kkonzs = 0 Then
+            ' When kfw is 9960 and kkonzs is 1, a is taken from Text1(25).
+            If kkonzs = 0 Or kfw <> 9960 Then
                 h0fikt = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
             End If
             If kfw = 9960 And kkonzs = 1 Then
@@ -564,7 +563,7 @@ Namespace ZENMETRO
             End If
 
             'Проверяем условия если  0<y<2a то y = 2a
-            If kfw = 9960 Or kkonzs = 0 Then
+            If kkonzs = 0 Or kfw <> 9960 Then
                 a_anik = Val(Text1(20).Text)
 
             End If
@@ -813,7 +812,7 @@ Namespace ZENMETRO
             ' These are computed again because the jump for a zero long-term moment passes over
             ' the first computation. When both run, the values are the same as in the long-term
             ' part.
-            If kfw = 9960 Or kkonzs = 0 Then
+            If kkonzs = 0 Or kfw <> 9960 Then
                 h0fikt = Val(Text1(0).Text) * 100 - Val(Text1(20).Text)
             End If
             If kfw = 9960 And kkonzs = 1 Then
@@ -1124,7 +1123,7 @@ Namespace ZENMETRO
             End If
 
             'Проверяем условия если  0<y<2a то y = 2a
-            If kfw = 9960 Or kkonzs = 0 Then
+            If kkonzs = 0 Or kfw <> 9960 Then
                 a_anik = Val(Text1(20).Text)
 
             End If

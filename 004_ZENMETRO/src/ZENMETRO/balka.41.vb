@@ -237,9 +237,7 @@ MET2:
 
         Dim sh As String
         Dim sh1 As Double
-        ' If neither condition below holds, sh stays empty and Val gives 0, so the tension bar
-        ' lever arm is zero.
-        If kkonzs = 0 Then sh = Text1(20).Text
+        If kkonzs = 0 Or kfw <> 9960 Then sh = Text1(20).Text
 
         If kfw = 9960 And kkonzs = 1 Then sh = Text1(25).Text
         If kot = 1 Then Form3.R1.Text = Form3.R1.Text & "Статический момент полного приведенного сечения относительно растянутой грани:" & vbCrLf

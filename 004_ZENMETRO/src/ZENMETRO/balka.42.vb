@@ -19,16 +19,15 @@ Partial Friend Class balka
 
             Text5.Text = Text5.Text & "Yt1 = " & VB6.Format(qyt1, "0.0##") & "см" & Chr(13) + Chr(10)
 
-            If kfw = 9960 Or kkonzs = 0 Then
+            If kkonzs = 0 Or kfw <> 9960 Then
                 ' Text1(0) and Text1(1) are in metres. b*100 gives cm, and h^3*10^6 gives cm^3, so
                 ' the first term is in cm4. For example, b = 0.3 and h = 0.5 give 30*125000/12 =
                 ' 312500 cm4.
                 qired = Val(Text1(1).Text) * 100 * Val(Text1(0).Text) ^ 3 * 10 ^ 6 / 12 + qalf * qasprn1 * (qyt1 - Val(Text1(20).Text)) ^ 2 + qalf * qasprv1 * (Val(Text1(0).Text) * 100 - qyt1 - Val(Text1(25).Text)) ^ 2
             End If
 
-            ' This must stay after the block above. When kfw is 9960 and kkonzs is 1, both blocks
-            ' run, and this one overwrites qired with the covers Text1(25) and Text1(20) swapped.
-            ' With kkonzs = 1 and any other kfw, the first formula is kept.
+            ' When kfw is 9960 and kkonzs is 1, only this block runs, with the covers Text1(25)
+            ' and Text1(20) swapped. With kkonzs = 1 and any other kfw, the first formula is used.
             If kfw = 9960 And kkonzs = 1 Then
                 qired = Val(Text1(1).Text) * 100 * Val(Text1(0).Text) ^ 3 * 10 ^ 6 / 12 + qalf * qasprn1 * (qyt1 - Val(Text1(25).Text)) ^ 2 + qalf * qasprv1 * (Val(Text1(0).Text) * 100 - qyt1 - Val(Text1(20).Text)) ^ 2
             End If
@@ -47,7 +46,7 @@ Partial Friend Class balka
             qh = Val(Text1(0).Text) * 100
             ' kkonzs = 1 swaps which cover is used for the lower bars. The swap only happens when
             ' kfw is 9960.
-            If kkonzs = 0 Then
+            If kkonzs = 0 Or kfw <> 9960 Then
                 sa_n = Text1(20).Text
                 sa_v = Text1(25).Text
             End If

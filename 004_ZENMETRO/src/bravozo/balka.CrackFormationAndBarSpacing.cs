@@ -18,7 +18,7 @@ namespace bravozo
 					My.MyProject.Forms.Form3.R1.Text = My.MyProject.Forms.Form3.R1.Text + "При симметричном армировании Yt1 = h/2 = " + Strings.Format(this.qyt1, "0.0##") + "см\r\n";
 				}
 				this.Text5.Text = this.Text5.Text + "Yt1 = " + Strings.Format(this.qyt1, "0.0##") + "см\r\n";
-				if (this.kfw == 9960 || this.kkonzs == 0)
+				if (this.kkonzs == 0 || this.kfw != 9960)
 				{
 					this.qired = (Conversion.Val(this.Text1[1].Text) * 100.0 * Math.Pow(Conversion.Val(this.Text1[0].Text), 3.0)) * 1000000.0 / 12.0 + this.qalf * this.qasprn1 * Math.Pow(this.qyt1 - Conversion.Val(this.Text1[20].Text), 2.0) + this.qalf * this.qasprv1 * Math.Pow(Conversion.Val(this.Text1[0].Text) * 100.0 - this.qyt1 - Conversion.Val(this.Text1[25].Text), 2.0);
 				}
@@ -48,7 +48,7 @@ namespace bravozo
 				this.qh = Conversion.Val(this.Text1[0].Text) * 100.0;
 				string text = null;
 				string text2 = null;
-				if (this.kkonzs == 0)
+				if (this.kkonzs == 0 || this.kfw != 9960)
 				{
 					text = this.Text1[20].Text;
 					text2 = this.Text1[25].Text;

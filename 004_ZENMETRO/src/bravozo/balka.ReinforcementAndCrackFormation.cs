@@ -413,7 +413,7 @@ namespace bravozo
 
             string sHd = default;
 
-            if (kkonzs == 0)
+            if (kkonzs == 0 || kfw != 9960)
             {
                 sHd = Text1[20].Text;
             }
