@@ -393,7 +393,7 @@ Partial Friend Class balka
                         Text1(2).Text = ss
 
                     Case 3
-                        Text1(0).Text = VB6.Format(((Val(rom)) / 1000), "0.0##")
+                        Text1(0).Text = Replace(VB6.Format(((Val(rom)) / 1000), "0.0##"), ",", ".")
                         For q3 = 6 To 12
                             st12(0, q3) = Text1(0).Text
                         Next
@@ -415,7 +415,7 @@ Partial Friend Class balka
                         End If
 
                     Case 5
-                        Text1(1).Text = VB6.Format(((Val(rom)) / 1000), "0.0##")
+                        Text1(1).Text = Replace(VB6.Format(((Val(rom)) / 1000), "0.0##"), ",", ".")
                         For q3 = 6 To 12
                             st12(1, q3) = Text1(1).Text
                         Next
@@ -442,13 +442,13 @@ Partial Friend Class balka
                         Toolbar4.Refresh()
                     Case 7
 
-                        Text1(23).Text = VB6.Format(((Val(rom)) / 1000), "0.0##")
+                        Text1(23).Text = Replace(VB6.Format(((Val(rom)) / 1000), "0.0##"), ",", ".")
 
                     Case 8
                         ' Field 8 overrides field 5. The field-5 value is saved in Text1(15)
                         ' before it is replaced.
                         Text1(15).Text = Text1(1).Text
-                        Text1(1).Text = VB6.Format(((Val(rom)) / 1000), "0.0##")
+                        Text1(1).Text = Replace(VB6.Format(((Val(rom)) / 1000), "0.0##"), ",", ".")
                         For q3 = 6 To 12
                             st12(1, q3) = Text1(1).Text
                         Next
@@ -459,10 +459,10 @@ Partial Friend Class balka
                         ' Text10 and Text100 is "0".
                         If InStr(1, rom, "/", CompareMethod.Binary) > 0 Then
                             pripo = Microsoft.VisualBasic.Right(rom, Len(rom) - InStr(1, rom, "/", CompareMethod.Binary))
-                            Text10.Text = VB6.Format((((Val(rom)) * Val(pripo)) / 1000), "0.0##")
-                            Text100.Text = VB6.Format((((Val(rom)) * (1 - Val(pripo))) / 1000), "0.0##")
+                            Text10.Text = Replace(VB6.Format((((Val(rom)) * Val(pripo)) / 1000), "0.0##"), ",", ".")
+                            Text100.Text = Replace(VB6.Format((((Val(rom)) * (1 - Val(pripo))) / 1000), "0.0##"), ",", ".")
                         Else
-                            Text10.Text = VB6.Format(((Val(rom)) / 1000), "0.0##")
+                            Text10.Text = Replace(VB6.Format(((Val(rom)) / 1000), "0.0##"), ",", ".")
                             Text100.Text = "0"
                         End If
                         For q3 = 6 To 12
