@@ -440,7 +440,7 @@ Partial Friend Class balka
 		End If
 		' This puts back the copy made in the loop. That copy exists only if some section had
 		' stav_min_diam_s equal to 1, and FileCopy needs its source to exist.
-		If Kol_Sek_H <> 1 And ib_otchet = 1 Then
+		If Kol_Sek_H <> 1 And ib_otchet = 1 And System.IO.File.Exists(shomedir & "sysmx_copy.rrr") Then
 			FileCopy(shomedir & "sysmx_copy.rrr", shomedir & "sysmx.rrr")
 		End If
 		isttt = 0
@@ -727,7 +727,7 @@ Partial Friend Class balka
 				sstt = Strings.Left(sstt, ind - 1) & "." & Strings.Right(sstt, Len(sstt) - ind)
 			End If
 			qdsvzs = Val(sstt)
-			If Kol_Sek_H <> 1 And ib_otchet = 1 Then
+			If Kol_Sek_H <> 1 And ib_otchet = 1 And System.IO.File.Exists(shomedir & "sysmy_copy.rrr") Then
 				FileCopy(shomedir & "sysmy_copy.rrr", shomedir & "sysmy.rrr")
 			End If
 			isttt = 0
@@ -752,7 +752,11 @@ Partial Friend Class balka
 				Text1.Item(16).Text = qmvzs_s
 				' Example: qmvzs_s=60, qkdsvzs_s=2, Text1(0)=1.2 and Text1(20)=0.2 give
 				' 60/2/100*(2-1.0) = 0.3.
-				sstt = VB6.Format(Val(qmvzs_s) / Val(qkdsvzs_s) / 100 * (Val(qkdsvzs_s) - (Val(Text1.Item(0).Text) - Val(Text1.Item(20).Text))), "0.0")
+				If Val(qkdsvzs_s) <> 0 Then
+					sstt = VB6.Format(Val(qmvzs_s) / Val(qkdsvzs_s) / 100 * (Val(qkdsvzs_s) - (Val(Text1.Item(0).Text) - Val(Text1.Item(20).Text))), "0.0")
+				Else
+					sstt = "1"
+				End If
 				ind = InStr(1, sstt, ",", CompareMethod.Text)
 				If ind > 0 Then
 					sstt = Strings.Left(sstt, ind - 1) & "." & Strings.Right(sstt, Len(sstt) - ind)
@@ -949,7 +953,11 @@ Partial Friend Class balka
 			Input(5, qkdsvzs_s)
 			If Val(qmvzs_s) <> 0 Then
 				Text1.Item(16).Text = qmvzs_s
-				sstt = VB6.Format(Val(qmvzs_s) / Val(qkdsvzs_s) / 100 * (Val(qkdsvzs_s) - (Val(Text1.Item(0).Text) - Val(Text1.Item(20).Text))), "0.0")
+				If Val(qkdsvzs_s) <> 0 Then
+					sstt = VB6.Format(Val(qmvzs_s) / Val(qkdsvzs_s) / 100 * (Val(qkdsvzs_s) - (Val(Text1.Item(0).Text) - Val(Text1.Item(20).Text))), "0.0")
+				Else
+					sstt = "1"
+				End If
 				ind = InStr(1, sstt, ",", CompareMethod.Text)
 				If ind > 0 Then
 					sstt = Strings.Left(sstt, ind - 1) & "." & Strings.Right(sstt, Len(sstt) - ind)
