@@ -190,11 +190,13 @@ gfrt:
 			Call m_obn()
 		End If
 		
-		' The message appears whenever box 1 ends up checked. The box is unchecked again only when
+		' The message appears only when box 1 is rejected. The box is unchecked again only when
 		' _Toolbar4_Button1 is off.
 		If Index = 1 And Check2(1).Checked Then
-			If _Toolbar4_Button1.Checked = False Then Check2(1).Checked = False
-            MsgBox("Для неквадратных сечений не доступен параметр 'Размер сечения в пролетах различный'.", MsgBoxStyle.Information, "Параметры расчета")
+			If _Toolbar4_Button1.Checked = False Then
+				Check2(1).Checked = False
+				MsgBox("Для неквадратных сечений не доступен параметр 'Размер сечения в пролетах различный'.", MsgBoxStyle.Information, "Параметры расчета")
+			End If
 		End If
 		
 		If Index = 1 And Not Check2(1).Checked Then
