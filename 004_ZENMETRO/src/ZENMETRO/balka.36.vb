@@ -75,7 +75,7 @@ qqqq:
             ' The ratio is formatted with at most three decimals. Example: 120000 / 400000 gives
             ' "0.3". A ratio below 0.0005 prints "0.0", and the zero check below then stores 1e-8,
             ' so the field never holds zero.
-            Text1(28).Text = VB6.Format(qrmmaxcrc3 / Val(Text1(17).Text), "0.0##")
+            Text1(28).Text = VB.Replace(VB6.Format(qrmmaxcrc3 / Val(Text1(17).Text), "0.0##"), ",", ".")
 
             If Val(Text1(28).Text) = 0 Then
                 Text1(28).Text = "0.00000001"
@@ -95,7 +95,7 @@ qqqq:
         Else
             ' Расчет сечений на пролетный момент
             Text1(17).Text = VB6.Format(qrmmax3, "0")
-            Text1(28).Text = VB6.Format(qrmmaxcrc4 / Val(Text1(17).Text), "0.0##")
+            Text1(28).Text = VB.Replace(VB6.Format(qrmmaxcrc4 / Val(Text1(17).Text), "0.0##"), ",", ".")
 
             If Val(Text1(28).Text) = 0 Then
                 Text1(28).Text = "0.00000001"
@@ -193,7 +193,7 @@ qqqq:
             Text5.Text = Text5.Text & vbCrLf & "***Выполняем расчет на пролетный момент" & smx2 & " ***" & vbCrLf
 
             Text1(17).Text = VB6.Format(qrmmax3, "0")
-            Text1(28).Text = VB6.Format(qrmmaxcrc4 / Val(Text1(17).Text), "0.0##")
+            Text1(28).Text = VB.Replace(VB6.Format(qrmmaxcrc4 / Val(Text1(17).Text), "0.0##"), ",", ".")
             If Val(Text1(28).Text) = 0 Then
                 Text1(28).Text = "0.00000001"
             End If
@@ -201,7 +201,7 @@ qqqq:
             If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & "***Выполняем расчет на опорный момент" & smx1 & " ***" & vbCrLf
             Text5.Text = Text5.Text & vbCrLf & "***Выполняем расчет на опорный момент" & smx1 & " ***" & vbCrLf
             Text1(17).Text = VB6.Format(System.Math.Abs(qrmmax1), "0")
-            Text1(28).Text = VB6.Format(qrmmaxcrc3 / Val(Text1(17).Text), "0.0##")
+            Text1(28).Text = VB.Replace(VB6.Format(qrmmaxcrc3 / Val(Text1(17).Text), "0.0##"), ",", ".")
 
             If Val(Text1(28).Text) = 0 Then
                 Text1(28).Text = "0.00000001"
@@ -372,7 +372,7 @@ chgip1:
 
             If System.Math.Abs(qrmmax1) >= qrmmax3 Then
                 Text1(17).Text = VB6.Format(System.Math.Abs(qrmmax1), "0")
-                Text1(28).Text = VB6.Format(qrmmaxcrc3 / Val(Text1(17).Text), "0.0##")
+                Text1(28).Text = VB.Replace(VB6.Format(qrmmaxcrc3 / Val(Text1(17).Text), "0.0##"), ",", ".")
 
                 If Val(Text1(28).Text) = 0 Then
                     Text1(28).Text = "0.00000001"

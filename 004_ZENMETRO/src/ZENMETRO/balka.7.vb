@@ -77,7 +77,7 @@ Namespace ZENMETRO
                 ' Text1(28) gets (M - qrmmaxcrc3) / M, where M is the scaled moment. Example: M =
                 ' 250000 and qrmmaxcrc3 = 100000 give 0.6. A zero result is replaced by 1e-8 on
                 ' the next line, so the field never holds exactly 0.
-                Text1(28).Text = VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############") : stdop = Text1(28).Text
+                Text1(28).Text = VB.Replace(VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############"), ",", ".") : stdop = Text1(28).Text
                 If Val(Text1(28).Text) = 0 Then Text1(28).Text = "0.00000001"
                 ' With trsch set, qmb and s_t keep this first-pass moment and ratio for the rastre
                 ' run at 227. In a single-line If, every statement after Then belongs to the
@@ -94,7 +94,7 @@ Namespace ZENMETRO
                 itrm = 2 : Text1(17).Text = VB6.Format(qrmmax3 * 100000, "0")
                 If trsch = -1 Then qmb = VB6.Format(qrmmax3 * 100000, "0") : s_t = Text1(28).Text
                 qrmmaxcrc3 = qrmmaxcrc2
-                Text1(28).Text = VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############")
+                Text1(28).Text = VB.Replace(VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############"), ",", ".")
                 If Val(Text1(28).Text) = 0 Then Text1(28).Text = "0.00000001"
                 If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & "***Выполняем расчет на плюсовой момент***" & vbCrLf
                 Text5.Text = Text5.Text & vbCrLf & "***Выполняем расчет на плюсовой момент***" & vbCrLf
@@ -141,7 +141,7 @@ Namespace ZENMETRO
                 Text5.Text = Text5.Text & vbCrLf & "***Выполняем расчет на плюсовой момент***" & vbCrLf
                 itrm = 2 : Text1(17).Text = VB6.Format(qrmmax3 * 100000, "0")
                 qrmmaxcrc3 = qrmmaxcrc2
-                Text1(28).Text = VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############")
+                Text1(28).Text = VB.Replace(VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############"), ",", ".")
                 If Val(Text1(28).Text) = 0 Then Text1(28).Text = "0.00000001"
                 Label13(0).Text = "> Расчет на плюсовой момент " & vnime : Label13(0).Refresh() : Pb2.Value = 2
             Else
@@ -149,7 +149,7 @@ Namespace ZENMETRO
                 Text5.Text = Text5.Text & vbCrLf & "***Выполняем расчет на отрицательный момент***" & vbCrLf
                 itrm = 1 : Text1(17).Text = VB6.Format((Math.Abs(qrmmax1) * 100000), "0")
                 qrmmaxcrc3 = qrmmaxcrc1
-                Text1(28).Text = VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############")
+                Text1(28).Text = VB.Replace(VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############"), ",", ".")
                 If Val(Text1(28).Text) = 0 Then Text1(28).Text = "0.00000001"
                 Label13(0).Text = "> Расчет на отрицательный момент " & vnime : Label13(0).Refresh() : Pb2.Value = 2
                 krpsh = 1
@@ -228,7 +228,7 @@ Namespace ZENMETRO
                 If Math.Abs(qrmmax1) >= qrmmax3 Then
                     itrm = 1 : Text1(17).Text = VB6.Format((Math.Abs(qrmmax1) * 100000), "0")
                     qrmmaxcrc3 = qrmmaxcrc1
-                    Text1(28).Text = VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############")
+                    Text1(28).Text = VB.Replace(VB6.Format((Val(Text1(17).Text) - qrmmaxcrc3) / Val(Text1(17).Text), "0.0##############"), ",", ".")
                     If Val(Text1(28).Text) = 0 Then Text1(28).Text = "0.00000001"
                     Command5_Click(Command5, New System.EventArgs()) : s91 = Text3.Text : s92 = Text4.Text : s93 = Text6.Text
                     Command3_Click(Command3, New System.EventArgs()) : s91r = Text3.Text : s92r = Text4.Text : s93r = Text6.Text
@@ -746,8 +746,8 @@ Namespace ZENMETRO
             If System.Drawing.ColorTranslator.ToOle(Text5.BackColor) = &HFF& Then GoTo 555
             Label13(0).Text = "> Расчет сечения с привязкой С=h0 опора справа" : Label13(0).Refresh() : Pb2.Value = Pb2.Value + 1
             If Math.Abs(qrmaxv2) < 0.001 And Math.Abs(qrmaxn2) < 0.001 Then GoTo 4681
-            If Math.Abs(qrmaxv2) >= Math.Abs(qrmaxn2) And qrmaxv2 <= 0 Then qprip = qrmaxv2
-            If Math.Abs(qrmaxv2) >= Math.Abs(qrmaxn2) And qrmaxv2 > 0 Then qprip = qrmaxn2
+            If Math.Abs(qrmaxv2) >= Math.Abs(qrmaxn2) And qrmaxv2 >= 0 Then qprip = qrmaxv2
+            If Math.Abs(qrmaxv2) >= Math.Abs(qrmaxn2) And qrmaxv2 < 0 Then qprip = qrmaxn2
             If Math.Abs(qrmaxn2) >= Math.Abs(qrmaxv2) And qrmaxn2 <= 0 Then qprip = qrmaxn2
             If Math.Abs(qrmaxn2) >= Math.Abs(qrmaxv2) And qrmaxn2 > 0 And qrmaxv2 <> 0 Then qprip = qrmaxv2
             If qprip = 0 Or MS1.Rows <= 2 Then GoTo 4681

@@ -1778,7 +1778,7 @@ L38:
 				If qmmx = 0 And qmmx1 > 0 And kpaptr1 = 1 Then sqmm = "на положительный момент" : qrmmaxcrc3 = qrmmaxcrc2 : itrm = 2
 				
 				If nm0 = 0 And nm <> 0 And kpaptr1 = 0 Then qm = nm
-				If qmmx = 0 And qmmx1 <> 0 And kpaptr1 = 1 Then qm = Math.Abs(qmmx1) : Text1(28).Text = VB6.Format(qmmx11, "0.0##############")
+				If qmmx = 0 And qmmx1 <> 0 And kpaptr1 = 1 Then qm = Math.Abs(qmmx1) : Text1(28).Text = VB.Replace(VB6.Format(qmmx11, "0.0##############"), ",", ".")
 				' Text1(28) is never left at zero, so a zero value is written back as 1e-8.
 				If Val(Text1(28).Text) = 0 Then Text1(28).Text = "0.00000001"
 				Call rastre()
