@@ -80,7 +80,7 @@ Partial Class balka
             If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & vbCrLf & _
              "НАГРУЗКА q" & VB6.Format(i, "0") & " (" & MS6.Text & "т/м)" & vbCrLf
             Text5.Text = Text5.Text & vbCrLf & vbCrLf & _
-             "НАГРУЗКА q" & Str(i) & " (" & MS1.Text & "т/м)" & vbCrLf
+             "НАГРУЗКА q" & Str(i) & " (" & MS6.Text & "т/м)" & vbCrLf
             ' Example: Text1(0) = 0.5 and Text1(20) = 4 give qh0 = 0.5 - 0.04 = 0.46.
             qh0 = Val(Text1(0).Text) - Val(Text1(20).Text) / 100
             ijj45 = 0
@@ -172,7 +172,7 @@ po:
             If kot = 1 Then Form3.R1.Text = Form3.R1.Text & vbCrLf & vbCrLf & _
              "НАГРУЗКА q" & VB6.Format(i, "0") & " (" & MS6.Text & "т/м)" & vbCrLf
             Text5.Text = Text5.Text & vbCrLf & vbCrLf & _
-             "НАГРУЗКА q" & Str(i) & " (" & MS1.Text & "т/м)" & vbCrLf
+             "НАГРУЗКА q" & Str(i) & " (" & MS6.Text & "т/м)" & vbCrLf
             qh0 = Val(Text1(0).Text) - Val(Text1(20).Text) / 100
             ijj45 = 0
             qpril45 = qpril
