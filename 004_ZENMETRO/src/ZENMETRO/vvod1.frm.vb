@@ -97,6 +97,7 @@ Partial Friend Class balka
 		
 		'=========================================================================================================
 		
+		qeax = svsr
 		If kcom = 1 Then qeax_cos1 = qeax
 		If kcom = 2 Then qeax_cos2 = qeax
 		
@@ -218,9 +219,9 @@ Partial Friend Class balka
 			If ikonvnec = 0 Then Form3.R1.Text = Form3.R1.Text & "Условная критическая сила (формула 8.15):" & vbCrLf
 			If ikonvnec = 0 Then Form3.R1.Text = Form3.R1.Text & "Ncr = Pi*Pi*D/L0/L0 = " & VB6.Format(qncr, "0") & "кг" & vbCrLf
 			If ikonvnec = 0 Then Text5.Text = Text5.Text & "Ncr = " & VB6.Format(qncr, "0") & "кг" & vbCrLf
-			' Only the reported run stops here, with qsvon = N/Ncr above 1. Reaching the nv
+			' Only the reported run stops here, with qsvon = N/Ncr of 1 or more. Reaching the nv
 			' formula with Ncr <= N would give a zero or negative denominator.
-			If qncr < qdsvn And ikonvnec = 0 Then
+			If qncr <= qdsvn And ikonvnec = 0 Then
 				If qncr > 0 Then qsvon = qdsvn / qncr
 				If ikonvnec = 0 Then Form3.R1.Text = Form3.R1.Text & "N > Ncr - необходимо увеличить размеры сечения !" & vbCrLf
 				If ikonvnec = 0 Then Text5.Text = Text5.Text & "N > Ncr - необходимо увеличить размеры сечения !" & vbCrLf

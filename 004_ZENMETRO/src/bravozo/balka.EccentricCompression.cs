@@ -126,6 +126,7 @@ internal partial class balka : Form
         {
             Text5.Text = Text5.Text + "Экцентриситет eа =" + Strings.Format(eccentricity, "0.0#") + "см\r\n";
         }
+        storedEccentricity = eccentricity;
         if (Module1.kcom == 1)
         {
             qeax_cos1 = storedEccentricity;
@@ -377,7 +378,7 @@ internal partial class balka : Form
             {
                 Text5.Text = Text5.Text + "Ncr = " + Strings.Format(criticalForce, "0") + "кг\r\n";
             }
-            if (criticalForce < qdsvn && ikonvnec == 0)
+            if (criticalForce <= qdsvn && ikonvnec == 0)
             {
                 if (criticalForce > 0.0)
                 {
