@@ -6,12 +6,13 @@ Imports Xunit
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class CommandTests
-    ' Two foundations: Ф1 with meshes, upright bars and loops; Ф2 on a pile, with a round podk,
-    ' pile bars (code 600) and hooked bars (13), mirrored in X and turned by 90°. Ф1's loops (18 mm)
-    ' and Ф2's hooked bars (8 mm) are of one series.
+    ' Two foundations: Ф1 on a 400 x 300 mm pile, with meshes, upright bars and loops; Ф2 on a round
+    ' pile, with a round podk, pile bars (code 600) and hooked bars (13), mirrored in X and turned by
+    ' 90°. Ф1's loops (18 mm) and Ф2's hooked bars (8 mm) are of one series.
     Const Foundations As String = "A500,A240,A500,A240
 2
 Ф1,fund,B15,B15,B7.5,B25,B7.5,0,0,0,N,0
+sv,1,-200,-150,-3000,400,300,3100
 podg,1,-1100,-1100,-100,2200,2200,100
 pl1,1,-1000,-1000,0,2000,2000,400
 podk,1,-300,-300,400,600,600,800
@@ -70,6 +71,8 @@ end
             Dim m3 = Math.Pow(0.3048, 3)
             Assert.Equal(0.6 * 0.6 * 0.05, found(0).LookupParameter("ПодливкаОбъем,м3").AsDouble() * m3, 4)
             Assert.Equal(Math.PI / 4 * 0.8 * 0.8 * 0.05, found(1).LookupParameter("ПодливкаОбъем,м3").AsDouble() * m3, 4)
+            ' Ф1's concrete: the slab less the 100 mm of its 400 x 300 mm pile that stands in it, and the podk.
+            Assert.Equal(2 * 2 * 0.4 - 0.4 * 0.3 * 0.1 + 0.6 * 0.6 * 0.8, found(0).LookupParameter("ФундаментОбъем,м3").AsDouble() * m3, 4)
             Assert.Equal({"Zenmetro-geo_4.rfa", "f.rtr", "torevit.rfa"}, h.Files())
         End Using
     End Sub

@@ -26,7 +26,7 @@ Friend Class Host
             t.Commit()
         End Using
         Doc.AddProjectParameter("Арм.Наименование", GetType(RebarBarType))
-        IO.File.WriteAllLines(IO.Path.Combine(Folder, "torevit.rfa"), {"category=OST_StructuralFoundation", "parameter=ПодливкаОбъем,м3"})
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "torevit.rfa"), {"category=OST_StructuralFoundation", "parameter=ПодливкаОбъем,м3", "parameter=ФундаментОбъем,м3"})
         IO.File.WriteAllLines(IO.Path.Combine(Folder, "Zenmetro-geo_4.rfa"), {"type=ИГЭ1_empty_ZENMETRO", "parameter=X2", "parameter=Верх1"})
     End Sub
 

@@ -131,7 +131,7 @@ nextf:
             CrExtrusion(family, New XYZ(ix / _foot_to_mm, iy / _foot_to_mm, iz / _foot_to_mm), il / _foot_to_mm, ib / _foot_to_mm, ih / _foot_to_mm)
             ' s2 keeps the last element's cross-section and is1 counts the elements. Both are used
             ' to deduct overlap from the bedding and slab volumes.
-            s2 = (il / _foot_to_mm) ^ 2
+            s2 = il / _foot_to_mm * ib / _foot_to_mm
         Else
             ' Any other second code draws a cylinder with il as its diameter. ib is not used.
             CrExtrusion_arc(family, New XYZ(ix / _foot_to_mm, iy / _foot_to_mm, iz / _foot_to_mm), il / _foot_to_mm, ih / _foot_to_mm)

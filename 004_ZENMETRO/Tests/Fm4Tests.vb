@@ -27,7 +27,7 @@ Public Class Fm4Tests
     End Function
 
     <Fact>
-    Public Sub MomentsFromTheTablesForThreeSchemes()
+    Public Sub MomentsFromTheTablesForFiveSchemes()
         Dim f As balka = Start()
         Dim m As Fm4 = Nothing
         Try
@@ -55,6 +55,17 @@ Public Class Fm4Tests
                          m.Text3(10).Text = "0" : m.Text3(9).Text = "1.2" : m.Text3(6).Text = "4700"
                      End Sub)
             Assert.Equal("163012 163012 0 149021 111886 21635 4700 1776", Moments(m))
+            ' Then the left edge fixed and the other three hinged, 1 t/m2 on Lx/Ly = 7500 / 4000 = 1.875:
+            ' MXоп1 = (0.0407 + 0.0382) / 2 q Lx Ly = 118350. The same with the right edge fixed gives MXоп2.
+            m.Invoke(Sub()
+                         m.__Tb1_1_Button1.PerformClick() : m.__Tb1_2_Button1.PerformClick() : m.__Tb1_3_Button1.PerformClick()
+                         m.Text3(9).Text = "1" : m.Text3(6).Text = "7500"
+                     End Sub)
+            Assert.Equal("118350", Read(m, Function() m.Text3(0).Text))
+            m.Invoke(Sub()
+                         m.__Tb1_0_Button1.PerformClick() : m.__Tb1_2_Button2.PerformClick()
+                     End Sub)
+            Assert.Equal("118350", Read(m, Function() m.Text3(1).Text))
         Finally
             ' Fm4 first: balka stays disabled while Fm4 is open.
             If m IsNot Nothing Then Close(m)

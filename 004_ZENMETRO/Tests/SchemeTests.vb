@@ -107,6 +107,34 @@ Public Class SchemeTests
     End Sub
 
     <Fact>
+    Public Sub ShearOfAPartLoadIsReportedAtItsSupport()
+        Dim f As balka = Start()
+        Try
+            f.Invoke(Sub()
+                         f.Command7.PerformClick()
+                         f.Command1.PerformClick()
+                         f.Command7.PerformClick()
+                         st12(2, 7) = "6"
+                         f.Text1(2).Text = "6"
+                         ' 5 t/m from 0.3 m over 5 m of the span, on the 0.3 x 0.2 m section.
+                         f.MS6.Rows = 3
+                         f.MS6.Row = 1
+                         f.MS6.Col = 1 : f.MS6.Text = "5"
+                         f.MS6.Col = 2 : f.MS6.Text = "0.3"
+                         f.MS6.Col = 3 : f.MS6.Text = "5"
+                         f.MS6.Col = 4 : f.MS6.Text = "0"
+                         SetLicensedState(f)
+                         f.rasch_prolet.PerformClick()
+                     End Sub)
+            ' The load begins 0.3 m from the left support and ends 0.7 m from the right one, so the
+            ' stirrups are set by its pass at the left support, and the report names that support.
+            Assert.Contains("на распределенную нагрузку q 1 опора слева", Read(f, Function() f.Text5.Text))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PointForceBeyondTheSpanIsMarkedAndReported()
         Dim f As balka = Start()
         Dim title As String = ""

@@ -57,6 +57,17 @@ Public Class SectionTests
             Assert.EndsWith(":0.85", Read(f, Function() f.Text8(0).Text))
             ' Shear: the concrete alone is enough, Qb = 0.62.
             Assert.EndsWith(":0.62", Read(f, Function() f.Text8(3).Text))
+            ' B10 (Rb = 61.2 kg/cm2) and M = 25 tm: Am = (M - Rb (bf - b) hf (h0 - hf/2)) / (Rb b h0^2) = 0.65
+            ' is above Ar = 0.405, so As' = 4.22 cm2 brings it to Ar, and As = (Rb b h0 (1 - sqrt(1 - 2 Ar))
+            ' + Rb (bf - b) hf) / Rs + As' = 18.68 cm2: two 36 mm bars, M/Mult = 0.84. The one message is
+            ' the warning that their cover is less than their diameter.
+            f.Invoke(Sub()
+                         f.m(5).PerformClick()
+                         f.Text1(17).Text = "2500000"
+                     End Sub)
+            Assert.Equal("Конструирование", ClickAnswering(f, Sub() f.cmdrasch(1).PerformClick()))
+            Assert.Equal(2, CInt(Counts(f)(14)))
+            Assert.EndsWith(":0.84", Read(f, Function() f.Text8(0).Text))
         Finally
             Close(f)
         End Try
@@ -162,6 +173,18 @@ Public Class SectionTests
             ' 45.1 mm, above L/200 = 30 mm.
             Assert.Equal("45.1 мм", Read(f, Function() f.Text25.Text))
             Assert.Equal(System.Drawing.Color.Red, Read(f, Function() f.Text25.BackColor))
+            ' Two such spans: the cracked middle support takes the long-term Eb1,red of fot50 (0.0028)
+            ' for the whole load, long-term, as midspan does. With 0.0015 there f was 17.0 mm.
+            f.Invoke(Sub()
+                         st12(2, 7) = "6"
+                         f.Combo6.SelectedIndex = 1
+                         f.Option7(7).Checked = True
+                         f.Text10.Text = "1"
+                         f.Option7(8).Checked = True
+                         f.Text10.Text = "1"
+                         f.rasch_prolet.PerformClick()
+                     End Sub)
+            Assert.Equal("16.4 мм", Read(f, Function() f.Text25.Text))
         Finally
             Close(f)
         End Try

@@ -275,10 +275,10 @@ Partial Class balka
                     If kot = 1 Then sprogib = sprogib & "Так как значение Ws<0.2 принимаем Ws = 0.2" & vbCrLf
                     psiS = 0.2
                 End If
-                ' In this block the 0.0015 value goes with qfm22 <= 0 or fdwef checked, and the
-                ' fot options set the value otherwise. If none of them is checked, epsRed keeps
-                ' whatever this call set before.
-                If qfm22 <= 0 Or fdwef.Checked = True Then  ' Если нет постоянной нагрузки
+                ' As at midspan, the short-term value 0.0015 goes with a short-term share (qfm22 > 0)
+                ' while fdwef is unchecked, and the fot options set the long-term value otherwise.
+                ' If none of them is checked, epsRed keeps whatever this call set before.
+                If qfm22 > 0 And fdwef.Checked = False Then
                     epsRed = 0.0015
                 Else : If fot75.Checked = True Then epsRed = 0.0024
                     If fot50.Checked = True Then epsRed = 0.0028
@@ -372,7 +372,7 @@ Partial Class balka
                     If kot = 1 Then sprogib = sprogib & "Так как значение Ws<0.2 принимаем Ws = 0.2" & vbCrLf
                     psiS = 0.2
                 End If
-                If qfm22 <= 0 Or fdwef.Checked = True Then  ' Если нет постоянной нагрузки
+                If qfm22 > 0 And fdwef.Checked = False Then
                     epsRed = 0.0015
                 Else : If fot75.Checked = True Then epsRed = 0.0024
                     If fot50.Checked = True Then epsRed = 0.0028

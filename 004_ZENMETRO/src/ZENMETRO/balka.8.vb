@@ -209,7 +209,7 @@ po:
             End If
             If System.Drawing.ColorTranslator.ToOle(Text5.BackColor) = &HFF& Then GoTo po
             If qsw2_trans < qsw1 Then sqsw$ = Text1(27).Text : qsw2_trans = qsw1 _
-             : qswh0 = qh0 : sqsws$ = "справа" : iqsw = 1000 + i
+             : qswh0 = qh0 : sqsws$ = "слева" : iqsw = 1000 + i
             sub_3985()
             qtrans = 0
             qcmb1 = 0

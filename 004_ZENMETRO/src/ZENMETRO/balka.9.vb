@@ -550,9 +550,9 @@ L18:
 		End If
 		
 		
-		If 1 - 2 * qa0 < 0 Then GoTo L10
+		If 1 - 2 * qma10_ < 0 Then GoTo L10
 		
-		qasvn12 = (qrb * qb * qh0 * (1 - Math.Sqrt(1 - 2 * qma10_)) + qrb * (jb_ - qb) * jhf) / qra
+		qasvn12 = (qrb * qb * qh0 * (1 - Math.Sqrt(1 - 2 * qma10_)) + qrb * (jb_ - qb) * jhf) / qra + qasvn11
 		If kot = 1 Then Form3.R1.Text = Form3.R1.Text & "Определяем As,треб :" & s13
 		If kot = 1 Then Form3.R1.Text = Form3.R1.Text & "Аs,треб = Er*Rb*b*h0/Rs+As',треб=" & VB6.Format(qasvn12, "0.0####") & "см2" & s13
 		If kot = 1 And Command = "" And ivn = 0 Then Form3.R1.Text = Form3.R1.Text & "Подбираем растянутую арматуру:" & s13

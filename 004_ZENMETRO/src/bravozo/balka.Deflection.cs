@@ -632,7 +632,7 @@ namespace bravozo
                         }
                         psiS = 0.2;
                     }
-                    if (qfm22 <= 0.0 | fdwef.Checked)
+                    if (qfm22 > 0.0 & !fdwef.Checked)
                     {
                         epsB1Red = 0.0015;
                     }
@@ -950,7 +950,7 @@ namespace bravozo
                         }
                         psiS = 0.2;
                     }
-                    if (qfm22 <= 0.0 | fdwef.Checked)
+                    if (qfm22 > 0.0 & !fdwef.Checked)
                     {
                         epsB1Red = 0.0015;
                     }
