@@ -7,7 +7,7 @@ Imports ZENMETRO
 ' interactive user are put into st12 as the user's entry would leave them.
 Public Class SchemeTests
     ' Two spans of 6 m under a uniform long-term load of 1 t/m, entered span by span.
-    Private Shared Sub TwoSpanBeam(f As balka)
+    Friend Shared Sub TwoSpanBeam(f As balka)
         f.Command7.PerformClick()      ' forces mode
         f.Command1.PerformClick()      ' given forces
         f.Command7.PerformClick()      ' scheme mode

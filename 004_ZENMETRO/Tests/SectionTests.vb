@@ -176,12 +176,7 @@ Public Class SectionTests
             ' Two such spans: the cracked middle support takes the long-term Eb1,red of fot50 (0.0028)
             ' for the whole load, long-term, as midspan does. With 0.0015 there f was 17.0 mm.
             f.Invoke(Sub()
-                         st12(2, 7) = "6"
-                         f.Combo6.SelectedIndex = 1
-                         f.Option7(7).Checked = True
-                         f.Text10.Text = "1"
-                         f.Option7(8).Checked = True
-                         f.Text10.Text = "1"
+                         SchemeTests.TwoSpanBeam(f)
                          f.rasch_prolet.PerformClick()
                      End Sub)
             Assert.Equal("16.4 мм", Read(f, Function() f.Text25.Text))
